@@ -1,0 +1,4764 @@
+using System;
+using System.Diagnostics;
+using System.Runtime.CompilerServices;
+using System.Runtime.ConstrainedExecution;
+using System.Runtime.InteropServices;
+using System.Security;
+using System.Threading;
+using b;
+using DoxEngine;
+
+internal unsafe partial class Module1
+{
+    /// <summary>
+    /// Progress of one start-up stage. It is set back to NotStarted by ResetStateOne; the fixed
+    /// address keeps the field at one location that native code can reach.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static Progress.State initStateOne;
+
+    /// <summary>
+    /// Cleared by ResetIsDefaultDomain. The fixed address keeps the field at one location that
+    /// native code can reach.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static bool isDefaultDomain;
+
+    /// <summary>
+    /// Set to 1 by the first DomainUnload that gets past its guard. Interlocked.Exchange on this
+    /// field makes sure the unload work runs at most once, even if several threads arrive at the
+    /// same time.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static int uninitialized;
+
+    [FixedAddressValueType]
+    internal static Progress.State initStateTwo;
+
+    /// <summary>
+    /// DomainUnload does nothing while this is 0, so an unload event that fires before start-up has
+    /// finished does not tear anything down.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static int initialized;
+
+    [FixedAddressValueType]
+    internal static Progress.State initStateThree;
+
+    [FixedAddressValueType]
+    internal static Progress.State initStateFour;
+
+    [FixedAddressValueType]
+    internal static i lockHandle;
+
+    /// <summary>
+    /// Start of the per-appdomain exit callback list. The memory comes from Marshal.AllocHGlobal in
+    /// _initatexit_app_domain.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static unsafe delegate*<void>* __onexitbegin_app_domain;
+
+    /// <summary>
+    /// End of the used part of the per-appdomain list. It starts equal to __onexitbegin_app_domain,
+    /// which means the list is empty.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static unsafe delegate*<void>* __onexitend_app_domain;
+
+    /// <summary>
+    /// Size of the per-appdomain list, counted in entries rather than bytes: 32 entries of 4 bytes
+    /// fill the 128-byte block.
+    /// </summary>
+    [FixedAddressValueType]
+    internal static uint __exit_list_size_app_domain;
+
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
+    public extern static unsafe void* _getFiberPtrId();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void _amsg_exit(int code);
+
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
+    public extern static void __security_init_cookie();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.StdCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void Sleep(uint milliseconds);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void ThrowModuleLoadException(string message, Exception innerException);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void ThrowModuleLoadException(string message);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001?_Xbad_function_call@std@@YAXXZ", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void ThrowBadFunctionCall();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void ThrowNestedException(Exception innerException, Exception nestedException);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void RegisterModuleUninitializer(EventHandler handler);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void _cexit();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void terminate();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int __FrameUnwindFilter(_EXCEPTION_POINTERS* exceptionPointers);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void ExceptionDestroy(std.exception* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe sbyte* ExceptionWhat(std.exception* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.exception* ExceptionConstruct(std.exception* pThis, std.exception* other);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void StringDestroy(std.av* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void NativeRelease(void* block);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe sbyte* StringCStr(std.av* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringConstruct(std.av* pThis, std.av* other);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001??3@YAXPAX@Z", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void delete(void* block);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void InputStreamDestroy(std.bj* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void OutputStringStreamDestroy(std.bk* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bj* InputStreamConstruct(std.bj* pThis, std.av* text, int mode, int protection);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bk* OutputStringStreamConstruct(std.bk* pThis, int mode, int protection);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* OutputStringStreamStr(std.bk* pThis, std.av* result);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.exception* ExceptionConstruct(std.exception* pThis, sbyte** message);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.exception* ExceptionConstruct(std.exception* pThis);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.StdCall, EntryPoint = "\u0001_CxxThrowException", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void _CxxThrowException(void* pExceptionObject, _s__ThrowInfo* throwInfo);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001__CxxUnregisterExceptionObject", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void __CxxUnregisterExceptionObject(void* pExcept, int frameInfo);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001__CxxQueryExceptionSize", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static int __CxxQueryExceptionSize();
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001__CxxDetectRethrow", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int __CxxDetectRethrow(void* exception);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001__CxxRegisterExceptionObject", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int __CxxRegisterExceptionObject(void* pExceptionObject, void* frameInfo);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001__CxxExceptionFilter", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int __CxxExceptionFilter(void* ppExcept, void* handler, int adjectives, void* frameInfo);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001_invalid_parameter_noinfo", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static void _invalid_parameter_noinfo();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.am* WideStringConstruct(std.am* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.am* WideStringConstruct(std.am* pThis, std.am* other);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.am* WideStringConstruct(std.am* pThis, char* text);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringConstruct(std.av* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringConstruct(std.av* pThis, sbyte* text);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe char* WideStringCStr(std.am* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void WideStringDestroy(std.am* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void* @new(uint size);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool StringComparePrimary(std.av* left, std.av* right);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool StringEquals(std.av* left, std.av* right);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringAppend(std.av* pThis, std.av* other);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.dj* StringBegin(std.av* pThis, std.dj* result);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe uint StringLength(std.av* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe uint StringFind(std.av* pThis, sbyte* text, uint offset);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringSubstring(std.av* pThis, std.av* result, uint offset, uint count);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int StreamGet(std.bw* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int StreamBufferPutN(std.be* pThis, sbyte* text, int count);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe sbyte IosFill(std.bv* pThis);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001_purecall", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static int _purecall();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int IosWidth(std.ios_base* pThis, int width);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int StreamBufferPutChar(std.be* pThis, sbyte character);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int IosFlags(std.ios_base* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void StreamBufferLock(std.be* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static bool UncaughtException();
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void OutputStreamOsfx(std.bf* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* OutputStreamFlush(std.bf* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void StreamBufferUnlock(std.be* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* IosTie(std.bv* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool IosGood(std.ios_base* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int IosWidth(std.ios_base* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe void IosSetState(std.bv* pThis, int state, [MarshalAs(UnmanagedType.U1)] bool reraise);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool CompareIntValues(int* left, int* right);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.be* IosRdbuf(std.bv* pThis);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001_initatexit_m", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static int InitAtExitNative();
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001strlen", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe uint strlen(sbyte* text);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe sbyte* StringData(std.av* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int StringCompare(std.av* pThis, sbyte* text);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* WriteEndLine(std.bf* stream);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* OutputStreamInsertString(std.bf* stream, std.av* text);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001toupper", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static int toupper(int character);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.dj* StringEnd(std.av* pThis, std.dj* result);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool StringEquals(std.av* left, sbyte* right);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringAssignChar(std.av* pThis, sbyte character);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool IosStateCheck(std.ios_base* pThis);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringAppend(std.av* pThis, sbyte character);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* OutputStreamInsertInt(std.bf* pThis, int value);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.Cdecl)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    [return: MarshalAs(UnmanagedType.U1)]
+    public extern static unsafe bool StringCompareSecondary(std.av* left, std.av* right);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringConstruct(std.av* pThis, std.av* other, uint offset, uint count);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* OutputStreamInsertNumber(std.bf* pThis, int value);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bw* InputStreamAdvance(std.bw* pThis);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001memmove_s", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int memmove_s(void* destination, uint destinationSize, void* source, uint count);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringAssign(std.av* pThis, sbyte* text);
+
+    [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001atoi", SetLastError = true)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe int atoi(sbyte* text);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe sbyte* StringAt(std.av* pThis, uint position);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.av* StringAssignRepeated(std.av* pThis, uint count, sbyte character);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.aw* CopyNativeObjectA(std.aw* pThis, std.aw* other);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.an* CopyNativeObjectB(std.an* pThis, std.an* other);
+
+    [DllImport("", EntryPoint = "", SetLastError = true, CallingConvention = CallingConvention.ThisCall)]
+    [SuppressUnmanagedCodeSecurity]
+    [MethodImpl(MethodImplOptions.Unmanaged)]
+    public extern static unsafe std.bf* OutputStreamPutChar(std.bf* pThis, sbyte character);
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool DllMainReasonKnown()
+    {
+        // uint.MaxValue means no DllMain reason has been recorded yet.
+        return __native_dllmain_reason != uint.MaxValue;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool IsProcessAttach()
+    {
+        // 1 is the process-attach reason code.
+        return __native_dllmain_reason == 1;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool IsProcessDetach()
+    {
+        // 0 is the process-detach reason code.
+        return __native_dllmain_reason == 0;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool VcclritReasonKnown()
+    {
+        return __native_vcclrit_reason != uint.MaxValue;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool DllMainStateAmbiguous()
+    {
+        // True when the reason is unknown, when a vcclrit reason has been recorded, or when the
+        // DllMain reason is neither attach nor detach. In any of these cases the caller cannot
+        // rely on DllMain for the native state.
+        return __native_dllmain_reason == uint.MaxValue || __native_vcclrit_reason != uint.MaxValue || __native_dllmain_reason != 1 && __native_dllmain_reason != 0;
+    }
+
+    internal static unsafe int NoOpCookieCallback(void* cookie)
+    {
+        // Keeps the method body from being empty. It always returns 0.
+        GC.KeepAlive(int.MaxValue);
+        return 0;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool NeedsInitialization()
+    {
+        // Start-up is needed if the first guard holds and hk is clear, or if the second guard
+        // holds while hm is clear and native start-up has not begun.
+        return acv() && !hk || (acw() && !hm && __native_startup_state == __enative_startup_state.__native_startup_state_uninitialized);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool ReadInitializationFlag()
+    {
+        return hl;
+    }
+
+    internal static void ResetInitialized()
+    {
+        initialized = 0;
+    }
+
+    internal static void ResetUninitialized()
+    {
+        uninitialized = 0;
+    }
+
+    internal static void ResetIsDefaultDomain()
+    {
+        isDefaultDomain = false;
+    }
+
+    internal static void ResetStateThree()
+    {
+        initStateThree = Progress.State.NotStarted;
+    }
+
+    internal static void ResetStateTwo()
+    {
+        initStateTwo = Progress.State.NotStarted;
+    }
+
+    internal static void ResetStateFour()
+    {
+        initStateFour = Progress.State.NotStarted;
+    }
+
+    internal static void ResetStateOne()
+    {
+        initStateOne = Progress.State.NotStarted;
+    }
+
+    internal static unsafe void InitializeDefaultDomain(LanguageSupport* r)
+    {
+        // The handle string is set before the step runs, so a failure inside acz is reported with
+        // this message.
+        SetHandleTarget((e*)r, "The C++ module failed to load while attempting to initialize the default appdomain.\n");
+        acz();
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe void RegisterUninitializer(LanguageSupport* r)
+    {
+        // Registers DomainUnload so that the exit callbacks run when the appdomain unloads.
+        SetHandleTarget((e*)r, "The C++ module failed to load during registration for the unload events.\n");
+        RegisterModuleUninitializer(new EventHandler(DomainUnload));
+    }
+
+    internal static void InvokeAppExitCallback()
+    {
+        _app_exit_callback();
+    }
+
+    /// <summary>
+    /// Runs the exit callbacks and then clears the flags so that start-up can run again.
+    /// </summary>
+    internal static unsafe int NativeExitCallback(void* cookie)
+    {
+        _exit_callback();
+        hk = false;
+        // _cexit runs only if hv was set. Resetting the state to uninitialized lets native
+        // start-up run again on a later load.
+        if (hv)
+        {
+            _cexit();
+            __native_startup_state = __enative_startup_state.__native_startup_state_uninitialized;
+            hv = false;
+        }
+
+        hm = false;
+        return 0;
+    }
+
+    [PrePrepareMethod]
+    [ReliabilityContract(Consistency.WillNotCorruptState, Cer.Success)]
+    internal static void DomainUnload(object source, EventArgs arguments)
+    {
+        // Requires start-up to have finished. The Exchange makes sure only the first caller goes
+        // on, and later callers see 1 and return.
+        if (initialized != 0 && Interlocked.Exchange(ref uninitialized, 1) == 0)
+        {
+            // The decrement matches the increment in InitializeLanguageSupport. Only the caller
+            // that brings the count to zero runs adr, so shared teardown happens once, after the
+            // last user has gone.
+            bool num = Interlocked.Decrement(ref hn) == 0;
+            _app_exit_callback();
+            if (num)
+            {
+                adr();
+            }
+        }
+    }
+
+    [DebuggerStepThrough]
+    [ReliabilityContract(Consistency.WillNotCorruptState, Cer.Success)]
+    internal static unsafe void CleanupLanguageSupport(LanguageSupport* r, Exception innerException)
+    {
+        try
+        {
+            bool num = Interlocked.Decrement(ref hn) == 0;
+            InvokeAppExitCallback();
+            if (num)
+            {
+                adr();
+            }
+        }
+        catch (Exception ex)
+        {
+            // Wraps the cleanup error around the original load error, so both causes are kept.
+            ThrowNestedException(innerException, ex);
+        }
+        catch
+        {
+            // Non-CLS exceptions arrive here without an object, so null stands in for the nested
+            // exception.
+            ThrowNestedException(innerException, null);
+        }
+    }
+
+    [DebuggerStepThrough]
+    [ReliabilityContract(Consistency.WillNotCorruptState, Cer.Success)]
+    internal static unsafe void InitializeLanguageSupport(LanguageSupport* r)
+    {
+        bool flag = false;
+        RuntimeHelpers.PrepareConstrainedRegions();
+        try
+        {
+            // Stored first so that a failure anywhere below reports a meaningful load message.
+            SetHandleTarget((e*)r, "The C++ module failed to load.\n");
+            RuntimeHelpers.PrepareConstrainedRegions();
+            // The empty try with the work in finally is a constrained region: a thread abort
+            // cannot land between the increment and setting flag, so flag is true exactly when the
+            // count was raised.
+            try
+            {
+            }
+            finally
+            {
+                Interlocked.Increment(ref hn);
+                flag = true;
+            }
+
+            ado(r);
+        }
+        catch (Exception ex)
+        {
+            // Cleanup runs only when the increment happened; otherwise the count would drop below
+            // its true value.
+            if (flag)
+            {
+                CleanupLanguageSupport(r, ex);
+            }
+
+            // Reads the message that the most recent SetHandleTarget stored, which names the step
+            // that failed.
+            ThrowModuleLoadException(GetHandleString((e*)r), ex);
+        }
+        catch
+        {
+            if (flag)
+            {
+                CleanupLanguageSupport(r, null);
+            }
+
+            ThrowModuleLoadException(GetHandleString((e*)r), (Exception)null);
+        }
+    }
+
+    internal static unsafe LanguageSupport* LanguageSupportConstruct(LanguageSupport* r)
+    {
+        AllocHandle((e*)r);
+        return r;
+    }
+
+    internal static unsafe void LanguageSupportDestroy(LanguageSupport* r)
+    {
+        FreeHandle((e*)r);
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe e* AllocHandle(e* gcHandle)
+    {
+        IntPtr intPtr = (IntPtr)GCHandle.Alloc(null);
+        *(int*)gcHandle = (int)intPtr.ToPointer();
+        return gcHandle;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe void FreeHandle(e* gcHandle)
+    {
+        // The handle must have come from AllocHandle. The slot is zeroed after Free so that a
+        // stale handle is never reused.
+        IntPtr value = new IntPtr(*(int*)gcHandle);
+        ((GCHandle)value).Free();
+        *(int*)gcHandle = 0;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe e* SetHandleTarget(e* gcHandle, string target)
+    {
+        IntPtr value = new IntPtr(*(int*)gcHandle);
+        GCHandle gCHandle = (GCHandle)value;
+        gCHandle.Target = target;
+        return gcHandle;
+    }
+
+    internal static unsafe string GetHandleString(e* gcHandle)
+    {
+        IntPtr value = new IntPtr(*(int*)gcHandle);
+        GCHandle gCHandle = (GCHandle)value;
+        return (string)gCHandle.Target;
+    }
+
+    internal static unsafe void RegisterAppDomainExit()
+    {
+        // Queues aeh to run when the appdomain exits.
+        _atexit_m_appdomain((delegate*<void>)(&aeh));
+    }
+
+    [DebuggerStepThrough]
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static bool EnsureAtExitReady()
+    {
+        // Tries the set-up once if the check fails. The check runs again because aec may not
+        // succeed.
+        if (!aed())
+        {
+            aec();
+        }
+
+        return aed();
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe int _initatexit_m()
+    {
+        bool flag = true;
+        int result = 0;
+        if (EnsureAtExitReady() == flag)
+        {
+            IntPtr intPtr = Marshal.AllocHGlobal(128);
+            ie = (delegate*<void>*)intPtr.ToPointer();
+            ic = ie;
+            ib = 32u;
+            // Returns 1 on success and 0 when the exit machinery is not ready, in which case
+            // nothing is allocated.
+            result = 1;
+        }
+
+        return result;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe int _initatexit_app_domain()
+    {
+        bool flag = true;
+        if (EnsureAtExitReady() == flag)
+        {
+            IntPtr intPtr = Marshal.AllocHGlobal(128);
+            __onexitbegin_app_domain = (delegate*<void>*)intPtr.ToPointer();
+            __onexitend_app_domain = __onexitbegin_app_domain;
+            __exit_list_size_app_domain = 32u;
+        }
+
+        return 1;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe void GcRootConstruct(i* root, object value)
+    {
+        *(int*)root = 0;
+        aep(root, value);
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe ValueType GcRootGetValue(i* root)
+    {
+        uint handle = (uint)*(int*)root;
+        // A zero slot holds no handle, and the method returns null.
+        if (handle != 0)
+        {
+            IntPtr value = new IntPtr(handle);
+            return (ValueType)GCHandle.FromIntPtr(value);
+        }
+
+        return null;
+    }
+
+    [DebuggerStepThrough]
+    internal static ModuleHandle GetThisModuleHandle()
+    {
+        return typeof(ThisModule).Module.ModuleHandle;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe delegate*<void*> ResolveMethodPointer(delegate*<void*> methodToken)
+    {
+        IntPtr functionPointer;
+        ModuleHandle moduleHandle = GetThisModuleHandle();
+        // The pointer value is taken as a metadata method token of this module and resolved to a
+        // callable native pointer.
+        RuntimeMethodHandle methodHandle = moduleHandle.ResolveMethodHandle((int)methodToken);
+        functionPointer = methodHandle.GetFunctionPointer();
+        return (delegate*<void*>)functionPointer.ToPointer();
+    }
+
+    internal static unsafe sbyte* RuntimeErrorWhat(std.runtime_error* pThis)
+    {
+        // The message string is stored 12 bytes into the exception object.
+        return StringCStr((std.av*)((byte*)pThis + 12));
+    }
+
+    internal static unsafe void* HandleVectorDeletingDestructor(std.bg* pThis, uint r)
+    {
+        HandleVectorTidy(pThis);
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    internal static unsafe std.bg* HandleVectorConstruct(std.bg* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void HandleVectorDestroy(std.bg* pThis)
+    {
+        HandleVectorTidy(pThis);
+    }
+
+    internal static unsafe std.bh* HandleVectorBegin(std.bg* pThis, std.bh* retval)
+    {
+        // A begin past the end means the vector is corrupt, and the invalid-parameter handler is
+        // called.
+        br* intPtr = (br*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.bh* HandleVectorEnd(std.bg* pThis, std.bh* retval)
+    {
+        br* intPtr = (br*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HandleIteratorNotEqual(std.bs* left, std.bs* right)
+    {
+        uint num = *(uint*)left;
+        // Both iterators must belong to the same non-null container before their positions are
+        // compared.
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe br* HandleRefConstruct(br* managedStringRef, nint s)
+    {
+        // Each element is a GCHandle, so the native vector keeps its managed target alive until
+        // the handle is freed.
+        IntPtr intPtr = (IntPtr)GCHandle.Alloc(s);
+        *(int*)managedStringRef = (int)intPtr.ToPointer();
+        return managedStringRef;
+    }
+
+    [SpecialName]
+    internal static unsafe br* HandleRefConstruct(br* to, br* from)
+    {
+        IntPtr target = new IntPtr(*(int*)from);
+        // Copying allocates a new handle to the same target, so each copy can be freed on its own
+        // without affecting the other.
+        IntPtr intPtr = (IntPtr)GCHandle.Alloc(((GCHandle)target).Target);
+        *(int*)to = (int)intPtr.ToPointer();
+        return to;
+    }
+
+    [DebuggerStepThrough]
+    internal static unsafe void HandleRefDestroy(br* managedStringRef)
+    {
+        IntPtr value = new IntPtr(*(int*)managedStringRef);
+        ((GCHandle)value).Free();
+        *(int*)managedStringRef = 0;
+    }
+
+    internal static unsafe nint HandleRefGet(br* managedStringRef)
+    {
+        IntPtr value = new IntPtr(*(int*)managedStringRef);
+        return (nint)((GCHandle)value).Target;
+    }
+
+    internal static unsafe uint HandleVectorCapacity(std.bg* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 12);
+            int num3 = *(int*)((byte*)pThis + 4);
+            // Capacity in elements. The byte span is divided by 4, the size of one handle.
+            // Example: a span of 40 bytes holds 10 elements.
+            result = (num2 - num3) / 4;
+        }
+
+        return (uint)result;
+    }
+
+    internal static unsafe uint HandleVectorSize(std.bg* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 8);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 4;
+        }
+
+        return (uint)result;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HandleVectorBuy(std.bg* _Buf, uint _Capacity)
+    {
+        *(int*)((byte*)_Buf + 4) = 0;
+        *(int*)((byte*)_Buf + 8) = 0;
+        *(int*)((byte*)_Buf + 12) = 0;
+        if (_Capacity == 0)
+        {
+            return false;
+        }
+
+        // 1073741823 is the largest count whose byte size, count × 4, still fits in 32 bits.
+        if (1073741823 < _Capacity)
+        {
+            agb();
+        }
+
+        br* num = agd((std.bt*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)num;
+        *(int*)((byte*)_Buf + 8) = (int)num;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
+        return true;
+    }
+
+    internal static unsafe void HandleVectorTidy(std.bg* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        if (num != 0)
+        {
+            br* num2 = (br*)num;
+            br* num3 = (br*)*(int*)((byte*)pThis + 8);
+            if (num2 != num3)
+            {
+                // Every handle is freed before the block is deleted; otherwise the managed targets
+                // would stay rooted.
+                do
+                {
+                    IntPtr intPtr = new IntPtr(*(int*)num2);
+                    ((GCHandle)intPtr).Free();
+                    *(int*)num2 = 0;
+                    num2 = (br*)((byte*)num2 + 4);
+                }
+                while (num2 != num3);
+            }
+
+            delete((void*)*(int*)((byte*)pThis + 4));
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe std.bx* HandleAllocatorRebind(std.bx* thisObj, std.bt* __formal)
+    {
+        return thisObj;
+    }
+
+    internal static unsafe std.bt* HandleAllocatorConstruct(std.bt* __formal)
+    {
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe std.bt* HandleAllocatorConstruct(std.bt* to, std.bt* from)
+    {
+        return to;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HandleIteratorEquals(std.bs* left, std.bs* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) == *(int*)((byte*)right + 4)) ? true : false;
+    }
+
+    internal static unsafe std.bh* MakeHandleIterator(std.bh* retval, br* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe uint HandleVectorMaxSize(std.bg* pThis)
+    {
+        return 1073741823u;
+    }
+
+    internal static unsafe void HandleVectorDestroyRange(std.bg* pThis, br* _First, br* _Last)
+    {
+        br* current = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                IntPtr intPtr = new IntPtr(*(int*)current);
+                ((GCHandle)intPtr).Free();
+                *(int*)current = 0;
+                current = (br*)((byte*)current + 4);
+            }
+            while (current != _Last);
+        }
+    }
+
+    internal static unsafe void HandleAllocatorDeallocate(std.bt* pThis, br* _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe std.bs* MakeHandleConstIterator(std.bs* retval, br* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe int HandleIteratorDifference(std.bh* left, std.bs* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        // The distance in elements. Example: a byte gap of 12 gives 3.
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
+    }
+
+    internal static unsafe std.bz* HandleIteratorBaseInit(std.bz* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe uint HandleAllocatorMaxSize(std.bt* pThis)
+    {
+        return 1073741823u;
+    }
+
+    internal static unsafe int HandleConstIteratorDifference(std.bs* left, std.bs* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
+    }
+
+    internal static unsafe void DestroyHandleRange(br* _First, br* _Last, std.bt* _Al)
+    {
+        br* ptr = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                IntPtr value = new IntPtr(*(int*)ptr);
+                ((GCHandle)value).Free();
+                *(int*)ptr = 0;
+                ptr = (br*)((byte*)ptr + 4);
+            }
+            while (ptr != _Last);
+        }
+    }
+
+    internal static unsafe void FillHandleRange(br* _First, br* _Last, br* _Val)
+    {
+        FillHandles(_First, _Last, _Val);
+    }
+
+    internal static unsafe br* UncheckedHandlePointer(br** _It)
+    {
+        return (br*)*(int*)_It;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* HandleIteratorCategory(std.random_access_iterator_tag* retval, br** param, br** param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag HandlePointerTag(br** param, br** param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe void DestroyHandleRange(br* _First, br* _Last, std.bt* _Al, std._Nonscalar_ptr_iterator_tag param)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                IntPtr value = new IntPtr(*(int*)_First);
+                ((GCHandle)value).Free();
+                *(int*)_First = 0;
+                _First = (br*)((byte*)_First + 4);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe void FillHandles(br* _First, br* _Last, br* _Val)
+    {
+        if (_First != _Last)
+        {
+            IntPtr intPtr;
+            IntPtr intPtr2;
+            do
+            {
+                // Assigning retargets the existing destination handle instead of allocating a new
+                // one, so the number of handles stays the same.
+                IntPtr intPtr3 = new IntPtr(*(int*)_Val);
+                GCHandle gCHandle = (GCHandle)intPtr3;
+                intPtr2 = (IntPtr)gCHandle.Target;
+                intPtr = new IntPtr(*(int*)_First);
+                GCHandle gCHandle2 = (GCHandle)intPtr;
+                gCHandle2.Target = intPtr2;
+                _First = (br*)((byte*)_First + 4);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe std._Undefined_move_tag HandleMoveTag(br** __formal)
+    {
+        std._Undefined_move_tag result = default(std._Undefined_move_tag);
+        return result;
+    }
+
+    internal static unsafe void HandleAllocatorConstructElement(std.bt* pThis, br* _Ptr, br* _Val)
+    {
+        br* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                IntPtr intPtr = new IntPtr(*(int*)_Val);
+                IntPtr intPtr2 = (IntPtr)GCHandle.Alloc(((GCHandle)intPtr).Target);
+                *(int*)_Ptr = (int)intPtr2.ToPointer();
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                // The placement delete does nothing; this only mirrors a failed placement
+                // construction.
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void HandleAllocatorDestroyElement(std.bt* __formal, br* _Ptr)
+    {
+        IntPtr value = new IntPtr(*(int*)_Ptr);
+        ((GCHandle)value).Free();
+        *(int*)_Ptr = 0;
+    }
+
+    internal static unsafe br* AssignHandle(br* _Dest, br* _Source)
+    {
+        IntPtr target = new IntPtr(*(int*)_Source);
+        nint target2 = (nint)((GCHandle)target).Target;
+        IntPtr target3 = new IntPtr(*(int*)_Dest);
+        GCHandle gCHandle = (GCHandle)target3;
+        gCHandle.Target = target2;
+        return _Dest;
+    }
+
+    internal static unsafe br* UncheckedHandlePointer(br** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    {
+        return (br*)*(int*)_It;
+    }
+
+    internal static unsafe br* CopyHandles(br* _First, br* _Last, br* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                IntPtr value = new IntPtr(*(int*)_First);
+                IntPtr intPtr = (IntPtr)((GCHandle)value).Target;
+                IntPtr value2 = new IntPtr(*(int*)_Dest);
+                GCHandle destination = (GCHandle)value2;
+                destination.Target = intPtr;
+                _Dest = (br*)((byte*)_Dest + 4);
+                _First = (br*)((byte*)_First + 4);
+            }
+            while (_First != _Last);
+        }
+
+        return _Dest;
+    }
+
+    internal static unsafe void ConstructHandle(br* _Ptr, br* _Val)
+    {
+        br* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                IntPtr intPtr = new IntPtr(*(int*)_Val);
+                IntPtr intPtr2 = (IntPtr)GCHandle.Alloc(((GCHandle)intPtr).Target);
+                *(int*)_Ptr = (int)intPtr2.ToPointer();
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void DestroyHandle(br* _Ptr)
+    {
+        IntPtr value = new IntPtr(*(int*)_Ptr);
+        ((GCHandle)value).Free();
+        *(int*)_Ptr = 0;
+    }
+
+    internal static unsafe void* HandleRefDeletingDestructor(br* _Ptr, uint r)
+    {
+        IntPtr value = new IntPtr(*(int*)_Ptr);
+        ((GCHandle)value).Free();
+        *(int*)_Ptr = 0;
+        if ((r & 1u) != 0)
+        {
+            delete(_Ptr);
+        }
+
+        return _Ptr;
+    }
+
+    internal static unsafe br* CopyHandlesBackward(br* _First, br* _Last, br* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                // Copies from the back, so overlapping ranges that move toward higher addresses
+                // are not overwritten before they are read.
+                _Last = (br*)((byte*)_Last - 4);
+                _Dest = (br*)((byte*)_Dest - 4);
+                IntPtr value = new IntPtr(*(int*)_Last);
+                IntPtr intPtr = (IntPtr)((GCHandle)value).Target;
+                IntPtr value2 = new IntPtr(*(int*)_Dest);
+                GCHandle destination = (GCHandle)value2;
+                destination.Target = intPtr;
+            }
+            while (_Last != _First);
+        }
+
+        return _Dest;
+    }
+
+    internal static unsafe void delete(void* _Object_0, void* _Object_1)
+    {
+    }
+
+    internal static unsafe void* @new(uint __formal, void* _Where)
+    {
+        return _Where;
+    }
+
+    internal static unsafe std._Iterator_base* IteratorBaseInit(std._Iterator_base* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe sbyte* LogicErrorWhat(std.logic_error* pThis)
+    {
+        return StringCStr((std.av*)((byte*)pThis + 12));
+    }
+
+    internal static unsafe WriterInterface* CreateHtmlWriter(DoxFactory* pThis, std.bf* stream)
+    {
+        // 20 bytes is the size of the writer object. If construction throws, the flag stays false
+        // and the raw block is deleted.
+        HtmlWriter* ptr = (HtmlWriter*)@new(20u);
+        bool flag = false;
+        HtmlWriter* result;
+        try
+        {
+            if (ptr != null)
+            {
+                // amm builds the writer inside the new block. If the allocation failed, the result
+                // is null.
+                result = amm(ptr, stream);
+            }
+            else
+            {
+                result = null;
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr);
+            }
+        }
+
+        return (WriterInterface*)result;
+    }
+
+    internal static unsafe ReaderInterface* CreateRtfReader(DoxFactory* pThis, std.bw* stream, WriterInterface* writer)
+    {
+        // 32 bytes is the size of the reader object; the same clean-up rule applies as for the
+        // HTML writer.
+        RtfReader* ptr = (RtfReader*)@new(32u);
+        bool flag = false;
+        RtfReader* result;
+        try
+        {
+            if (ptr != null)
+            {
+                result = aty(ptr, stream, writer);
+            }
+            else
+            {
+                result = null;
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr);
+            }
+        }
+
+        return (ReaderInterface*)result;
+    }
+
+    internal static unsafe void HtmlCharacterMapDestroy(HtmlCharacterMap* pThis)
+    {
+        std.av* ptr = (std.av*)*(int*)pThis;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+
+        delete((void*)*(int*)((byte*)pThis + 4));
+    }
+
+    internal static unsafe void* StringDeletingDestructor(std.av* pThis, uint r)
+    {
+        StringDestroy(pThis);
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HtmlCharacterMapEquals(HtmlCharacterMap* left, std.av* right)
+    {
+        return StringEquals((std.av*)*(int*)left, right);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool HtmlCharacterMapCompare(HtmlCharacterMap* left, std.av* right)
+    {
+        return StringComparePrimary((std.av*)*(int*)left, right);
+    }
+
+    internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe std.da* CharacterMapVectorConstruct(std.da* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void CharacterMapVectorDestroy(std.da* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        if (num != 0)
+        {
+            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)((byte*)pThis + 4));
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe uint CharacterMapVectorCapacity(std.da* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 12);
+            int num3 = *(int*)((byte*)pThis + 4);
+            // Character map elements are 8 bytes each, so the byte span is divided by 8.
+            result = (num2 - num3) / 8;
+        }
+
+        return (uint)result;
+    }
+
+    internal static unsafe std.cz* CharacterMapVectorEnd(std.da* pThis, std.cz* retval)
+    {
+        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe uint CharacterMapVectorSize(std.da* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 8);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 8;
+        }
+
+        return (uint)result;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CharacterMapVectorBuy(std.da* _Buf, uint _Capacity)
+    {
+        *(int*)((byte*)_Buf + 4) = 0;
+        *(int*)((byte*)_Buf + 8) = 0;
+        *(int*)((byte*)_Buf + 12) = 0;
+        if (_Capacity == 0)
+        {
+            return false;
+        }
+
+        // 536870911 is the largest count whose size in bytes at 8 bytes per element still fits in
+        // 32 bits.
+        if (536870911 < _Capacity)
+        {
+            ajg();
+        }
+
+        HtmlCharacterMap* num = aji((std.db*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)num;
+        *(int*)((byte*)_Buf + 8) = (int)num;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
+        return true;
+    }
+
+    internal static unsafe void CharacterMapVectorTidy(std.da* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        if (num != 0)
+        {
+            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)((byte*)pThis + 4));
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe std.dd* CharacterMapAllocatorRebind(std.dd* pThis, std.db* __formal)
+    {
+        return pThis;
+    }
+
+    internal static unsafe std.db* CharacterMapAllocatorConstruct(std.db* __formal)
+    {
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe std.db* CharacterMapAllocatorConstruct(std.db* to, std.db* from)
+    {
+        return to;
+    }
+
+    internal static unsafe std.cz* CharacterMapVectorBegin(std.da* pThis, std.cz* retval)
+    {
+        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe uint CharacterMapVectorMaxSize(std.da* pThis)
+    {
+        return 536870911u;
+    }
+
+    internal static unsafe void CharacterMapVectorDestroyRange(std.da* pThis, HtmlCharacterMap* _First, HtmlCharacterMap* _Last)
+    {
+        HtmlCharacterMap* current = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr = (std.av*)*(int*)current;
+                if (ptr != null)
+                {
+                    StringDestroy(ptr);
+                    delete(ptr);
+                }
+
+                delete((void*)*(int*)((byte*)current + 4));
+                current = (HtmlCharacterMap*)((byte*)current + 8);
+            }
+            while (current != _Last);
+        }
+    }
+
+    internal static unsafe void CharacterMapAllocatorDeallocate(std.db* pThis, HtmlCharacterMap* _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe std.cz* MakeCharacterMapIterator(std.cz* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe int CharacterMapIteratorDifference(std.cz* left, std.de* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
+    }
+
+    internal static unsafe uint CharacterMapAllocatorMaxSize(std.db* pThis)
+    {
+        return 536870911u;
+    }
+
+    internal static unsafe std.de* MakeCharacterMapConstIterator(std.de* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe int CharacterMapConstIteratorDifference(std.de* left, std.de* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
+    }
+
+    internal static unsafe std.df* CharacterMapIteratorBaseInit(std.df* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.db* _Al)
+    {
+        HtmlCharacterMap* ptr = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr2 = (std.av*)*(int*)ptr;
+                if (ptr2 != null)
+                {
+                    StringDestroy(ptr2);
+                    delete(ptr2);
+                }
+
+                delete((void*)*(int*)((byte*)ptr + 4));
+                ptr = (HtmlCharacterMap*)((byte*)ptr + 8);
+            }
+            while (ptr != _Last);
+        }
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapPointerTag(HtmlCharacterMap** param, HtmlCharacterMap** param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.db* _Al, std._Nonscalar_ptr_iterator_tag param)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr = (std.av*)*(int*)_First;
+                if (ptr != null)
+                {
+                    StringDestroy(ptr);
+                    delete(ptr);
+                }
+
+                delete((void*)*(int*)((byte*)_First + 4));
+                _First = (HtmlCharacterMap*)((byte*)_First + 8);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe HtmlCharacterMap* UncheckedCharacterMapPointer(HtmlCharacterMap** _It)
+    {
+        return (HtmlCharacterMap*)*(int*)_It;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* CharacterMapIteratorCategory(std.random_access_iterator_tag* retval, HtmlCharacterMap** param, HtmlCharacterMap** param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Undefined_move_tag CharacterMapMoveTag(HtmlCharacterMap** __formal)
+    {
+        std._Undefined_move_tag result = default(std._Undefined_move_tag);
+        return result;
+    }
+
+    internal static unsafe void CharacterMapAllocatorConstructElement(std.db* pThis, HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
+    {
+        HtmlCharacterMap* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                aig(_Ptr, _Val);
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void CharacterMapAllocatorDestroyElement(std.db* __formal, HtmlCharacterMap* _Ptr)
+    {
+        std.av* ptr = (std.av*)*(int*)_Ptr;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+
+        delete((void*)*(int*)((byte*)_Ptr + 4));
+    }
+
+    internal static unsafe HtmlCharacterMap* UncheckedCharacterMapPointer(HtmlCharacterMap** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    {
+        return (HtmlCharacterMap*)*(int*)_It;
+    }
+
+    internal static unsafe void ConstructCharacterMap(HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
+    {
+        HtmlCharacterMap* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                aig(_Ptr, _Val);
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void DestroyCharacterMap(HtmlCharacterMap* _Ptr)
+    {
+        std.av* ptr = (std.av*)*(int*)_Ptr;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+
+        delete((void*)*(int*)((byte*)_Ptr + 4));
+    }
+
+    internal static unsafe void* CharacterMapDeletingDestructor(HtmlCharacterMap* _Ptr, uint r)
+    {
+        std.av* ptr = (std.av*)*(int*)_Ptr;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+
+        delete((void*)*(int*)((byte*)_Ptr + 4));
+        if ((r & 1u) != 0)
+        {
+            delete(_Ptr);
+        }
+
+        return _Ptr;
+    }
+
+    [SpecialName]
+    internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* __formal, HtmlCharacterMaps* _Right)
+    {
+        aiq((std.da*)__formal, (std.da*)_Right);
+        return __formal;
+    }
+
+    internal static unsafe int HtmlReaderDefaultValue(HtmlReader* pThis)
+    {
+        return 0;
+    }
+
+    internal static unsafe void* HtmlCharacterMapsDeletingDestructor(HtmlCharacterMaps* pThis, uint r)
+    {
+        // The vector fields start 4 bytes in. The fields are zeroed after the free, so a second
+        // destroy does nothing.
+        HtmlCharacterMaps* intPtr = (HtmlCharacterMaps*)((byte*)pThis + 4);
+        uint num = *(uint*)intPtr;
+        if (num != 0)
+        {
+            CharacterMapVectorDestroyRange((std.da*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)intPtr);
+        }
+
+        *(int*)intPtr = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    internal static unsafe void HtmlCharacterMapsDestroy(HtmlCharacterMaps* pThis)
+    {
+        HtmlCharacterMaps* intPtr = (HtmlCharacterMaps*)((byte*)pThis + 4);
+        uint num = *(uint*)intPtr;
+        if (num != 0)
+        {
+            CharacterMapVectorDestroyRange((std.da*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)intPtr);
+        }
+
+        *(int*)intPtr = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool StringIteratorNotEqual(std.dk* left, std.dk* right)
+    {
+        uint num = *(uint*)left;
+        // Iterators tagged with this value skip the same-container check.
+        if (num != 4294967294u)
+        {
+            if (num == 0 || (int)num != *(int*)right)
+            {
+                _invalid_parameter_noinfo();
+            }
+        }
+
+        return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe std.dj* StringIteratorInit(std.dj* pThis)
+    {
+        *(int*)pThis = 0;
+        *(int*)((byte*)pThis + 4) = 0;
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CharacterMapConstIteratorNotEqual(std.de* left, std.de* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe std.de* CharacterMapVectorBegin(std.da* pThis, std.de* retval)
+    {
+        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.de* CharacterMapVectorEnd(std.da* pThis, std.de* retval)
+    {
+        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.dk* StringConstIteratorInit(std.dk* pThis)
+    {
+        *(int*)pThis = 0;
+        *(int*)((byte*)pThis + 4) = 0;
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool StringIteratorEquals(std.dk* left, std.dk* right)
+    {
+        uint num = *(uint*)left;
+        if (num != 4294967294u)
+        {
+            if (num == 0 || (int)num != *(int*)right)
+            {
+                _invalid_parameter_noinfo();
+            }
+        }
+
+        return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CharacterMapConstIteratorEquals(std.de* left, std.de* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe HtmlCharacterMap* CharacterMapIteratorPointer(std.cz* _It)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe HtmlCharacterMap* FindCharacterMap(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.av* _Val)
+    {
+        if (_First != _Last)
+        {
+            // Linear search by string equality. It returns _Last when nothing matches, and also
+            // when the range is empty.
+            while (!StringEquals((std.av*)*(int*)_First, _Val))
+            {
+                _First = (HtmlCharacterMap*)((byte*)_First + 8);
+                if (_First == _Last)
+                {
+                    break;
+                }
+            }
+        }
+
+        return _First;
+    }
+
+    internal static unsafe void SetCharacterMapIterator(std.cz* _Dest, HtmlCharacterMap** _Src)
+    {
+        *(int*)((byte*)_Dest + 4) = *(int*)_Src;
+    }
+
+    internal static unsafe void CharacterMapIteratorSetBase(std.cz* pThis, HtmlCharacterMap* _Base)
+    {
+        *(int*)((byte*)pThis + 4) = (int)_Base;
+    }
+
+    internal static unsafe HtmlCharacterMap* CheckedCharacterMapPointer(std.cz* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorPointer(std.de* _It)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapConstPointerTag(std.de* param, HtmlCharacterMap** param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe HtmlCharacterMap* CharacterMapIteratorBase(std.cz* pThis)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+    }
+
+    internal static unsafe HtmlCharacterMap* CheckedCharacterMapConstPointer(std.de* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorBase(std.de* pThis)
+    {
+        return (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool SentryIsOk(std.bf.sentry* pThis)
+    {
+        // The byte at offset 4 is the sentry's ok flag.
+        return (byte)((byte*)pThis)[4] != 0;
+    }
+
+    internal static unsafe std.dm* ClearFirstWord(std.dm* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static sbyte HexDigit(int value)
+    {
+        // Maps 0–9 to the ASCII digits and 10–15 to 'A'–'F'. Example: 11 + 55 = 66, which is 'B'.
+        if (value < 10)
+        {
+            return (sbyte)(value + 48);
+        }
+
+        return (sbyte)(value + 55);
+    }
+
+    internal static unsafe void HtmlWriterSetStyle(HtmlWriter* pThis, Style* newStyle)
+    {
+        // The current style (word 8) is saved into the previous style (word 12) only on the first
+        // change after a flush, which is marked by byte 16. This way the previous style keeps the
+        // state last written out.
+        if (((byte*)pThis)[16] == 0)
+        {
+            StyleAssign((Style*)*(int*)((byte*)pThis + 12), (Style*)*(int*)((byte*)pThis + 8));
+        }
+
+        ((byte*)pThis)[16] = 1;
+        StyleAssign((Style*)*(int*)((byte*)pThis + 8), newStyle);
+    }
+
+    internal static unsafe void HtmlWriterResetStyle(HtmlWriter* pThis)
+    {
+        StyleAssign((Style*)*(int*)((byte*)pThis + 12), (Style*)*(int*)((byte*)pThis + 8));
+        // Resets the current style to the defaults: not bold, not italic, not underlined,
+        // justification 0, flag byte 7 set. The same defaults are set by StyleConstruct.
+        int r = *(int*)((byte*)pThis + 8);
+        ((byte*)r)[4] = 0;
+        ((byte*)r)[5] = 0;
+        ((byte*)r)[6] = 0;
+        *(int*)r = 0;
+        ((byte*)r)[7] = 1;
+        amv(pThis);
+    }
+
+    internal static unsafe void HtmlWriterClearPreviousStyle(HtmlWriter* pThis)
+    {
+        int r = *(int*)((byte*)pThis + 12);
+        ((byte*)r)[4] = 0;
+        ((byte*)r)[5] = 0;
+        ((byte*)r)[6] = 0;
+        *(int*)r = 0;
+        ((byte*)r)[7] = 1;
+        amv(pThis);
+    }
+
+    internal static unsafe void SkipDestination(DestinationHandler* pThis, RtfReader* parent, int commandValue)
+    {
+        // Skips a group by counting braces, starting at depth 1 because the opening '{' has
+        // already been read. '{' (123) raises the depth and '}' (125) lowers it.
+        int result = 1;
+        RtfReader* intPtr = (RtfReader*)((byte*)parent + 8);
+        int num;
+        do
+        {
+            num = StreamGet((std.bw*)*(int*)intPtr);
+            if (num == 123)
+            {
+                result++;
+            }
+            else if (num == 125)
+            {
+                result--;
+            }
+            else if (num == -1)
+            {
+                // End of stream (-1) stops the skip even if the braces are unbalanced, so
+                // truncated input cannot loop forever.
+                break;
+            }
+        }
+        while (result != 0);
+    }
+
+    internal static unsafe void HandleColorTable(ColorTblHandler* pThis, RtfReader* parent, int commandValue)
+    {
+        auw(parent);
+    }
+
+    internal static unsafe void HandleInTable(IntblHandler* pThis, RtfReader* parent, int commandValue)
+    {
+        auq(parent);
+    }
+
+    internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void RtfCommandVectorDestroy(RtfCommandVector* pThis)
+    {
+        CommandVectorTidy((std.eh*)pThis);
+    }
+
+    internal static unsafe void* RtfCommandElementDeletingDestructor(RtfCommandElement* pThis, uint r)
+    {
+        std.av* ptr = (std.av*)*(int*)pThis;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    [SpecialName]
+    internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* __formal, RtfCommandVector* _Right)
+    {
+        arp((std.eh*)__formal, (std.eh*)_Right);
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe RtfCommandElement* RtfCommandElementCopyConstruct(RtfCommandElement* __formal, RtfCommandElement* element)
+    {
+        // 28 bytes is the size of the string object. Each element gets its own copy of the command
+        // text, so the two elements can be destroyed independently.
+        std.av* ptr = (std.av*)@new(28u);
+        bool flag = false;
+        std.av* intPtr;
+        try
+        {
+            if (ptr != null)
+            {
+                intPtr = StringConstruct(ptr, (std.av*)*(int*)element);
+            }
+            else
+            {
+                intPtr = null;
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr);
+            }
+        }
+
+        *(int*)__formal = (int)intPtr;
+        *(int*)((byte*)__formal + 4) = *(int*)((byte*)element + 4);
+        return __formal;
+    }
+
+    internal static unsafe RtfCommandElement* RtfCommandElementAssign(RtfCommandElement* __formal, RtfCommandElement* element)
+    {
+        // Returns early on self-assignment.
+        if (element == __formal)
+        {
+            return __formal;
+        }
+
+        // A new string copy is built for the target element.
+        std.av* ptr = (std.av*)@new(28u);
+        bool flag = false;
+        std.av* intPtr;
+        try
+        {
+            if (ptr != null)
+            {
+                intPtr = StringConstruct(ptr, (std.av*)*(int*)element);
+            }
+            else
+            {
+                intPtr = null;
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr);
+            }
+        }
+
+        *(int*)__formal = (int)intPtr;
+        *(int*)((byte*)__formal + 4) = *(int*)((byte*)element + 4);
+        return __formal;
+    }
+
+    internal static unsafe void RtfCommandElementDestroy(RtfCommandElement* pThis)
+    {
+        std.av* ptr = (std.av*)*(int*)pThis;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool RtfCommandElementCompare(RtfCommandElement* left, RtfCommandElement* right)
+    {
+        return StringCompareSecondary((std.av*)*(int*)left, (std.av*)*(int*)right);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool RtfCommandElementCompare(RtfCommandElement* left, std.av* right)
+    {
+        return StringCompareSecondary((std.av*)*(int*)left, right);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool RtfCommandElementEquals(RtfCommandElement* left, RtfCommandElement* right)
+    {
+        return StringEquals((std.av*)*(int*)left, (std.av*)*(int*)right);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool RtfCommandElementEquals(RtfCommandElement* left, std.av* right)
+    {
+        return StringEquals((std.av*)*(int*)left, right);
+    }
+
+    internal static unsafe std.eh* CommandVectorConstruct(std.eh* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void CommandVectorDestroy(std.eh* pThis)
+    {
+        CommandVectorTidy(pThis);
+    }
+
+    internal static unsafe uint CommandVectorCapacity(std.eh* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 12);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 8;
+        }
+
+        return (uint)result;
+    }
+
+    internal static unsafe std.ef* CommandVectorBegin(std.eh* pThis, std.ef* retval)
+    {
+        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.ef* CommandVectorEnd(std.eh* pThis, std.ef* retval)
+    {
+        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe uint CommandVectorSize(std.eh* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 8);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 8;
+        }
+
+        return (uint)result;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CommandVectorBuy(std.eh* _Buf, uint _Capacity)
+    {
+        *(int*)((byte*)_Buf + 4) = 0;
+        *(int*)((byte*)_Buf + 8) = 0;
+        *(int*)((byte*)_Buf + 12) = 0;
+        if (_Capacity == 0)
+        {
+            return false;
+        }
+
+        if (536870911 < _Capacity)
+        {
+            asf();
+        }
+
+        RtfCommandElement* num = ash((std.ei*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)num;
+        *(int*)((byte*)_Buf + 8) = (int)num;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
+        return true;
+    }
+
+    internal static unsafe void CommandVectorTidy(std.eh* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        if (num != 0)
+        {
+            RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+            RtfCommandElement* num2 = (RtfCommandElement*)num;
+            if (num2 != intPtr)
+            {
+                do
+                {
+                    std.av* ptr = (std.av*)*(int*)num2;
+                    if (ptr != null)
+                    {
+                        StringDestroy(ptr);
+                        delete(ptr);
+                    }
+
+                    num2 = (RtfCommandElement*)((byte*)num2 + 8);
+                }
+                while (num2 != intPtr);
+            }
+
+            delete((void*)*(int*)((byte*)pThis + 4));
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe std.ek* CommandAllocatorRebind(std.ek* pThis, std.ei* __formal)
+    {
+        return pThis;
+    }
+
+    internal static unsafe std.ei* CommandAllocatorConstruct(std.ei* __formal)
+    {
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe std.ei* CommandAllocatorConstruct(std.ei* to, std.ei* from)
+    {
+        return to;
+    }
+
+    internal static unsafe uint CommandVectorMaxSize(std.eh* pThis)
+    {
+        return 536870911u;
+    }
+
+    internal static unsafe void CommandVectorDestroyRange(std.eh* pThis, RtfCommandElement* _First, RtfCommandElement* _Last)
+    {
+        RtfCommandElement* ptr = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr2 = (std.av*)*(int*)ptr;
+                if (ptr2 != null)
+                {
+                    StringDestroy(ptr2);
+                    delete(ptr2);
+                }
+
+                ptr = (RtfCommandElement*)((byte*)ptr + 8);
+            }
+            while (ptr != _Last);
+        }
+    }
+
+    internal static unsafe void CommandAllocatorDeallocate(std.ei* pThis, RtfCommandElement* _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe int CommandIteratorDifference(std.eg* left, std.ef* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
+    }
+
+    internal static unsafe uint CommandAllocatorMaxSize(std.ei* pThis)
+    {
+        return 536870911u;
+    }
+
+    internal static unsafe int CommandConstIteratorDifference(std.ef* left, std.ef* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
+    }
+
+    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.ei* _Al)
+    {
+        RtfCommandElement* ptr = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr2 = (std.av*)*(int*)ptr;
+                if (ptr2 != null)
+                {
+                    StringDestroy(ptr2);
+                    delete(ptr2);
+                }
+
+                ptr = (RtfCommandElement*)((byte*)ptr + 8);
+            }
+            while (ptr != _Last);
+        }
+    }
+
+    internal static unsafe void FillCommands(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Val)
+    {
+        for (RtfCommandElement* ptr = _First; ptr != _Last; ptr = (RtfCommandElement*)((byte*)ptr + 8))
+        {
+            RtfCommandElementAssign(ptr, _Val);
+        }
+    }
+
+    internal static unsafe RtfCommandElement* CopyCommandsBackward(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Dest)
+    {
+        // The result is the start of the destination range: _Dest minus the whole number of 8-byte
+        // elements in the source.
+        RtfCommandElement* result = (RtfCommandElement*)((byte*)_Dest - ((byte*)_Last - (byte*)_First) / 8 * 8);
+        RtfCommandElement* ptr = _Last;
+        if (_First != _Last)
+        {
+            // The fixed byte offset between source and destination lets each element be copied
+            // backward, from the last to the first.
+            int num = (int)((byte*)_Dest - (byte*)_Last);
+            do
+            {
+                ptr = (RtfCommandElement*)((byte*)ptr - 8);
+                RtfCommandElementAssign((RtfCommandElement*)((byte*)ptr + num), ptr);
+            }
+            while (ptr != _First);
+        }
+
+        return result;
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CommandPointerTag(RtfCommandElement** param, RtfCommandElement** param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.ei* _Al, std._Nonscalar_ptr_iterator_tag param)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                std.av* ptr = (std.av*)*(int*)_First;
+                if (ptr != null)
+                {
+                    StringDestroy(ptr);
+                    delete(ptr);
+                }
+
+                _First = (RtfCommandElement*)((byte*)_First + 8);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe RtfCommandElement* UncheckedCommandPointer(RtfCommandElement** _It)
+    {
+        return (RtfCommandElement*)*(int*)_It;
+    }
+
+    internal static unsafe void FillCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Val)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                RtfCommandElementAssign(_First, _Val);
+                _First = (RtfCommandElement*)((byte*)_First + 8);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe std.random_access_iterator_tag* CommandIteratorCategory(std.random_access_iterator_tag* retval, RtfCommandElement** param, RtfCommandElement** param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Undefined_move_tag CommandMoveTag(RtfCommandElement** param)
+    {
+        std._Undefined_move_tag result = default(std._Undefined_move_tag);
+        return result;
+    }
+
+    internal static unsafe RtfCommandElement* MoveCommandsBackward(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Dest, std.random_access_iterator_tag param, std._Undefined_move_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        RtfCommandElement* result = (RtfCommandElement*)((byte*)_Dest - ((byte*)_Last - (byte*)_First) / 8 * 8);
+        RtfCommandElement* ptr = _Last;
+        if (_First != _Last)
+        {
+            int num = (int)((byte*)_Dest - (byte*)_Last);
+            do
+            {
+                ptr = (RtfCommandElement*)((byte*)ptr - 8);
+                RtfCommandElementAssign((RtfCommandElement*)((byte*)ptr + num), ptr);
+            }
+            while (ptr != _First);
+        }
+
+        return result;
+    }
+
+    internal static unsafe void CommandAllocatorConstructElement(std.ei* __formal, RtfCommandElement* _Ptr, RtfCommandElement* _Val)
+    {
+        ConstructCommand(_Ptr, _Val);
+    }
+
+    internal static unsafe void CommandAllocatorDestroyElement(std.ei* __formal, RtfCommandElement* _Ptr)
+    {
+        std.av* ptr = (std.av*)*(int*)_Ptr;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+    }
+
+    internal static unsafe RtfCommandElement* CommandConstIteratorPointer(std.ef* _It)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CommandConstPointerTag(std.ef* param, RtfCommandElement** param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe RtfCommandElement* UncheckedCommandPointer(RtfCommandElement** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    {
+        return (RtfCommandElement*)*(int*)_It;
+    }
+
+    internal static unsafe RtfCommandElement* CopyCommandsBackwardChecked(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Dest, std.random_access_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        RtfCommandElement* result = (RtfCommandElement*)((byte*)_Dest - ((byte*)_Last - (byte*)_First) / 8 * 8);
+        RtfCommandElement* ptr = _Last;
+        if (_First != _Last)
+        {
+            int num = (int)((byte*)_Dest - (byte*)_Last);
+            do
+            {
+                ptr = (RtfCommandElement*)((byte*)ptr - 8);
+                RtfCommandElementAssign((RtfCommandElement*)((byte*)ptr + num), ptr);
+            }
+            while (ptr != _First);
+        }
+
+        return result;
+    }
+
+    internal static unsafe void ConstructCommand(RtfCommandElement* _Ptr, RtfCommandElement* _Val)
+    {
+        RtfCommandElement* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                std.av* ptr2 = (std.av*)@new(28u);
+                bool flag2 = false;
+                std.av* intPtr;
+                try
+                {
+                    if (ptr2 != null)
+                    {
+                        intPtr = StringConstruct(ptr2, (std.av*)*(int*)_Val);
+                    }
+                    else
+                    {
+                        intPtr = null;
+                    }
+
+                    flag2 = true;
+                }
+                finally
+                {
+                    if (!flag2)
+                    {
+                        delete(ptr2);
+                    }
+                }
+
+                *(int*)_Ptr = (int)intPtr;
+                *(int*)((byte*)_Ptr + 4) = *(int*)((byte*)_Val + 4);
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void DestroyCommand(RtfCommandElement* _Ptr)
+    {
+        std.av* ptr = (std.av*)*(int*)_Ptr;
+        if (ptr != null)
+        {
+            StringDestroy(ptr);
+            delete(ptr);
+        }
+    }
+
+    internal static unsafe RtfCommandElement* CheckedCommandConstPointer(std.ef* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe RtfCommandElement* CopyCommandsBackwardForward(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                _Last = (RtfCommandElement*)((byte*)_Last - 8);
+                _Dest = (RtfCommandElement*)((byte*)_Dest - 8);
+                RtfCommandElementAssign(_Dest, _Last);
+            }
+            while (_Last != _First);
+        }
+
+        return _Dest;
+    }
+
+    internal static unsafe RtfCommandElement* CommandConstIteratorBase(std.ef* pThis)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+    }
+
+    internal static unsafe std.eg* CommandVectorBegin(std.eh* pThis, std.eg* retval)
+    {
+        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.eg* MakeCommandIterator(std.eg* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe std.ef* MakeCommandConstIterator(std.ef* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe std.eu* CommandIteratorBaseInit(std.eu* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe std.eg* CommandVectorEnd(std.eh* pThis, std.eg* retval)
+    {
+        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static uint HexValue(sbyte character)
+    {
+        // The byte arithmetic wraps, so each test is a range check: '0'–'9' give 0–9, 'a'–'z' give
+        // 10–35, and 'A'–'Z' give 10–35. Any other character gives 0.
+        byte b = (byte)(character + 208);
+        if (b <= 9u)
+        {
+            return (uint)(character - 48);
+        }
+
+        b = (byte)(character + 159);
+        if (b <= 25u)
+        {
+            return (uint)(character - 87);
+        }
+
+        b = (byte)(character + 191);
+        if (b <= 25u)
+        {
+            return (uint)(character - 55);
+        }
+
+        return 0u;
+    }
+
+    internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        *(int*)((byte*)pThis + 16) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void StyleStackContainerDestroy(std.ew* pThis)
+    {
+        avi((std.ex*)pThis);
+    }
+
+    [SpecialName]
+    internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* __formal, RtfStyleStack* _Right)
+    {
+        ava((std.ex*)__formal, (std.ex*)_Right);
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe std.ew* StyleStackContainerConstruct(std.ew* __formal, std.ew* _Right)
+    {
+        ava((std.ex*)__formal, (std.ex*)_Right);
+        return __formal;
+    }
+
+    internal static unsafe void* RtfCommandVectorDeletingDestructor(RtfCommandVector* pThis, uint r)
+    {
+        CommandVectorTidy((std.eh*)pThis);
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    internal static unsafe void* RtfStyleStackDeletingDestructor(RtfStyleStack* pThis, uint r)
+    {
+        avi((std.ex*)pThis);
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    internal static unsafe void RtfStyleStackDestroy(RtfStyleStack* pThis)
+    {
+        avi((std.ex*)pThis);
+    }
+
+    internal static unsafe int RtfReaderDefaultValue(RtfReader* pThis)
+    {
+        return 0;
+    }
+
+    internal static unsafe void SkipGroup(RtfReader* pThis)
+    {
+        int result = 1;
+        RtfReader* intPtr = (RtfReader*)((byte*)pThis + 8);
+        int num;
+        do
+        {
+            num = StreamGet((std.bw*)*(int*)intPtr);
+            if (num == 123)
+            {
+                result++;
+            }
+            else if (num == 125)
+            {
+                result--;
+            }
+            else if (num == -1)
+            {
+                break;
+            }
+        }
+        while (result != 0);
+    }
+
+    internal static unsafe std.ew* StyleStackContainerConstruct(std.ew* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        *(int*)((byte*)pThis + 16) = 0;
+        return pThis;
+    }
+
+    internal static unsafe RtfStyle* StyleStackTop(std.ew* pThis)
+    {
+        return avf((std.ex*)pThis);
+    }
+
+    internal static unsafe void StyleStackPush(std.ew* pThis, RtfStyle* _Val)
+    {
+        avg((std.ex*)pThis, _Val);
+    }
+
+    internal static unsafe void StyleStackPop(std.ew* pThis)
+    {
+        avh((std.ex*)pThis);
+    }
+
+    internal static unsafe void StyleDequeDestroy(std.ex* pThis)
+    {
+        avi(pThis);
+    }
+
+    [SpecialName]
+    internal static unsafe std.fc* StyleDequeConstIteratorConstruct(std.fc* to, std.fc* from)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
+        *(int*)((byte*)to + 8) = *(int*)((byte*)from + 8);
+        return to;
+    }
+
+    internal static unsafe std.ex* StyleDequeConstruct(std.ex* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        *(int*)((byte*)pThis + 16) = 0;
+        return pThis;
+    }
+
+    internal static unsafe std.fc* StyleDequeBegin(std.ex* pThis, std.fc* retval)
+    {
+        uint num = *(uint*)((byte*)pThis + 12);
+        uint num2 = num;
+        *(int*)retval = 0;
+        if (num2 > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)((byte*)retval + 4) = (int)pThis;
+        *(uint*)((byte*)retval + 8) = num2;
+        return retval;
+    }
+
+    internal static unsafe std.fb* StyleDequeBegin(std.ex* pThis, std.fb* retval)
+    {
+        uint num = *(uint*)((byte*)pThis + 12);
+        uint num2 = num;
+        *(int*)retval = 0;
+        if (num2 > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)((byte*)retval + 4) = (int)pThis;
+        *(uint*)((byte*)retval + 8) = num2;
+        return retval;
+    }
+
+    internal static unsafe std.fb* StyleDequeEnd(std.ex* pThis, std.fb* retval)
+    {
+        uint num = *(uint*)((byte*)pThis + 12);
+        // End = first offset + count. Offsets keep counting upward instead of wrapping inside this
+        // struct.
+        uint num2 = (uint)(*(int*)((byte*)pThis + 16) + (int)num);
+        *(int*)retval = 0;
+        if (num > num2)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)((byte*)retval + 4) = (int)pThis;
+        *(uint*)((byte*)retval + 8) = num2;
+        return retval;
+    }
+
+    internal static unsafe std.fd* StyleAllocatorRebind(std.fd* pThis, std.ey* __formal)
+    {
+        return pThis;
+    }
+
+    [SpecialName]
+    internal static unsafe std.ey* StyleAllocatorConstruct(std.ey* to, std.ey* from)
+    {
+        return to;
+    }
+
+    [SpecialName]
+    internal static unsafe std.fb* StyleDequeIteratorConstruct(std.fb* to, std.fb* _Right)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
+        *(int*)((byte*)to + 8) = *(int*)((byte*)_Right + 8);
+        return to;
+    }
+
+    internal static unsafe std.fe* StyleIteratorBaseInit(std.fe* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe std.fc* StyleDequeEnd(std.ex* pThis, std.fc* retval)
+    {
+        uint num = *(uint*)((byte*)pThis + 12);
+        uint num2 = (uint)(*(int*)((byte*)pThis + 16) + (int)num);
+        *(int*)retval = 0;
+        if (num > num2)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)((byte*)retval + 4) = (int)pThis;
+        *(uint*)((byte*)retval + 8) = num2;
+        return retval;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool StyleDequeEmpty(std.ex* pThis)
+    {
+        // The deque is empty exactly when its count word (offset 16) is 0.
+        return *(int*)((byte*)pThis + 16) == 0;
+    }
+
+    internal static unsafe std.ff* StyleMapAllocatorRebind(std.ff* pThis, std.ey* __formal)
+    {
+        return pThis;
+    }
+
+    internal static unsafe std.ey* StyleAllocatorConstruct(std.ey* __formal)
+    {
+        return __formal;
+    }
+
+    internal static unsafe void StyleAllocatorDeallocate(std.ey* pThis, RtfStyle* _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe void StyleAllocatorConstructElement(std.ey* pThis, RtfStyle* _Ptr, RtfStyle* _Val)
+    {
+        RtfStyle* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                azi(_Ptr, _Val);
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void StyleMapAllocatorDeallocate(std.fg* pThis, RtfStyle** _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe void StyleMapAllocatorDestroyElement(std.fg* pThis, RtfStyle** _Ptr)
+    {
+    }
+
+    internal static unsafe std.fc* StyleDequeConstIteratorConstruct(std.fc* retval, uint _Off, std._Container_base* _Pdeque)
+    {
+        *(int*)retval = 0;
+        if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
+        {
+            *(int*)((byte*)retval + 4) = (int)_Pdeque;
+            *(uint*)((byte*)retval + 8) = _Off;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)((byte*)retval + 4) = (int)_Pdeque;
+        *(uint*)((byte*)retval + 8) = _Off;
+        return retval;
+    }
+
+    internal static unsafe RtfStyle* StyleDequeConstIteratorValue(std.fc* pThis)
+    {
+        return awc((std.fb*)pThis);
+    }
+
+    internal static unsafe std.fb* StyleDequeIteratorConstruct(std.fb* retval, uint _Off, std._Container_base* _Pdeque)
+    {
+        *(int*)retval = 0;
+        if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
+        {
+            *(int*)((byte*)retval + 4) = (int)_Pdeque;
+            *(uint*)((byte*)retval + 8) = _Off;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)((byte*)retval + 4) = (int)_Pdeque;
+        *(uint*)((byte*)retval + 8) = _Off;
+        return retval;
+    }
+
+    internal static unsafe uint StyleDequeMaxSize(std.ex* pThis)
+    {
+        return 82595524u;
+    }
+
+    internal static unsafe uint StyleAllocatorMaxSize(std.ey* pThis)
+    {
+        return 82595524u;
+    }
+
+    internal static unsafe RtfStyle** CopyStylePointers(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.fg* _Al)
+    {
+        // The byte count is rounded down to a whole number of 4-byte pointers. memmove_s copes
+        // with overlapping ranges.
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (RtfStyle**)num2;
+    }
+
+    internal static unsafe void FillStylePointers(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.fg* _Al)
+    {
+        uint num = _Count;
+        RtfStyle** ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *(int*)ptr = *(int*)_Val;
+                num--;
+                ptr = (RtfStyle**)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.fg* _Al)
+    {
+    }
+
+    internal static unsafe std.fg* StyleMapAllocatorConstruct(std.fg* __formal, std.ey* retval)
+    {
+        return __formal;
+    }
+
+    internal static unsafe void ConstructStyle(RtfStyle* _Ptr, RtfStyle* _Val)
+    {
+        RtfStyle* ptr = _Ptr;
+        bool flag = false;
+        try
+        {
+            if (_Ptr != null)
+            {
+                azi(_Ptr, _Val);
+            }
+
+            flag = true;
+        }
+        finally
+        {
+            if (!flag)
+            {
+                delete(ptr, ptr);
+            }
+        }
+    }
+
+    internal static unsafe void DestroyStylePointer(RtfStyle** _Ptr)
+    {
+    }
+
+    internal static unsafe RtfCommandElement* CommandIteratorPointer(std.eg* _It)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe RtfCommandElement* FindCommand(RtfCommandElement* _First, RtfCommandElement* _Last, std.av* _Val)
+    {
+        if (_First != _Last)
+        {
+            while (!StringEquals((std.av*)*(int*)_First, _Val))
+            {
+                _First = (RtfCommandElement*)((byte*)_First + 8);
+                if (_First == _Last)
+                {
+                    break;
+                }
+            }
+        }
+
+        return _First;
+    }
+
+    internal static unsafe void SetCommandIterator(std.eg* _Dest, RtfCommandElement** _Src)
+    {
+        *(int*)((byte*)_Dest + 4) = *(int*)_Src;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* StyleIteratorCategory(std.random_access_iterator_tag* retval, std.fb* param)
+    {
+        return retval;
+    }
+
+    internal static unsafe RtfStyle** UncheckedStylePointer(RtfStyle*** _It)
+    {
+        return (RtfStyle**)*(int*)_It;
+    }
+
+    internal static unsafe std._Scalar_ptr_iterator_tag StylePointerTag(RtfStyle*** param, RtfStyle*** param0)
+    {
+        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe RtfStyle** CopyStylePointersChecked(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.fg* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (RtfStyle**)num2;
+    }
+
+    internal static unsafe void FillStylePointersChecked(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.fg* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        uint num = _Count;
+        RtfStyle** ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *(int*)ptr = *(int*)_Val;
+                num--;
+                ptr = (RtfStyle**)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.fg* _Al, std._Scalar_ptr_iterator_tag param)
+    {
+    }
+
+    internal static unsafe void CommandIteratorSetBase(std.eg* pThis, RtfCommandElement* _Base)
+    {
+        *(int*)((byte*)pThis + 4) = (int)_Base;
+    }
+
+    internal static unsafe int StyleConstIteratorDifference(std.fc* left, std.fb* right)
+    {
+        uint num = *(uint*)((byte*)left + 4);
+        if (num == 0 || (int)num != *(int*)((byte*)right + 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        uint num2 = *(uint*)((byte*)right + 8);
+        uint num3 = *(uint*)((byte*)left + 8);
+        return (int)((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool StyleIteratorNotEqual(std.fb* left, std.fb* right)
+    {
+        uint num = *(uint*)((byte*)left + 4);
+        if (num == 0 || (int)num != *(int*)((byte*)right + 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
+    }
+
+    internal static unsafe int StyleIteratorDifference(std.fb* left, std.fb* right)
+    {
+        uint num = *(uint*)((byte*)left + 4);
+        if (num == 0 || (int)num != *(int*)((byte*)right + 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        uint num2 = *(uint*)((byte*)right + 8);
+        uint num3 = *(uint*)((byte*)left + 8);
+        return (int)((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool StyleIteratorEquals(std.fb* left, std.fb* right)
+    {
+        uint num = *(uint*)((byte*)left + 4);
+        if (num == 0 || (int)num != *(int*)((byte*)right + 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 8) == *(int*)((byte*)right + 8);
+    }
+
+    internal static unsafe RtfCommandElement* CheckedCommandPointer(std.eg* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe RtfStyle** UncheckedStylePointer(RtfStyle*** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    {
+        return (RtfStyle**)*(int*)_It;
+    }
+
+    internal static unsafe void FillStylePointersUnchecked(RtfStyle** _First, uint _Count, RtfStyle** _Val)
+    {
+        uint num = _Count;
+        RtfStyle** ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *(int*)ptr = *(int*)_Val;
+                num--;
+                ptr = (RtfStyle**)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    [SpecialName]
+    internal static unsafe std.fi* UncheckedStyleConstIteratorConstruct(std.fi* to, std.fi* from)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
+        *(int*)((byte*)to + 8) = *(int*)((byte*)from + 8);
+        return to;
+    }
+
+    internal static unsafe RtfCommandElement* CommandIteratorBase(std.eg* pThis)
+    {
+        return (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+    }
+
+    [SpecialName]
+    internal static unsafe std.fh* UncheckedStyleIteratorConstruct(std.fh* to, std.fh* _Right)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
+        *(int*)((byte*)to + 8) = *(int*)((byte*)_Right + 8);
+        return to;
+    }
+
+    internal static unsafe void AdvanceStyleDistance(std.fb* _First, std.fb* param, uint* _Off, std.random_access_iterator_tag param0)
+    {
+        uint num = *(uint*)((byte*)param + 4);
+        if (num == 0 || (int)num != *(int*)((byte*)_First + 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        uint num2 = *(uint*)((byte*)_First + 8);
+        uint num3 = *(uint*)((byte*)param + 8);
+        uint num4 = ((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+        *(int*)_Off = *(int*)_Off + (int)num4;
+    }
+
+    internal static unsafe std.fh* UncheckStyleIterator(std.fh* retval, std.fb* _It)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* StyleIteratorPairCategory(std.random_access_iterator_tag* retval, std.fb* param, std.fc* param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.fb* param, std.fc* param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe std._Range_checked_iterator_tag StyleRangeCheckedTag(std.fc* param)
+    {
+        std._Range_checked_iterator_tag result = default(std._Range_checked_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe std.fi* UncheckStyleConstIterator(std.fi* retval, std.fc* _It)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorPairCategory(std.random_access_iterator_tag* retval, std.fc* param, std.fc* param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.fc* param, std.fc* param0)
+    {
+        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* StylePointerCategory(std.random_access_iterator_tag* retval, RtfStyle*** param)
+    {
+        return retval;
+    }
+
+    internal static unsafe void FillStylePointersN(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.random_access_iterator_tag param, std._Range_checked_iterator_tag param0)
+    {
+        uint num = _Count;
+        RtfStyle** ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *(int*)ptr = *(int*)_Val;
+                num--;
+                ptr = (RtfStyle**)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe int UncheckedStyleIteratorDifference(std.fh* left, std.fh* right)
+    {
+        uint num = *(uint*)((byte*)right + 8);
+        uint num2 = *(uint*)((byte*)left + 8);
+        return (int)((num <= num2) ? (num2 - num) : (num2 - num));
+    }
+
+    internal static unsafe int UncheckedStyleConstIteratorDifference(std.fi* left, std.fh* right)
+    {
+        uint num = *(uint*)((byte*)right + 8);
+        uint num2 = *(uint*)((byte*)left + 8);
+        return (int)((num <= num2) ? (num2 - num) : (num2 - num));
+    }
+
+    internal static unsafe std.fh* UncheckStyleIteratorTagged(std.fh* retval, std.fb* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe std.fi* UncheckStyleConstIteratorTagged(std.fi* retval, std.fc* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe void FillStylePointersN(RtfStyle** _First, uint _Count, RtfStyle** _Val, std._Range_checked_iterator_tag param)
+    {
+        if (0 < _Count)
+        {
+            do
+            {
+                *(int*)_First = *(int*)_Val;
+                _Count--;
+                _First = (RtfStyle**)((byte*)_First + 4);
+            }
+            while (_Count > 0);
+        }
+    }
+
+    internal static unsafe std.fi* StyleConstIteratorUnchecked(std.fc* _It, std.fi* retval)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe std.fh* StyleIteratorUnchecked(std.fb* _It, std.fh* retval)
+    {
+        *(int*)retval = 0;
+        *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
+        *(int*)((byte*)retval + 8) = *(int*)((byte*)_It + 8);
+        return retval;
+    }
+
+    internal static unsafe std.fh* UncheckedStyleIteratorIncrement(std.fh* pThis)
+    {
+        *(int*)((byte*)pThis + 8) += 1;
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool UncheckedStyleIteratorNotEqual(std.fh* left, std.fh* right)
+    {
+        return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
+    }
+
+    internal static unsafe RtfStyle* UncheckedStyleConstIteratorValue(std.fi* pThis)
+    {
+        return ayr((std.fh*)pThis);
+    }
+
+    internal static unsafe std.fi* UncheckedStyleConstIteratorIncrement(std.fi* pThis)
+    {
+        *(int*)((byte*)pThis + 8) += 1;
+        return pThis;
+    }
+
+    internal static unsafe std.fi* UncheckedStyleConstIteratorDecrement(std.fi* pThis)
+    {
+        *(int*)((byte*)pThis + 8) -= 1;
+        return pThis;
+    }
+
+    internal static unsafe std.fh* UncheckedStyleIteratorConstruct(std.fh* to, uint _Off, std._Container_base* _Pdeque)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = (int)_Pdeque;
+        *(uint*)((byte*)to + 8) = _Off;
+        return to;
+    }
+
+    internal static unsafe std.fh* UncheckedStyleIteratorDecrement(std.fh* pThis)
+    {
+        *(int*)((byte*)pThis + 8) -= 1;
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool UncheckedStyleIteratorEquals(std.fh* left, std.fh* right)
+    {
+        return *(int*)((byte*)left + 8) == *(int*)((byte*)right + 8);
+    }
+
+    internal static unsafe std.fi* UncheckedStyleConstIteratorConstruct(std.fi* to, uint _Off, std._Container_base* _Pdeque)
+    {
+        *(int*)to = 0;
+        *(int*)((byte*)to + 4) = (int)_Pdeque;
+        *(uint*)((byte*)to + 8) = _Off;
+        return to;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CommandConstIteratorNotEqual(std.ef* left, std.ef* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool CommandConstIteratorEquals(std.ef* left, std.ef* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe std.eg* MakeCommandIterator(std.eg* pThis)
+    {
+        *(int*)pThis = 0;
+        *(int*)((byte*)pThis + 4) = 0;
+        return pThis;
+    }
+
+    internal static unsafe std.ef* MakeCommandConstIterator(std.ef* pThis)
+    {
+        *(int*)pThis = 0;
+        *(int*)((byte*)pThis + 4) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void IntVectorDestroy(IntVector* pThis)
+    {
+        uint intPtr = *(uint*)((byte*)pThis + 4);
+        if (intPtr != 0)
+        {
+            delete((void*)intPtr);
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe IntVector* IntVectorConstruct(IntVector* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe RtfStyle* RtfStyleAssign(RtfStyle* __formal, RtfStyle* _Right)
+    {
+        // Returns early on self-assignment. The base style at offset 4 and the three integer
+        // vectors at 40, 44 and 48 are copied.
+        if (_Right != __formal)
+        {
+            Style* ptr;
+            if (_Right != null)
+            {
+                RtfStyle* intPtr = (RtfStyle*)((byte*)_Right + 4);
+                ptr = (Style*)intPtr;
+            }
+            else
+            {
+                ptr = null;
+            }
+
+            StyleAssign((Style*)((byte*)__formal + 4), ptr);
+            // The vector fields hold pointers to separately allocated vectors, so the contents are
+            // copied and the pointers themselves stay the same.
+            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 40), (std.fl*)*(int*)((byte*)_Right + 40));
+            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 44), (std.fl*)*(int*)((byte*)_Right + 44));
+            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 48), (std.fl*)*(int*)((byte*)_Right + 48));
+        }
+
+        return __formal;
+    }
+
+    internal static unsafe IntVector* IntVectorAssign(IntVector* __formal, IntVector* _Right)
+    {
+        IntVectorBaseAssign((std.fl*)__formal, (std.fl*)_Right);
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe IntVector* IntVectorConstruct(IntVector* __formal, IntVector* _Right)
+    {
+        azx((std.fl*)__formal, (std.fl*)_Right);
+        return __formal;
+    }
+
+    internal static unsafe void* IntVectorDeletingDestructor(IntVector* pThis, uint r)
+    {
+        uint intPtr = *(uint*)((byte*)pThis + 4);
+        if (intPtr != 0)
+        {
+            delete((void*)intPtr);
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        if ((r & 1u) != 0)
+        {
+            delete(pThis);
+        }
+
+        return pThis;
+    }
+
+    internal static unsafe void SetInsideTable(RtfStyle* pThis, [MarshalAs(UnmanagedType.U1)] bool insideTable)
+    {
+        *(byte*)((byte*)pThis + 24) = (insideTable ? ((byte)1) : ((byte)0));
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsInsideTable(RtfStyle* pThis)
+    {
+        return (byte)((byte*)pThis)[24] != 0;
+    }
+
+    internal static unsafe void SetFirstPendingValue(RtfStyle* pThis, int value)
+    {
+        *(int*)((byte*)pThis + 28) = value;
+    }
+
+    internal static unsafe void SetSecondPendingValue(RtfStyle* pThis, int value)
+    {
+        *(int*)((byte*)pThis + 32) = value;
+    }
+
+    internal static unsafe void SetThirdPendingValue(RtfStyle* pThis, int value)
+    {
+        *(int*)((byte*)pThis + 36) = value;
+    }
+
+    internal static unsafe void CommitPendingValues(RtfStyle* pThis)
+    {
+        // Appends the three pending values (28, 32, 36) to their matching vectors (40, 44, 48),
+        // one value to each.
+        bac((std.fl*)*(int*)((byte*)pThis + 40), (int*)((byte*)pThis + 28));
+        bac((std.fl*)*(int*)((byte*)pThis + 44), (int*)((byte*)pThis + 32));
+        bac((std.fl*)*(int*)((byte*)pThis + 48), (int*)((byte*)pThis + 36));
+    }
+
+    internal static unsafe std.fl* IntVectorBaseConstruct(std.fl* pThis)
+    {
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+        return pThis;
+    }
+
+    internal static unsafe void IntVectorBaseDestroy(std.fl* pThis)
+    {
+        uint intPtr = *(uint*)((byte*)pThis + 4);
+        if (intPtr != 0)
+        {
+            delete((void*)intPtr);
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe std.fl* IntVectorBaseAssign(std.fl* __formal, std.fl* _Right)
+    {
+        if (__formal != _Right)
+        {
+            uint num = *(uint*)((byte*)_Right + 4);
+            int num2 = 0;
+            int num3 = 0;
+            if (num != 0)
+            {
+                num3 = *(int*)((byte*)_Right + 8);
+                num2 = (num3 - (int)num) / 4;
+            }
+
+            // An empty source clears the target through bah.
+            if (num2 == 0)
+            {
+                bah(__formal);
+            }
+            else
+            {
+                uint intPtr = *(uint*)((byte*)__formal + 4);
+                int num5;
+                if (intPtr == 0)
+                {
+                    num5 = 0;
+                }
+                else
+                {
+                    num5 = *(int*)((byte*)__formal + 8) - (int)intPtr >> 2;
+                }
+
+                // When the source fits in the target's current size, the elements are copied over
+                // and the end is moved back to the source's length.
+                if ((uint)num2 <= (uint)num5)
+                {
+                    CopyInts((int*)num, (int*)num3, (int*)intPtr);
+                    uint num6 = *(uint*)((byte*)_Right + 4);
+                    int num7;
+                    if (num6 == 0)
+                    {
+                        num7 = 0;
+                    }
+                    else
+                    {
+                        num7 = *(int*)((byte*)_Right + 8) - (int)num6 >> 2;
+                    }
+
+                    *(int*)((byte*)__formal + 8) = num7 * 4 + *(int*)((byte*)__formal + 4);
+                }
+                else
+                {
+                    int num9;
+                    if (intPtr == 0)
+                    {
+                        num9 = 0;
+                    }
+                    else
+                    {
+                        num9 = *(int*)((byte*)__formal + 12) - (int)intPtr >> 2;
+                    }
+
+                    // When the source fits in the capacity, the overlapping prefix is copied over
+                    // and the rest is copied into the unused space.
+                    if ((uint)num2 <= (uint)num9)
+                    {
+                        int* intPtr2 = (int*)(IntVectorSize(__formal) * 4u + num);
+                        CopyInts((int*)num, intPtr2, (int*)intPtr);
+                        *(int*)((byte*)__formal + 8) = (int)IntVectorUninitializedCopy(__formal, intPtr2, (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)__formal + 8));
+                    }
+                    else
+                    {
+                        // Otherwise the old buffer is freed and a new one exactly the size of the
+                        // source is bought.
+                        if (intPtr != 0)
+                        {
+                            delete((void*)intPtr);
+                        }
+
+                        if (IntVectorBuy(__formal, IntVectorSize(_Right)))
+                        {
+                            *(int*)((byte*)__formal + 8) = (int)IntVectorUninitializedCopy(__formal, (int*)*(int*)((byte*)_Right + 4), (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)__formal + 4));
+                        }
+                    }
+                }
+            }
+        }
+
+        return __formal;
+    }
+
+    internal static unsafe uint IntVectorSize(std.fl* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 8);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 4;
+        }
+
+        return (uint)result;
+    }
+
+    internal static unsafe int* IntVectorAt(std.fl* pThis, uint _Pos)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        // Calls the invalid-parameter handler when the vector is empty or _Pos is at or past the
+        // size.
+        if (num == 0 || _Pos >= (uint)((*(int*)((byte*)pThis + 8) - (int)num) / 4))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (int*)((int)(_Pos * 4u) + *(int*)((byte*)pThis + 4));
+    }
+
+    internal static unsafe uint IntVectorCapacity(std.fl* pThis)
+    {
+        uint num = *(uint*)((byte*)pThis + 4);
+        int result;
+        if (num == 0)
+        {
+            result = 0;
+        }
+        else
+        {
+            int num2 = *(int*)((byte*)pThis + 12);
+            int num3 = *(int*)((byte*)pThis + 4);
+            result = (num2 - num3) / 4;
+        }
+
+        return (uint)result;
+    }
+
+    internal static unsafe std.fj* IntVectorBegin(std.fl* pThis, std.fj* retval)
+    {
+        int* intPtr = (int*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.fk* IntVectorEnd(std.fl* pThis, std.fk* retval)
+    {
+        int* intPtr = (int*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe std.fj* IntVectorEnd(std.fl* pThis, std.fj* retval)
+    {
+        int* intPtr = (int*)*(int*)((byte*)pThis + 8);
+        *(int*)retval = 0;
+        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IntVectorBuy(std.fl* _Buf, uint _Capacity)
+    {
+        *(int*)((byte*)_Buf + 4) = 0;
+        *(int*)((byte*)_Buf + 8) = 0;
+        *(int*)((byte*)_Buf + 12) = 0;
+        if (_Capacity == 0)
+        {
+            return false;
+        }
+
+        if (1073741823 < _Capacity)
+        {
+            bas();
+        }
+
+        int* num = bat((std.fm*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)num;
+        *(int*)((byte*)_Buf + 8) = (int)num;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
+        return true;
+    }
+
+    internal static unsafe void IntVectorDestroyRange(std.fl* pThis, int* _First, int* _Last)
+    {
+    }
+
+    internal static unsafe void IntVectorTidy(std.fl* pThis)
+    {
+        uint intPtr = *(uint*)((byte*)pThis + 4);
+        if (intPtr != 0)
+        {
+            delete((void*)intPtr);
+        }
+
+        *(int*)((byte*)pThis + 4) = 0;
+        *(int*)((byte*)pThis + 8) = 0;
+        *(int*)((byte*)pThis + 12) = 0;
+    }
+
+    internal static unsafe int* FillInts(std.fl* pThis, int* _Ptr, uint _Count, int* _Val)
+    {
+        int* intPtr = _Ptr;
+        uint num = _Count;
+        if (0 < _Count)
+        {
+            do
+            {
+                *intPtr = *_Val;
+                num--;
+                intPtr = (int*)((byte*)intPtr + 4);
+            }
+            while (num > 0);
+        }
+
+        // Returns the position just past the filled range: _Ptr + _Count × 4 bytes.
+        return (int*)((int)(_Count * 4u) + (int)_Ptr);
+    }
+
+    internal static unsafe std.fo* IntAllocatorRebind(std.fo* __formal, std.fm* param)
+    {
+        return __formal;
+    }
+
+    internal static unsafe std.fm* IntAllocatorConstruct(std.fm* __formal)
+    {
+        return __formal;
+    }
+
+    [SpecialName]
+    internal static unsafe std.fm* IntAllocatorConstruct(std.fm* to, std.fm* from)
+    {
+        return to;
+    }
+
+    internal static unsafe void IntAllocatorDeallocate(std.fm* pThis, int* _Ptr, uint __formal)
+    {
+        delete(_Ptr);
+    }
+
+    internal static unsafe std.fk* IntVectorBegin(std.fl* pThis, std.fk* retval)
+    {
+        int* intPtr = (int*)*(int*)((byte*)pThis + 4);
+        *(int*)retval = 0;
+        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        *(int*)retval = (int)pThis;
+        *(int*)((byte*)retval + 4) = (int)intPtr;
+        return retval;
+    }
+
+    internal static unsafe uint IntVectorMaxSize(std.fl* pThis)
+    {
+        return 1073741823u;
+    }
+
+    internal static unsafe std.fj* MakeIntIterator(std.fj* retval, int* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe std.fk* MakeIntConstIterator(std.fk* retval, int* _Ptr, std._Container_base* _Pvector)
+    {
+        *(int*)retval = 0;
+        if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
+        {
+            *(int*)retval = (int)_Pvector;
+            *(int*)((byte*)retval + 4) = (int)_Ptr;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)retval = (int)_Pvector;
+        *(int*)((byte*)retval + 4) = (int)_Ptr;
+        return retval;
+    }
+
+    internal static unsafe int IntConstIteratorDifference(std.fk* left, std.fj* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
+    }
+
+    internal static unsafe std.fp* IntIteratorBaseInit(std.fp* pThis)
+    {
+        *(int*)pThis = 0;
+        return pThis;
+    }
+
+    internal static unsafe uint IntAllocatorMaxSize(std.fm* pThis)
+    {
+        return 1073741823u;
+    }
+
+    internal static unsafe int IntIteratorDifference(std.fj* left, std.fj* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IntIteratorNotEqual(std.fj* left, std.fj* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IntIteratorEquals(std.fj* left, std.fj* right)
+    {
+        uint num = *(uint*)left;
+        if (num == 0 || (int)num != *(int*)right)
+        {
+            _invalid_parameter_noinfo();
+        }
+
+        return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
+    }
+
+    internal static unsafe int* CopyInts(int* _First, int* _Last, int* _Dest)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe int* IntVectorUninitializedCopy(std.fl* pThis, int* _First, int* _Last, int* _Ptr)
+    {
+        int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Ptr;
+        if (num > 0)
+        {
+            memmove_s((void*)_Ptr, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.fm* _Al)
+    {
+    }
+
+    internal static unsafe void FillIntsUninitialized(int* _First, uint _Count, int* _Val, std.fm* _Al)
+    {
+        uint num = _Count;
+        int* ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *ptr = *_Val;
+                num--;
+                ptr = (int*)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe int* IntVectorUninitializedMove(std.fl* pThis, int* _First, int* _Last, int* _Ptr)
+    {
+        int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Ptr;
+        if (num > 0)
+        {
+            memmove_s((void*)_Ptr, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe void FillIntRange(int* _First, int* _Last, int* _Val)
+    {
+        int* ptr = _First;
+        if (_First != _Last)
+        {
+            do
+            {
+                *ptr = *_Val;
+                ptr = (int*)((byte*)ptr + 4);
+            }
+            while (ptr != _Last);
+        }
+    }
+
+    internal static unsafe int* CopyIntsBackward(int* _First, int* _Last, int* _Dest)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        // The backward copy ends at _Dest, so it starts num bytes before it. memmove_s keeps
+        // overlapping data correct.
+        int* ptr = (int*)((nint)_Dest - num);
+        if (num > 0)
+        {
+            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return ptr;
+    }
+
+    internal static unsafe int* UncheckedIntPointer(int** _It)
+    {
+        return (int*)*(int*)_It;
+    }
+
+    internal static unsafe std.random_access_iterator_tag* IntIteratorCategory(std.random_access_iterator_tag* retval, int** param, int** param0)
+    {
+        return retval;
+    }
+
+    internal static unsafe std._Scalar_ptr_iterator_tag IntPointerTag(int** param, int** param0)
+    {
+        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe int* CopyIntsChecked(int* _First, int* _Last, int* _Dest, std.random_access_iterator_tag param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe int* UninitializedCopyInts(int* _First, int* _Last, int* _Dest, std.fm* _Al)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.fm* _Al, std._Scalar_ptr_iterator_tag param)
+    {
+    }
+
+    internal static unsafe void FillIntsUninitializedChecked(int* _First, uint _Count, int* _Val, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        uint num = _Count;
+        int* ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *ptr = *_Val;
+                num--;
+                ptr = (int*)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe int* UninitializedMoveInts(int* _First, int* _Last, int* _Dest, std.fm* _Al)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe void FillIntsUnchecked(int* _First, int* _Last, int* _Val)
+    {
+        if (_First != _Last)
+        {
+            do
+            {
+                *_First = *_Val;
+                _First = (int*)((byte*)_First + 4);
+            }
+            while (_First != _Last);
+        }
+    }
+
+    internal static unsafe std._Undefined_move_tag IntMoveTag(int** param)
+    {
+        std._Undefined_move_tag result = default(std._Undefined_move_tag);
+        return result;
+    }
+
+    internal static unsafe int* MoveIntsBackward(int* _First, int* _Last, int* _Dest, std.random_access_iterator_tag param, std._Undefined_move_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int* ptr = (int*)((nint)_Dest - num);
+        if (num > 0)
+        {
+            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return ptr;
+    }
+
+    internal static unsafe int* IntIteratorPointer(std.fj* _It)
+    {
+        return (int*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe std._Scalar_ptr_iterator_tag IntIteratorPointerTag(std.fj* param, int** param0)
+    {
+        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
+        return result;
+    }
+
+    internal static unsafe int* UninitializedCopyIntsChecked(int* _First, int* _Last, int* _Dest, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe int* UncheckedIntPointer(int** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    {
+        return (int*)*(int*)_It;
+    }
+
+    internal static unsafe int* UninitializedCopyIntsScalar(int* _First, int* _Last, int* _Dest, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe void FillIntsN(int* _First, uint _Count, int* _Val)
+    {
+        uint num = _Count;
+        int* ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *ptr = *_Val;
+                num--;
+                ptr = (int*)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe int* UninitializedMoveIntsChecked(int* _First, int* _Last, int* _Dest, std.fm* _Al, std._Undefined_move_tag param, std._Range_checked_iterator_tag param0)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num2 = num + (int)_Dest;
+        if (num > 0)
+        {
+            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return (int*)num2;
+    }
+
+    internal static unsafe int* CopyIntsBackwardChecked(int* _First, int* _Last, int* _Dest, std.random_access_iterator_tag param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    {
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int* ptr = (int*)((nint)_Dest - num);
+        if (num > 0)
+        {
+            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+        }
+
+        return ptr;
+    }
+
+    internal static unsafe int* CheckedIntPointer(std.fj* _It, std._Different_checked_iterator_base_type_tag param)
+    {
+        return (int*)*(int*)((byte*)_It + 4);
+    }
+
+    internal static unsafe std.random_access_iterator_tag* IntPointerCategory(std.random_access_iterator_tag* retval, int** param)
+    {
+        return retval;
+    }
+
+    internal static unsafe void FillIntsNChecked(int* _First, uint _Count, int* _Val, std.random_access_iterator_tag param, std._Range_checked_iterator_tag param0)
+    {
+        uint num = _Count;
+        int* ptr = _First;
+        if (0 < _Count)
+        {
+            do
+            {
+                *ptr = *_Val;
+                num--;
+                ptr = (int*)((byte*)ptr + 4);
+            }
+            while (num > 0);
+        }
+    }
+
+    internal static unsafe int* IntIteratorBase(std.fj* pThis)
+    {
+        return (int*)*(int*)((byte*)pThis + 4);
+    }
+
+    internal static unsafe void FillIntsNChecked(int* _First, uint _Count, int* _Val, std._Range_checked_iterator_tag param)
+    {
+        if (_Count > 0)
+        {
+            do
+            {
+                *_First = *_Val;
+                _Count--;
+                _First = (int*)((byte*)_First + 4);
+            }
+            while (_Count > 0);
+        }
+    }
+
+    internal static unsafe void RtfWriterWriteCharacter(RtfWriter* pThis, UnicodeCharacter* character)
+    {
+        int num = *(int*)character;
+        // Only ASCII code points (below 128) are written; any other character is dropped.
+        if (num < 128)
+        {
+            aln((std.bf*)*(int*)((byte*)pThis + 4), (sbyte)num);
+        }
+    }
+
+    internal static unsafe void RtfWriterTable(RtfWriter* pThis, TableType table)
+    {
+    }
+
+    internal static unsafe void RtfWriterSetStyle(RtfWriter* pThis, Style* newStyle)
+    {
+    }
+
+    internal static unsafe Style* StyleConstruct(Style* pThis)
+    {
+        ((byte*)pThis)[4] = 0;
+        ((byte*)pThis)[5] = 0;
+        ((byte*)pThis)[6] = 0;
+        *(int*)pThis = 0;
+        ((byte*)pThis)[7] = 1;
+        return pThis;
+    }
+
+    internal static unsafe Style* StyleAssign(Style* __formal, Style* _Right)
+    {
+        if (_Right != __formal)
+        {
+            ((byte*)__formal)[4] = ((byte*)_Right)[4];
+            ((byte*)__formal)[5] = ((byte*)_Right)[5];
+            ((byte*)__formal)[6] = ((byte*)_Right)[6];
+            *(int*)__formal = *(int*)_Right;
+            ((byte*)__formal)[7] = ((byte*)_Right)[7];
+            *(int*)((byte*)__formal + 8) = *(int*)((byte*)_Right + 8);
+            *(int*)((byte*)__formal + 12) = *(int*)((byte*)_Right + 12);
+            *(int*)((byte*)__formal + 16) = *(int*)((byte*)_Right + 16);
+        }
+
+        return __formal;
+    }
+
+    internal static unsafe void StyleReset(Style* pThis)
+    {
+        ((byte*)pThis)[4] = 0;
+        ((byte*)pThis)[5] = 0;
+        ((byte*)pThis)[6] = 0;
+        *(int*)pThis = 0;
+        ((byte*)pThis)[7] = 1;
+    }
+
+    internal static unsafe void SetBold(Style* pThis, [MarshalAs(UnmanagedType.U1)] bool value)
+    {
+        ((byte*)pThis)[4] = (value ? ((byte)1) : ((byte)0));
+    }
+
+    internal static unsafe void SetItalic(Style* pThis, [MarshalAs(UnmanagedType.U1)] bool value)
+    {
+        ((byte*)pThis)[5] = (value ? ((byte)1) : ((byte)0));
+    }
+
+    internal static unsafe void SetUnderline(Style* pThis, [MarshalAs(UnmanagedType.U1)] bool value)
+    {
+        ((byte*)pThis)[6] = (value ? ((byte)1) : ((byte)0));
+    }
+
+    internal static unsafe void SetJustification(Style* pThis, Justification value)
+    {
+        *(int*)pThis = (int)value;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsBold(Style* pThis)
+    {
+        return (byte)((byte*)pThis)[4] != 0;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsItalic(Style* pThis)
+    {
+        return (byte)((byte*)pThis)[5] != 0;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsUnderline(Style* pThis)
+    {
+        return (byte)((byte*)pThis)[6] != 0;
+    }
+
+    internal static unsafe Justification GetJustification(Style* pThis)
+    {
+        return (Justification)(*(int*)pThis);
+    }
+
+    internal static unsafe int GetFirstNumber(Style* pThis)
+    {
+        return *(int*)((byte*)pThis + 8);
+    }
+
+    internal static unsafe int GetThirdNumber(Style* pThis)
+    {
+        return *(int*)((byte*)pThis + 16);
+    }
+
+    internal static unsafe int GetSecondNumber(Style* pThis)
+    {
+        return *(int*)((byte*)pThis + 12);
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsFlagSet(Style* pThis)
+    {
+        return (byte)((byte*)pThis)[7] != 0;
+    }
+
+    internal static unsafe void TextWriterWriteCharacter(DoxEngine.TextWriter* pThis, UnicodeCharacter* character)
+    {
+        // Code points of 128 and above are dropped, because the output stream takes single ASCII
+        // characters.
+        int num = *(int*)character;
+        if (num < 128)
+        {
+            OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), (sbyte)num);
+        }
+    }
+
+    internal static unsafe void TextWriterWriteBreak(DoxEngine.TextWriter* pThis, BreakType type)
+    {
+        // Byte 8 turns break output off. A page break writes one newline, a column break writes
+        // two, and other break types write nothing.
+        if (((byte*)pThis)[8] == 0)
+        {
+            switch (type)
+            {
+                case BreakType.Pagebreak:
+                    {
+                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
+                        break;
+                    }
+
+                case BreakType.Columnbreak:
+                    {
+                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
+                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
+                        break;
+                    }
+            }
+        }
+    }
+
+    internal static unsafe void TextWriterSetStyle(DoxEngine.TextWriter* pThis, Style* newStyle)
+    {
+    }
+
+    internal static unsafe UnicodeCharacter* UnicodeCharacterConstruct(UnicodeCharacter* pThis, uint initialCharacter)
+    {
+        *(int*)pThis = (int)initialCharacter;
+        return pThis;
+    }
+
+    internal static unsafe UnicodeCharacter* UnicodeCharacterConstruct(UnicodeCharacter* pThis, sbyte initialCharacter)
+    {
+        *(int*)pThis = initialCharacter;
+        return pThis;
+    }
+
+    [return: MarshalAs(UnmanagedType.U1)]
+    internal static unsafe bool IsAscii(UnicodeCharacter* pThis)
+    {
+        return *(int*)pThis < 128;
+    }
+
+    internal static unsafe sbyte ToAnsi(UnicodeCharacter* pThis)
+    {
+        // Keeps only the low 8 bits. Call IsAscii first if the value must round-trip.
+        return (sbyte)(*(int*)pThis);
+    }
+
+    internal static unsafe int GetCodePoint(UnicodeCharacter* pThis)
+    {
+        return *(int*)pThis;
+    }
+}
