@@ -52,7 +52,7 @@ Public Class SystemTrayWindow
     End Sub
 
     Private Sub SystemTrayWindow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        _hotKey.RegisterGlobalHotKey(Me, System.Windows.Forms.Keys.S, HotKey.KeyModifiers.Windows)
+        _hotKey.RegisterGlobalHotKey(Me, System.Windows.Forms.Keys.S, HotKey.MOD_WIN)
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
