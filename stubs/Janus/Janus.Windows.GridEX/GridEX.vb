@@ -146,8 +146,7 @@ Public Class GridEX
             If value < 0 OrElse value >= MyBase.Rows.Count OrElse MyBase.Columns.Count = 0 Then
                 CurrentCell = Nothing
             Else
-                Dim firstColumn As DataGridViewColumn = MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-                CurrentCell = MyBase.Rows(value).Cells(firstColumn.Index)
+                CurrentCell = MyBase.Rows(value).Cells(0)
             End If
         End Set
     End Property
@@ -404,7 +403,8 @@ Public Class GridEX
             Dim text As String = CStr(GridEXRow.ReadMember(row.DataRow, _rootTable.PreviewRowMember))
             Dim bounds As New Rectangle(e.RowBounds.Left + _rootTable.PreviewRowLeftMargin, e.RowBounds.Top + RecordHeight, _
                                         e.RowBounds.Width - _rootTable.PreviewRowLeftMargin, PreviewHeight)
-            TextRenderer.DrawText(e.Graphics, text, Font, bounds, SystemColors.GrayText, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
+            Dim color As Color = If((e.State And DataGridViewElementStates.Selected) <> 0, DefaultCellStyle.SelectionForeColor, SystemColors.GrayText)
+            TextRenderer.DrawText(e.Graphics, text, Font, bounds, color, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
         End If
     End Sub
 #End Region
