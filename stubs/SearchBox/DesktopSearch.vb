@@ -9,16 +9,14 @@ Imports Microsoft.Win32
 
 Public Module DesktopSearch
 
-    Public Const RegistryKey As String = "HKEY_CURRENT_USER\Software\Google\Google Desktop\API"
+    Public Const RegistryPath As String = "Software\Google\Google Desktop\API"
 
     ' Usage: DesktopSearchStandIn.exe <port> <folder> [/register]
-    ' /register points search_url at this server before serving.
+    ' /register points search_url (HKCU) at this server.
     Public Sub Main(ByVal args() As String)
         Dim port As Integer = CInt(args(0))
-        Dim listener As HttpListener = Start(port, args(1))
-        If Array.IndexOf(args, "/register") >= 0 Then
-            Registry.SetValue(RegistryKey, "search_url", SearchUrl(port))
-        End If
+        Start(port, args(1))
+        If Array.IndexOf(args, "/register") >= 0 Then Register(SearchUrl(port))
         Console.WriteLine("Searching " & Path.GetFullPath(args(1)) & " at " & SearchUrl(port))
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub
@@ -27,6 +25,14 @@ Public Module DesktopSearch
     Public Function SearchUrl(ByVal port As Integer) As String
         Return "http://127.0.0.1:" & port & "/search?q="
     End Function
+
+    ''' <summary>Sets search_url in HKCU now (Mono writes the registry files later unless flushed).</summary>
+    Public Sub Register(ByVal url As Object)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryPath)
+            key.SetValue("search_url", url)
+            key.Flush()
+        End Using
+    End Sub
 
     ''' <summary>Serves searches of folder on 127.0.0.1:port until the listener is stopped.</summary>
     Public Function Start(ByVal port As Integer, ByVal folder As String) As HttpListener

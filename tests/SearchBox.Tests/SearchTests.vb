@@ -15,7 +15,7 @@ Public Class SearchFixture : Implements IDisposable
 
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "SearchBoxTests-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly SearchUrl As String
-    Private ReadOnly _oldSearchUrl As Object = Registry.GetValue(DesktopSearch.RegistryKey, "search_url", Nothing)
+    Private ReadOnly _oldSearchUrl As Object = Registry.GetValue("HKEY_CURRENT_USER\" & DesktopSearch.RegistryPath, "search_url", Nothing)
     Private ReadOnly _standIn As HttpListener
     Private ReadOnly _server As New SearchServer
 
@@ -32,7 +32,7 @@ Public Class SearchFixture : Implements IDisposable
         probe.Stop()
         _standIn = DesktopSearch.Start(port, Folder)
         SearchUrl = DesktopSearch.SearchUrl(port)
-        Registry.SetValue(DesktopSearch.RegistryKey, "search_url", SearchUrl)
+        DesktopSearch.Register(SearchUrl)
         _server.StartService()
     End Sub
 
@@ -43,12 +43,7 @@ Public Class SearchFixture : Implements IDisposable
     Public Sub Dispose() Implements IDisposable.Dispose
         _server.StopService()
         _standIn.Close()
-        If _oldSearchUrl IsNot Nothing Then
-            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Google\Google Desktop\API", True)
-                key.SetValue("search_url", _oldSearchUrl)
-                key.Flush()
-            End Using
-        End If
+        If _oldSearchUrl IsNot Nothing Then DesktopSearch.Register(_oldSearchUrl)
         Directory.Delete(Folder, True)
     End Sub
 End Class
