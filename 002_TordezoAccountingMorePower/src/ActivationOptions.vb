@@ -90,7 +90,7 @@ Public Class ActivationOptions
     ''' </summary>
     Protected Overrides Sub OnPaintBackground( ByVal pevent As System.Windows.Forms.PaintEventArgs )
 
-        Dim g As Graphics = pevent.Graphics
+        Dim g As System.Drawing.Graphics = pevent.Graphics
         ' With no background image, this clear is the only background painting done.
         g.Clear( Me.BackColor )
 

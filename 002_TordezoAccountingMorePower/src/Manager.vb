@@ -133,7 +133,7 @@ Public Class Manager
 
         updateFeatures.SaveEnabledState(_lastSave)
 
-        Application.AppObject.Company.SetParam("FeaturesMode", CInt(FeatureExpertiseLevel.Expert))
+        Application.AppObject.Company.SetParam("FeaturesMode", CInt(FeatureExpertiseLevel.Advanced))
     End Sub
 #End Region
 
@@ -265,7 +265,7 @@ Public Class Manager
         ' or a level change, only rebind and refresh the display.
         If _features Is Nothing Then
             _features = New Features
-            _features.Load(_formID, , Features.VersionMode.OverOrEqual)
+            _features.Load(_formID, "", Features.VersionMode.OverOrEqual)
             _features.RetrieveEnabledState()
             _features.RefreshAvailabilities()
 

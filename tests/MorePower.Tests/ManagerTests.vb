@@ -1,0 +1,118 @@
+Imports Janus.Windows.EditControls
+Imports Tordezo.Accounting.Foundation
+Imports Tordezo.Foundation
+
+Public Class ManagerTests
+    Public Sub New()
+        Host.Open()
+    End Sub
+
+    <Fact>
+    Public Sub LoadsFeaturesByFormAndVersionAndFiltersTheGrid()
+        Dim features As New Features
+        Assert.True(features.Load(FormA, "", Features.VersionMode.OverOrEqual))
+        Assert.Equal("56;65;62;120;", features.IDs())
+        features.Load("", "3.2", Features.VersionMode.OverOrEqual)
+        Assert.Equal("65;62;120;", features.IDs())
+        features.Load("", "3.2", Features.VersionMode.LowerOrEqual)
+        Assert.Equal("56;57;65;62;", features.IDs())
+        Assert.Equal({"3.1", "3.2", "3.3"}, features.VersionList.Cast(Of String)())
+        Assert.Equal("3.3", features.VersionID)
+
+        Dim manager As New Manager
+        Dim seen As New List(Of String)
+        WhenShown(manager, Sub()
+                               seen.Add(Shown(manager))
+                               Find(Of UIComboBox)(manager, "VersionUiComboBox").SelectedValue = "3.2"
+                               seen.Add(Shown(manager))
+                               Click(manager, "CancelUIButton")
+                           End Sub)
+        manager.DisplayEx("", "3.3", "")
+        Assert.Equal({"120", "65;62;120"}, seen)
+    End Sub
+
+    <Fact>
+    Public Sub AvailabilityFollowsEditionTargetAndLicence()
+        Dim features As New Features
+        features.Load()
+        features.RetrieveEnabledState()
+        Dim availability = Function() String.Join(",", features.Cast(Of Feature)().Select(Function(f) f.ID & ":" & f.Availability.ToString()))
+
+        features.GetFeatureByKey(62).Enabled = True
+        features.RefreshAvailabilities()
+        Assert.Equal("56:Free,57:Free,65:Free,62:Include,120:Unavailable", availability())
+
+        features.GetFeatureByKey(120).Enabled = True
+        features.RefreshAvailabilities()
+        Assert.Equal("56:Free,57:Free,65:Free,62:Include,120:Include", availability())
+
+        AddHandler Application.AppObject.Events.RequestIsFeatureLicensed, Sub(id As Integer, ByRef approved As Boolean) approved = (id = 62)
+        features.RefreshAvailabilities()
+        Assert.Equal("56:Free,57:Free,65:Free,62:Free,120:Include", availability())
+
+        Application.AppObject.Edition = DynaPhoenixILib.PhoenixEditionEnum.phxGoldEdition
+        features.RefreshAvailabilities()
+        Assert.Equal("56:Free,57:Free,65:Free,62:Free,120:Free", availability())
+    End Sub
+
+    <Fact>
+    Public Sub SavesEnabledStateAndRefusesAStaleSave()
+        Dim mine As New Features, other As New Features
+        mine.Load()
+        mine.RetrieveEnabledState()
+        other.Load()
+        other.RetrieveEnabledState()
+        Dim lastSave As String = Instances.Application.Database.GetParam("LastMorePowerSave", "", "DynaParams")
+        Dim otherLastSave As String = lastSave
+
+        mine.GetFeatureByKey(57).Enabled = True
+        mine.GetFeatureByKey(65).Enabled = True
+        Assert.True(mine.SaveEnabledState(lastSave))
+        mine.GetFeatureByKey(65).Enabled = False
+        Assert.True(mine.SaveEnabledState(lastSave))
+        Assert.Equal({"Feature_57=-1"}, Params())
+
+        Dim reread As New Features
+        reread.Load()
+        reread.RetrieveEnabledState()
+        Assert.Equal("57;", String.Concat(reread.Cast(Of Feature)().Where(Function(f) f.Enabled AndAlso f.IsActivate).Select(Function(f) CInt(f.ID) & ";")))
+
+        other.GetFeatureByKey(56).Enabled = True
+        Assert.False(other.SaveEnabledState(otherLastSave))
+        Assert.Equal({Text("538")}, Messages)
+        Assert.Equal({"Feature_57=-1"}, Params())
+        Assert.Equal(lastSave, Instances.Application.Database.GetParam("LastMorePowerSave", "", "DynaParams"))
+    End Sub
+
+    <Fact>
+    Public Sub DisplayExAfterAnUpgradeEnablesTheFreeFeaturesUpToTheOldVersion()
+        Dim manager As New Manager
+        WhenShown(manager, Sub() Click(manager, "CancelUIButton"))
+        Assert.False(manager.DisplayEx("", "", "3.2"))
+        Assert.Equal({"Feature_56=-1", "Feature_57=-1", "Feature_65=-1", "FeaturesMode=2"}, Params())
+    End Sub
+
+    <Fact>
+    Public Sub OkOnFreeFeaturesSavesThem()
+        Dim manager As New Manager
+        WhenShown(manager, Sub()
+                               Tick(manager, 57, True)
+                               Tick(manager, 65, True)
+                               Click(manager, "OKUIButton")
+                           End Sub)
+        Assert.True(manager.DisplayEx(FormB, "", ""))
+        Assert.Equal({"Feature_57=-1", "Feature_65=-1"}, Params())
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub CancelSavesNothing()
+        Dim manager As New Manager
+        WhenShown(manager, Sub()
+                               Tick(manager, 57, True)
+                               Click(manager, "CancelUIButton")
+                           End Sub)
+        Assert.False(manager.DisplayEx("", "", ""))
+        Assert.Empty(Params())
+    End Sub
+End Class
