@@ -171,6 +171,7 @@ Partial Class FeaturesMode
         'FeaturesMode
         '
         Me.AcceptButton = Me.OKUIButton
+        Me.KeyPreview = True
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackgroundImage = CType(resources.GetObject("$this.BackgroundImage"), System.Drawing.Image)
