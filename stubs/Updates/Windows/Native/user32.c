@@ -1,0 +1,320 @@
+/* Stand-in for user32.dll (built as libuser32.so): ExitWindowsEx records the request instead of
+   restarting; GetSystemMenu / DeleteMenu do nothing harmful; FindWindow, SendMessage and PostMessage
+   reach Mono's WinForms windows through the X server.
+
+   A Mono window handle is the X id of the form's client window, whose parent holds the title, and Mono
+   turns a ClientMessage of type _SWF_PostMessageAtom (hwnd, msg, wParam, lParam) into a posted window
+   message. WM_COPYDATA to a window of another process cannot point into that process's memory, so the
+   data waits in a mailbox file (TORDEZO_USER32_DIR, default /tmp/tordezo-user32) and the window first
+   gets a WM_COPYDATA whose COPYDATASTRUCT is empty (it points at the start of the receiver's program
+   image, where the byte count reads 0). Handling it, the receiver calls PostMessage, which loads this
+   library there; PostMessage first delivers the waiting data as a WM_COPYDATA in its own memory. */
+#include <dirent.h>
+#include <dlfcn.h>
+#include <errno.h>
+#include <pthread.h>
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <sys/stat.h>
+#include <time.h>
+#include <unistd.h>
+
+#define WM_COPYDATA 0x4A
+#define ERROR_INVALID_WINDOW_HANDLE 1400
+
+typedef unsigned long XID;
+typedef struct _XDisplay Display;
+typedef struct {
+    int type; unsigned long serial; int send_event; Display *display; XID window;
+    XID message_type; int format; union { char b[20]; short s[10]; long l[5]; } data;
+} XClientMessageEvent;
+typedef union { int type; XClientMessageEvent xclient; long pad[24]; } XEvent;
+
+typedef struct { void *dwData; unsigned int cbData; void *lpData; } COPYDATASTRUCT;
+
+static pthread_mutex_t x_lock = PTHREAD_MUTEX_INITIALIZER;
+static Display *display;
+static XID post_atom;
+static Display *(*pXOpenDisplay)(const char *);
+static XID (*pXDefaultRootWindow)(Display *);
+static int (*pXQueryTree)(Display *, XID, XID *, XID *, XID **, unsigned int *);
+static int (*pXFetchName)(Display *, XID, char **);
+static int (*pXFree)(void *);
+static int (*pXSendEvent)(Display *, XID, int, long, XEvent *);
+static int (*pXFlush)(Display *);
+static XID (*pXInternAtom)(Display *, const char *, int);
+
+/* Opens this process's own connection to the X server named by DISPLAY. Called with x_lock held. */
+static int connect_x(void)
+{
+    void *x11;
+    if (display) return 1;
+    x11 = dlopen("libX11.so.6", RTLD_NOW);
+    if (!x11) return 0;
+    pXOpenDisplay = dlsym(x11, "XOpenDisplay");
+    pXDefaultRootWindow = dlsym(x11, "XDefaultRootWindow");
+    pXQueryTree = dlsym(x11, "XQueryTree");
+    pXFetchName = dlsym(x11, "XFetchName");
+    pXFree = dlsym(x11, "XFree");
+    pXSendEvent = dlsym(x11, "XSendEvent");
+    pXFlush = dlsym(x11, "XFlush");
+    pXInternAtom = dlsym(x11, "XInternAtom");
+    display = pXOpenDisplay(NULL);
+    if (!display) return 0;
+    post_atom = pXInternAtom(display, "_SWF_PostMessageAtom", 0);
+    return 1;
+}
+
+static int post(XID hwnd, long msg, long wParam, long lParam)
+{
+    XEvent e;
+    int ok = 0;
+    pthread_mutex_lock(&x_lock);
+    if (connect_x()) {
+        memset(&e, 0, sizeof e);
+        e.xclient.type = 33; /* ClientMessage */
+        e.xclient.window = hwnd;
+        e.xclient.message_type = post_atom;
+        e.xclient.format = 32;
+        e.xclient.data.l[0] = (long)hwnd;
+        e.xclient.data.l[1] = msg;
+        e.xclient.data.l[2] = wParam;
+        e.xclient.data.l[3] = lParam;
+        ok = pXSendEvent(display, hwnd, 0, 0, &e) != 0;
+        pXFlush(display);
+    }
+    pthread_mutex_unlock(&x_lock);
+    if (!ok) errno = ERROR_INVALID_WINDOW_HANDLE;
+    return ok;
+}
+
+/* ---- restart request ---- */
+
+int ExitWindowsEx(unsigned int flags, unsigned long long reason)
+{
+    const char *file = getenv("TORDEZO_EXITWINDOWS_LOG");
+    char path[4096];
+    FILE *f;
+    if (file == NULL || *file == 0) {
+        const char *config = getenv("XDG_CONFIG_HOME");
+        if (config && *config) snprintf(path, sizeof path, "%s/ExitWindowsEx.log", config);
+        else snprintf(path, sizeof path, "%s/.config/ExitWindowsEx.log", getenv("HOME") ? getenv("HOME") : "/tmp");
+        file = path;
+    }
+    f = fopen(file, "a");
+    if (f == NULL) return 0;
+    fprintf(f, "%ld ExitWindowsEx flags=0x%X reason=0x%llX\n", (long)time(NULL), flags, reason);
+    fclose(f);
+    return 1;
+}
+
+/* ---- system menu ---- */
+
+int GetSystemMenu(int hWnd, int revert) { (void)revert; return hWnd ? hWnd : 1; }
+int DeleteMenu(int hMenu, int position, int flags) { (void)hMenu; (void)position; (void)flags; return 1; }
+
+/* ---- finding a window ---- */
+
+static XID find(XID window, const char *title, int depth)
+{
+    XID root, parent, *children = NULL, found = 0;
+    unsigned int count = 0, i;
+    char *name = NULL;
+    if (pXFetchName(display, window, &name) && name) {
+        int match = strcmp(name, title) == 0;
+        pXFree(name);
+        if (match) {
+            /* Mono's handle is the client window inside the titled one. */
+            if (pXQueryTree(display, window, &root, &parent, &children, &count) && count > 0)
+                found = children[0];
+            else
+                found = window;
+            if (children) pXFree(children);
+            return found;
+        }
+    }
+    if (depth > 3 || !pXQueryTree(display, window, &root, &parent, &children, &count)) return 0;
+    for (i = 0; i < count && !found; i++)
+        found = find(children[i], title, depth + 1);
+    if (children) pXFree(children);
+    return found;
+}
+
+void *FindWindow(const char *className, const char *windowName)
+{
+    XID found = 0;
+    (void)className;
+    if (windowName == NULL) { errno = ERROR_INVALID_WINDOW_HANDLE; return NULL; }
+    pthread_mutex_lock(&x_lock);
+    if (connect_x())
+        found = find(pXDefaultRootWindow(display), windowName, 0);
+    pthread_mutex_unlock(&x_lock);
+    if (!found) errno = ERROR_INVALID_WINDOW_HANDLE;
+    return (void *)found;
+}
+
+void *FindWindowA(const char *className, const char *windowName) { return FindWindow(className, windowName); }
+
+/* ---- WM_COPYDATA across processes ---- */
+
+static const char *mailbox_dir(void)
+{
+    const char *dir = getenv("TORDEZO_USER32_DIR");
+    return dir && *dir ? dir : "/tmp/tordezo-user32";
+}
+
+/* Another running process of the same program (same executable and first argument, as a managed
+   program under mono), the oldest one; 0 when there is none. */
+static long other_instance(void)
+{
+    char self[4096], line[4096], path[64];
+    DIR *proc = opendir("/proc");
+    struct dirent *d;
+    long best = 0;
+    unsigned long long best_start = ~0ULL;
+    FILE *f;
+    size_t n;
+    if (!proc) return 0;
+    f = fopen("/proc/self/cmdline", "r");
+    n = f ? fread(self, 1, sizeof self - 1, f) : 0;
+    if (f) fclose(f);
+    self[n] = 0;
+    {
+        /* executable and first argument, joined by their NUL */
+        size_t first = strlen(self);
+        size_t key = first < n ? first + 1 + strlen(self + first + 1) : first;
+        while ((d = readdir(proc)) != NULL) {
+            char *end;
+            long pid = strtol(d->d_name, &end, 10);
+            size_t m;
+            if (*end || pid <= 0 || pid == (long)getpid()) continue;
+            snprintf(path, sizeof path, "/proc/%ld/cmdline", pid);
+            f = fopen(path, "r");
+            if (!f) continue;
+            m = fread(line, 1, sizeof line - 1, f);
+            fclose(f);
+            line[m] = 0;
+            if (m >= key && memcmp(line, self, key) == 0 && (m == key || line[key] == 0)) {
+                unsigned long long start = 0;
+                char stat[1024];
+                snprintf(path, sizeof path, "/proc/%ld/stat", pid);
+                f = fopen(path, "r");
+                if (f) {
+                    size_t s = fread(stat, 1, sizeof stat - 1, f);
+                    char *p;
+                    int field;
+                    fclose(f);
+                    stat[s] = 0;
+                    p = strrchr(stat, ')');
+                    for (field = 2; p && field < 22; field++) p = strchr(p + 1, ' ');
+                    if (p) start = strtoull(p + 1, NULL, 10);
+                }
+                if (start < best_start) { best_start = start; best = pid; }
+            }
+        }
+    }
+    closedir(proc);
+    return best;
+}
+
+/* The start of a process's first mapping: its program's ELF header, whose bytes 8 to 11 are zero. */
+static long image_start(long pid)
+{
+    char path[64];
+    unsigned long start = 0;
+    FILE *f;
+    snprintf(path, sizeof path, "/proc/%ld/maps", pid);
+    f = fopen(path, "r");
+    if (!f) return 0;
+    if (fscanf(f, "%lx", &start) != 1) start = 0;
+    fclose(f);
+    return (long)start;
+}
+
+/* A copy of the COPYDATASTRUCT and its data in this process, kept until the next one replaces it. */
+static COPYDATASTRUCT *keep(void *dwData, const void *data, unsigned int size)
+{
+    static COPYDATASTRUCT *last;
+    COPYDATASTRUCT *cd = malloc(sizeof(COPYDATASTRUCT) + size + 2);
+    if (!cd) return NULL;
+    cd->dwData = dwData;
+    cd->cbData = size;
+    cd->lpData = (char *)(cd + 1);
+    memcpy(cd->lpData, data, size);
+    memset((char *)cd->lpData + size, 0, 2);
+    free(last);
+    last = cd;
+    return cd;
+}
+
+static int send_copydata(XID hwnd, long wParam, const COPYDATASTRUCT *cd)
+{
+    long pid = other_instance();
+    char path[4096], temp[4200];
+    FILE *f;
+    static unsigned int counter;
+    if (pid == 0) {
+        COPYDATASTRUCT *copy = keep(cd->dwData, cd->lpData, cd->cbData);
+        return copy && post(hwnd, WM_COPYDATA, wParam, (long)copy);
+    }
+    mkdir(mailbox_dir(), 0700);
+    snprintf(path, sizeof path, "%s/%lx-%ld-%ld-%u.msg", mailbox_dir(), hwnd, (long)time(NULL), (long)getpid(), counter++);
+    snprintf(temp, sizeof temp, "%s.tmp", path);
+    f = fopen(temp, "wb");
+    if (!f) return 0;
+    fwrite(&wParam, sizeof wParam, 1, f);
+    fwrite(&cd->dwData, sizeof cd->dwData, 1, f);
+    fwrite(cd->lpData, 1, cd->cbData, f);
+    fclose(f);
+    rename(temp, path);
+    return post(hwnd, WM_COPYDATA, wParam, image_start(pid));
+}
+
+/* Delivers the data that other processes left for this window, as WM_COPYDATA in this process. */
+static void deliver_mail(XID hwnd)
+{
+    char prefix[64], path[4096];
+    DIR *dir = opendir(mailbox_dir());
+    struct dirent *d;
+    if (!dir) return;
+    snprintf(prefix, sizeof prefix, "%lx-", hwnd);
+    while ((d = readdir(dir)) != NULL) {
+        FILE *f;
+        long wParam = 0;
+        void *dwData = NULL;
+        char data[65536];
+        size_t size;
+        if (strncmp(d->d_name, prefix, strlen(prefix)) != 0 || strstr(d->d_name, ".tmp")) continue;
+        snprintf(path, sizeof path, "%s/%s", mailbox_dir(), d->d_name);
+        f = fopen(path, "rb");
+        if (!f) continue;
+        if (fread(&wParam, sizeof wParam, 1, f) == 1 && fread(&dwData, sizeof dwData, 1, f) == 1) {
+            COPYDATASTRUCT *cd;
+            size = fread(data, 1, sizeof data, f);
+            cd = keep(dwData, data, (unsigned int)size);
+            if (cd) post(hwnd, WM_COPYDATA, wParam, (long)cd);
+        }
+        fclose(f);
+        unlink(path);
+    }
+    closedir(dir);
+}
+
+long SendMessage(void *hWnd, unsigned int msg, void *wParam, void *lParam)
+{
+    if (msg == WM_COPYDATA && lParam)
+        return send_copydata((XID)hWnd, (long)wParam, (const COPYDATASTRUCT *)lParam);
+    /* Other messages are posted: the caller gets no result from the window. */
+    return post((XID)hWnd, (long)msg, (long)wParam, (long)lParam);
+}
+
+long SendMessageA(void *hWnd, unsigned int msg, void *wParam, void *lParam) { return SendMessage(hWnd, msg, wParam, lParam); }
+
+int PostMessage(void *hWnd, unsigned int msg, void *wParam, void *lParam)
+{
+    deliver_mail((XID)hWnd);
+    return post((XID)hWnd, (long)msg, (long)wParam, (long)lParam);
+}
+
+int PostMessageA(void *hWnd, unsigned int msg, void *wParam, void *lParam) { return PostMessage(hWnd, msg, wParam, lParam); }
