@@ -65,7 +65,8 @@ Public Class BackgroundCopyManager
     Public Sub GetJob(ByRef jobID As Guid, ByRef ppJob As IBackgroundCopyJob) Implements IBackgroundCopyManager.GetJob
         Dim Job As CopyJob = Nothing
         SyncLock s_Jobs
-            If Not s_Jobs.TryGetValue(jobID, Job) Then
+            If Not s_Jobs.TryGetValue(jobID, Job) OrElse Not Job.IsLocal Then
+                s_Jobs.Remove(jobID)
                 Job = CopyJob.Load(jobID)
                 If Job Is Nothing Then
                     Throw New COMException("The requested job was not found.", BG_E_NOT_FOUND)
@@ -107,6 +108,8 @@ Public Class CopyJob
     Private Const BG_E_INVALID_STATE As Integer = &H8020000E
     Private Const BG_E_TOO_MANY_FILES As Integer = &H80200009
 
+    Private Shared s_Exiting As Boolean
+
     Private ReadOnly m_ID As Guid
     Private m_DisplayName As String
     Private m_Description As String = ""
@@ -127,6 +130,15 @@ Public Class CopyJob
     Friend ReadOnly Property ID() As Guid
         Get
             Return m_ID
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True when this process transfers the job or made it; else its saved state is read again.
+    ''' </summary>
+    Friend ReadOnly Property IsLocal() As Boolean
+        Get
+            Return m_Worker IsNot Nothing OrElse m_Owner = Process.GetCurrentProcess().Id
         End Get
     End Property
 
@@ -220,6 +232,11 @@ Public Class CopyJob
         End SyncLock
     End Sub
 
+    Shared Sub New()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() s_Exiting = True
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() s_Exiting = True
+    End Sub
+
     Private Sub Start()
         m_State = BG_JOB_STATE.BG_JOB_STATE_QUEUED
         m_Owner = Process.GetCurrentProcess().Id
@@ -267,7 +284,10 @@ Public Class CopyJob
                 Save()
             End SyncLock
         Catch ex As Exception
-            SetState(BG_JOB_STATE.BG_JOB_STATE_ERROR)
+            ' When the process is ending, the job stays as saved, for the next process to resume.
+            If Not s_Exiting Then
+                SetState(BG_JOB_STATE.BG_JOB_STATE_ERROR)
+            End If
         End Try
     End Sub
 

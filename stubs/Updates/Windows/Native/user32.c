@@ -4,18 +4,23 @@
 
    A Mono window handle is the X id of the form's client window, whose parent holds the title, and Mono
    turns a ClientMessage of type _SWF_PostMessageAtom (hwnd, msg, wParam, lParam) into a posted window
-   message. WM_COPYDATA to a window of another process cannot point into that process's memory, so the
-   data waits in a mailbox file (TORDEZO_USER32_DIR, default /tmp/tordezo-user32) and the window first
-   gets a WM_COPYDATA whose COPYDATASTRUCT is empty (it points at the start of the receiver's program
-   image, where the byte count reads 0). Handling it, the receiver calls PostMessage, which loads this
-   library there; PostMessage first delivers the waiting data as a WM_COPYDATA in its own memory. */
+   message. The X protocol carries 32 bits per value, so an lParam pointer must lie below 4 GB: the
+   COPYDATASTRUCT copies live in MAP_32BIT memory.
+   WM_COPYDATA to a window of another process cannot point into that process's memory, so the data waits
+   in a mailbox file (TORDEZO_USER32_DIR, default /tmp/tordezo-user32) and the window first gets a
+   WM_COPYDATA whose COPYDATASTRUCT is empty: it is placed through /proc/<pid>/mem (root) in the unused,
+   zero-filled end of the receiver's highest writable area below 4 GB (runtime code). Handling it, the
+   receiver calls PostMessage, which loads this library there; PostMessage clears that empty structure
+   and delivers the waiting data as a WM_COPYDATA in its own memory. */
 #include <dirent.h>
 #include <dlfcn.h>
+#include <fcntl.h>
 #include <errno.h>
 #include <pthread.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
+#include <sys/mman.h>
 #include <sys/stat.h>
 #include <time.h>
 #include <unistd.h>
@@ -164,93 +169,121 @@ static const char *mailbox_dir(void)
     return dir && *dir ? dir : "/tmp/tordezo-user32";
 }
 
-/* Another running process of the same program (same executable and first argument, as a managed
-   program under mono), the oldest one; 0 when there is none. */
+/* The executable and the file name of the first argument (the assembly, for a managed program under
+   mono) of a process, as "exe|name". */
+static int program_of(const char *pid, char *out, size_t size)
+{
+    char path[64], exe[2048], args[4096];
+    const char *first, *name;
+    ssize_t n;
+    size_t m;
+    FILE *f;
+    snprintf(path, sizeof path, "/proc/%s/exe", pid);
+    n = readlink(path, exe, sizeof exe - 1);
+    if (n <= 0) return 0;
+    exe[n] = 0;
+    snprintf(path, sizeof path, "/proc/%s/cmdline", pid);
+    f = fopen(path, "r");
+    if (!f) return 0;
+    m = fread(args, 1, sizeof args - 1, f);
+    fclose(f);
+    args[m] = 0;
+    first = strlen(args) < m ? args + strlen(args) + 1 : "";
+    name = strrchr(first, '/') ? strrchr(first, '/') + 1 : first;
+    snprintf(out, size, "%s|%s", exe, name);
+    return 1;
+}
+
+/* Another running process of the same program, the oldest one; 0 when there is none. */
 static long other_instance(void)
 {
-    char self[4096], line[4096], path[64];
+    char self[4200], other[4200], path[64], stat[1024];
     DIR *proc = opendir("/proc");
     struct dirent *d;
     long best = 0;
     unsigned long long best_start = ~0ULL;
-    FILE *f;
-    size_t n;
     if (!proc) return 0;
-    f = fopen("/proc/self/cmdline", "r");
-    n = f ? fread(self, 1, sizeof self - 1, f) : 0;
-    if (f) fclose(f);
-    self[n] = 0;
-    {
-        /* executable and first argument, joined by their NUL */
-        size_t first = strlen(self);
-        size_t key = first < n ? first + 1 + strlen(self + first + 1) : first;
-        while ((d = readdir(proc)) != NULL) {
-            char *end;
-            long pid = strtol(d->d_name, &end, 10);
-            size_t m;
-            if (*end || pid <= 0 || pid == (long)getpid()) continue;
-            snprintf(path, sizeof path, "/proc/%ld/cmdline", pid);
-            f = fopen(path, "r");
-            if (!f) continue;
-            m = fread(line, 1, sizeof line - 1, f);
+    if (!program_of("self", self, sizeof self)) { closedir(proc); return 0; }
+    while ((d = readdir(proc)) != NULL) {
+        char *end;
+        long pid = strtol(d->d_name, &end, 10);
+        unsigned long long start = 0;
+        FILE *f;
+        if (*end || pid <= 0 || pid == (long)getpid()) continue;
+        if (!program_of(d->d_name, other, sizeof other) || strcmp(self, other) != 0) continue;
+        snprintf(path, sizeof path, "/proc/%ld/stat", pid);
+        f = fopen(path, "r");
+        if (f) {
+            size_t n = fread(stat, 1, sizeof stat - 1, f);
+            char *p;
+            int field;
             fclose(f);
-            line[m] = 0;
-            if (m >= key && memcmp(line, self, key) == 0 && (m == key || line[key] == 0)) {
-                unsigned long long start = 0;
-                char stat[1024];
-                snprintf(path, sizeof path, "/proc/%ld/stat", pid);
-                f = fopen(path, "r");
-                if (f) {
-                    size_t s = fread(stat, 1, sizeof stat - 1, f);
-                    char *p;
-                    int field;
-                    fclose(f);
-                    stat[s] = 0;
-                    p = strrchr(stat, ')');
-                    for (field = 2; p && field < 22; field++) p = strchr(p + 1, ' ');
-                    if (p) start = strtoull(p + 1, NULL, 10);
-                }
-                if (start < best_start) { best_start = start; best = pid; }
-            }
+            stat[n] = 0;
+            p = strrchr(stat, ')');
+            for (field = 2; p && field < 22; field++) p = strchr(p + 1, ' ');
+            if (p) start = strtoull(p + 1, NULL, 10);
         }
+        if (start < best_start) { best_start = start; best = pid; }
     }
     closedir(proc);
     return best;
 }
 
-/* The start of a process's first mapping: its program's ELF header, whose bytes 8 to 11 are zero. */
-static long image_start(long pid)
+/* Places an empty COPYDATASTRUCT (byte count 0, data pointer to itself) in the other process, in the
+   last 32 bytes of its highest writable mapping below 4 GB when those are still zero, unused. Returns
+   its address there, or 0. */
+static long place_empty(long pid)
 {
-    char path[64];
-    unsigned long start = 0;
+    char path[64], line[512];
+    unsigned long from, to, best = 0;
+    unsigned char tail[64];
+    long address;
+    int fd, i;
     FILE *f;
     snprintf(path, sizeof path, "/proc/%ld/maps", pid);
     f = fopen(path, "r");
     if (!f) return 0;
-    if (fscanf(f, "%lx", &start) != 1) start = 0;
+    while (fgets(line, sizeof line, f)) {
+        char perms[8];
+        if (sscanf(line, "%lx-%lx %7s", &from, &to, perms) == 3 && to <= 0x100000000UL && perms[0] == 'r' && perms[1] == 'w')
+            best = to;
+    }
     fclose(f);
-    return (long)start;
+    if (!best) return 0;
+    snprintf(path, sizeof path, "/proc/%ld/mem", pid);
+    fd = open(path, O_RDWR);
+    if (fd < 0) return 0;
+    address = (long)best - 32;
+    if (pread(fd, tail, sizeof tail, (off_t)(best - sizeof tail)) != (ssize_t)sizeof tail) { close(fd); return 0; }
+    for (i = 0; i < (int)sizeof tail; i++)
+        if (tail[i]) { close(fd); return 0; }
+    if (pwrite(fd, &address, sizeof address, (off_t)(address + 16)) != (ssize_t)sizeof address) address = 0;
+    close(fd);
+    return address;
 }
 
 /* A copy of the COPYDATASTRUCT and its data in this process, kept until the next one replaces it. */
 static COPYDATASTRUCT *keep(void *dwData, const void *data, unsigned int size)
 {
     static COPYDATASTRUCT *last;
-    COPYDATASTRUCT *cd = malloc(sizeof(COPYDATASTRUCT) + size + 2);
-    if (!cd) return NULL;
+    static size_t last_size;
+    size_t total = sizeof(COPYDATASTRUCT) + size + 2;
+    COPYDATASTRUCT *cd = mmap(NULL, total, PROT_READ | PROT_WRITE, MAP_PRIVATE | MAP_ANONYMOUS | MAP_32BIT, -1, 0);
+    if (cd == MAP_FAILED) return NULL;
     cd->dwData = dwData;
     cd->cbData = size;
     cd->lpData = (char *)(cd + 1);
     memcpy(cd->lpData, data, size);
     memset((char *)cd->lpData + size, 0, 2);
-    free(last);
+    if (last) munmap(last, last_size);
     last = cd;
+    last_size = total;
     return cd;
 }
 
 static int send_copydata(XID hwnd, long wParam, const COPYDATASTRUCT *cd)
 {
-    long pid = other_instance();
+    long pid = other_instance(), empty;
     char path[4096], temp[4200];
     FILE *f;
     static unsigned int counter;
@@ -258,17 +291,20 @@ static int send_copydata(XID hwnd, long wParam, const COPYDATASTRUCT *cd)
         COPYDATASTRUCT *copy = keep(cd->dwData, cd->lpData, cd->cbData);
         return copy && post(hwnd, WM_COPYDATA, wParam, (long)copy);
     }
+    empty = place_empty(pid);
+    if (!empty) { errno = 5; return 0; }
     mkdir(mailbox_dir(), 0700);
     snprintf(path, sizeof path, "%s/%lx-%ld-%ld-%u.msg", mailbox_dir(), hwnd, (long)time(NULL), (long)getpid(), counter++);
     snprintf(temp, sizeof temp, "%s.tmp", path);
     f = fopen(temp, "wb");
     if (!f) return 0;
+    fwrite(&empty, sizeof empty, 1, f);
     fwrite(&wParam, sizeof wParam, 1, f);
     fwrite(&cd->dwData, sizeof cd->dwData, 1, f);
     fwrite(cd->lpData, 1, cd->cbData, f);
     fclose(f);
     rename(temp, path);
-    return post(hwnd, WM_COPYDATA, wParam, image_start(pid));
+    return post(hwnd, WM_COPYDATA, wParam, empty);
 }
 
 /* Delivers the data that other processes left for this window, as WM_COPYDATA in this process. */
@@ -281,7 +317,7 @@ static void deliver_mail(XID hwnd)
     snprintf(prefix, sizeof prefix, "%lx-", hwnd);
     while ((d = readdir(dir)) != NULL) {
         FILE *f;
-        long wParam = 0;
+        long wParam = 0, empty = 0;
         void *dwData = NULL;
         char data[65536];
         size_t size;
@@ -289,8 +325,10 @@ static void deliver_mail(XID hwnd)
         snprintf(path, sizeof path, "%s/%s", mailbox_dir(), d->d_name);
         f = fopen(path, "rb");
         if (!f) continue;
-        if (fread(&wParam, sizeof wParam, 1, f) == 1 && fread(&dwData, sizeof dwData, 1, f) == 1) {
+        if (fread(&empty, sizeof empty, 1, f) == 1 && fread(&wParam, sizeof wParam, 1, f) == 1 && fread(&dwData, sizeof dwData, 1, f) == 1) {
             COPYDATASTRUCT *cd;
+            if (empty && *(long *)(empty + 16) == empty)
+                *(long *)(empty + 16) = 0;
             size = fread(data, 1, sizeof data, f);
             cd = keep(dwData, data, (unsigned int)size);
             if (cd) post(hwnd, WM_COPYDATA, wParam, (long)cd);
