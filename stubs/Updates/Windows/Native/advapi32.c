@@ -79,6 +79,29 @@ int LookupAccountSidA(const char *system, const void *sid, char *name, unsigned 
 
 /* "S-1-22-1-<uid>" in memory from LocalAlloc; the caller frees it with LocalFree (kernel32 on
    Windows; here free() through this library's LocalFree). */
+/* The same with UTF-16 buffers. */
+int LookupAccountSidW(const unsigned short *system, const void *sid, unsigned short *name, unsigned int *nameSize, unsigned short *domain, unsigned int *domainSize, int *use)
+{
+    char n[256], d[256];
+    unsigned int ns = sizeof n, ds = sizeof d, i;
+    unsigned int wantName = nameSize ? *nameSize : 0, wantDomain = domainSize ? *domainSize : 0;
+    (void)system;
+    if (!lookup(sid, n, &ns, d, &ds, use)) {
+        if (nameSize && domainSize && IsValidSid(sid)) { *nameSize = ns; *domainSize = ds; }
+        return 0;
+    }
+    if (name == NULL || domain == NULL || wantName <= ns || wantDomain <= ds) {
+        *nameSize = ns + 1;
+        *domainSize = ds + 1;
+        return 0;
+    }
+    for (i = 0; i <= ns; i++) name[i] = (unsigned char)n[i];
+    for (i = 0; i <= ds; i++) domain[i] = (unsigned char)d[i];
+    *nameSize = ns;
+    *domainSize = ds;
+    return 1;
+}
+
 int ConvertSidToStringSid(const void *sid, char **text)
 {
     const UNIX_SID *s = sid;

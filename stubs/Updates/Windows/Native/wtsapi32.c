@@ -97,4 +97,20 @@ int WTSEnumerateProcessesA(void *server, unsigned int reserved, unsigned int ver
     return WTSEnumerateProcesses(server, reserved, version, info, count);
 }
 
+/* The same with UTF-16 process names: each name is widened in place (its 64 bytes hold 31 characters). */
+int WTSEnumerateProcessesW(void *server, unsigned int reserved, unsigned int version, WTS_PROCESS_INFO **info, unsigned int *count)
+{
+    unsigned int i;
+    int c;
+    if (!WTSEnumerateProcesses(server, reserved, version, info, count)) return 0;
+    for (i = 0; i < *count; i++) {
+        char *name = (*info)[i].pProcessName;
+        unsigned short wide[32];
+        for (c = 0; c < 31 && name[c]; c++) wide[c] = (unsigned char)name[c];
+        wide[c] = 0;
+        memcpy(name, wide, sizeof wide);
+    }
+    return 1;
+}
+
 void WTSFreeMemory(void *memory) { free(memory); }
