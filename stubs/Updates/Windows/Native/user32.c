@@ -11,7 +11,9 @@
    WM_COPYDATA whose COPYDATASTRUCT is empty: it is placed through /proc/<pid>/mem (root) in the unused,
    zero-filled end of the receiver's highest writable area below 4 GB (runtime code). Handling it, the
    receiver calls PostMessage, which loads this library there; PostMessage clears that empty structure
-   and delivers the waiting data as a WM_COPYDATA in its own memory. */
+   and delivers the waiting data as a WM_COPYDATA in its own memory. The other process is one of the same
+   program: same executable and the same .exe assemblies mapped; else the window is taken to be this
+   process's own, and SendMessage posts a copy of the data directly. */
 #include <dirent.h>
 #include <dlfcn.h>
 #include <fcntl.h>
@@ -20,6 +22,7 @@
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
+#include <strings.h>
 #include <sys/mman.h>
 #include <sys/stat.h>
 #include <time.h>
@@ -169,35 +172,67 @@ static const char *mailbox_dir(void)
     return dir && *dir ? dir : "/tmp/tordezo-user32";
 }
 
-/* The executable and the file name of the first argument (the assembly, for a managed program under
-   mono) of a process, as "exe|name". */
+/* The program of a process: its executable and the .exe assemblies it has mapped (a managed program
+   under mono maps its assemblies), as "exe|path.exe|path.exe|..." in the order of its maps. */
 static int program_of(const char *pid, char *out, size_t size)
 {
-    char path[64], exe[2048], args[4096];
-    const char *first, *name;
+    char path[64], line[4600];
+    size_t used;
     ssize_t n;
-    size_t m;
     FILE *f;
     snprintf(path, sizeof path, "/proc/%s/exe", pid);
-    n = readlink(path, exe, sizeof exe - 1);
+    n = readlink(path, out, size - 1);
     if (n <= 0) return 0;
-    exe[n] = 0;
-    snprintf(path, sizeof path, "/proc/%s/cmdline", pid);
+    out[n] = 0;
+    used = (size_t)n;
+    snprintf(path, sizeof path, "/proc/%s/maps", pid);
     f = fopen(path, "r");
     if (!f) return 0;
-    m = fread(args, 1, sizeof args - 1, f);
+    while (fgets(line, sizeof line, f)) {
+        char *file = strchr(line, '/');
+        size_t len;
+        if (!file) continue;
+        file[strcspn(file, "\n")] = 0;
+        len = strlen(file);
+        if (len < 4 || strcasecmp(file + len - 4, ".exe") != 0) continue;
+        if (strstr(out, file)) continue;
+        if (used + len + 2 >= size) break;
+        out[used++] = '|';
+        memcpy(out + used, file, len + 1);
+        used += len;
+    }
     fclose(f);
-    args[m] = 0;
-    first = strlen(args) < m ? args + strlen(args) + 1 : "";
-    name = strrchr(first, '/') ? strrchr(first, '/') + 1 : first;
-    snprintf(out, size, "%s|%s", exe, name);
     return 1;
 }
 
-/* Another running process of the same program, the oldest one; 0 when there is none. */
+/* Whether two program_of texts name the same executable and the same set of assemblies (a token is
+   "|path", matched whole: followed by '|' or the end). */
+static int same_program(const char *a, const char *b)
+{
+    const char *p;
+    size_t exe = strcspn(a, "|");
+    int count_a = 0, count_b = 0;
+    if (exe != strcspn(b, "|") || strncmp(a, b, exe) != 0) return 0;
+    for (p = b; *p; p++) if (*p == '|') count_b++;
+    for (p = strchr(a, '|'); p; p = strchr(p + 1, '|')) {
+        size_t len = strcspn(p + 1, "|") + 1;
+        const char *q = b;
+        int found = 0;
+        while ((q = strstr(q, "|")) != NULL && !found) {
+            found = strncmp(q, p, len) == 0 && (q[len] == '|' || q[len] == 0);
+            q++;
+        }
+        if (!found) return 0;
+        count_a++;
+    }
+    return count_a == count_b;
+}
+
+/* Another running process of the same program (same executable, same .exe assemblies mapped), the
+   oldest one; 0 when there is none. */
 static long other_instance(void)
 {
-    char self[4200], other[4200], path[64], stat[1024];
+    char self[8192], other[8192], path[64], stat[1024];
     DIR *proc = opendir("/proc");
     struct dirent *d;
     long best = 0;
@@ -210,7 +245,7 @@ static long other_instance(void)
         unsigned long long start = 0;
         FILE *f;
         if (*end || pid <= 0 || pid == (long)getpid()) continue;
-        if (!program_of(d->d_name, other, sizeof other) || strcmp(self, other) != 0) continue;
+        if (!program_of(d->d_name, other, sizeof other) || !same_program(self, other)) continue;
         snprintf(path, sizeof path, "/proc/%ld/stat", pid);
         f = fopen(path, "r");
         if (f) {
