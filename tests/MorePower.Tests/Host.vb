@@ -25,6 +25,11 @@ Friend Module Host
     ''' <summary>The answer ShowMessage gives.</summary>
     Friend Answer As DialogResult
 
+    Sub New()
+        ' A fault inside a dialog fails the test instead of waiting on the error dialog.
+        System.Windows.Forms.Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+    End Sub
+
     Friend Sub Open()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "morepower-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
@@ -37,6 +42,7 @@ Friend Module Host
                                                    Return Answer
                                                End Function
         Billing.Paid = False
+        Fault = Nothing
     End Sub
 
     Friend Function Text(ByVal id As String) As String
@@ -56,9 +62,21 @@ Friend Module Host
         Return result.ToArray()
     End Function
 
+    ''' <summary>What went wrong in a user's step; the form is closed so that the test ends.</summary>
+    Friend Fault As Exception
+
     ''' <summary>Runs what the user does once the form is on screen.</summary>
     Friend Sub WhenShown(ByVal form As Form, ByVal user As Action)
-        AddHandler form.Shown, Sub() form.BeginInvoke(user)
+        AddHandler form.Shown, Sub() form.BeginInvoke(Sub()
+                                                          Try
+                                                              user()
+                                                          Catch e As Exception
+                                                              Fault = e
+                                                              For Each open As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                                                                  open.Close()
+                                                              Next
+                                                          End Try
+                                                      End Sub)
     End Sub
 
     Friend Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T
@@ -70,20 +88,51 @@ Friend Module Host
         Return String.Join(";", CType(Find(Of GridEX)(form, "FeaturesGrid").DataSource, Microsoft.VisualBasic.Collection).Cast(Of Feature)().Select(Function(f) CInt(f.ID).ToString()))
     End Function
 
-    ''' <summary>Selects the feature's row in the manager's grid and sets its check box.</summary>
-    Friend Sub Tick(ByVal form As Form, ByVal id As Integer, ByVal value As Boolean)
+    ''' <summary>Clicks the check box of the feature's row in the manager's grid, as the user does.</summary>
+    Friend Sub Tick(ByVal form As Form, ByVal id As Integer)
         Dim grid As GridEX = Find(Of GridEX)(form, "FeaturesGrid")
         For i As Integer = 0 To grid.RowCount - 1
             grid.Row = i
             If grid.GetRow().RowType = RowType.Record AndAlso CInt(CType(grid.GetRow().DataRow, Feature).ID) = id Then
-                grid.GetRow().Cells("Enabled").Value = value
+                Dim column As Integer = CType(grid, DataGridView).Columns("Enabled").Index
+                Dim click As New DataGridViewCellMouseEventArgs(column, i, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {click})
                 Return
             End If
         Next
         Throw New ArgumentException("no row for feature " & id)
     End Sub
 
+    ''' <summary>Does what the user does in each dialog of type T that opens while the result is not disposed.</summary>
+    Friend Function Answering(Of T As Form)(ByVal user As Action(Of T)) As IDisposable
+        Dim answered As New List(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each open As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                                       If TypeOf open Is T AndAlso open.Visible AndAlso Not answered.Contains(open) Then
+                                           answered.Add(open)
+                                           user(CType(open, T))
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
+
     Friend Sub Click(ByVal form As Form, ByVal button As String)
         Find(Of Button)(form, button).PerformClick()
     End Sub
 End Module
+
+''' <summary>A test on a fresh host; a user step that failed inside a dialog fails the test.</summary>
+Public MustInherit Class HostTest
+    Implements IDisposable
+
+    Protected Sub New()
+        Host.Open()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Fault IsNot Nothing Then Throw New InvalidOperationException("a user step failed", Fault)
+    End Sub
+End Class

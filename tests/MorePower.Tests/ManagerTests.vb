@@ -3,9 +3,7 @@ Imports Tordezo.Accounting.Foundation
 Imports Tordezo.Foundation
 
 Public Class ManagerTests
-    Public Sub New()
-        Host.Open()
-    End Sub
+    Inherits HostTest
 
     <Fact>
     Public Sub LoadsFeaturesByFormAndVersionAndFiltersTheGrid()
@@ -96,8 +94,8 @@ Public Class ManagerTests
     Public Sub OkOnFreeFeaturesSavesThem()
         Dim manager As New Manager
         WhenShown(manager, Sub()
-                               Tick(manager, 57, True)
-                               Tick(manager, 65, True)
+                               Tick(manager, 57)
+                               Tick(manager, 65)
                                Click(manager, "OKUIButton")
                            End Sub)
         Assert.True(manager.DisplayEx(FormB, "", ""))
@@ -109,7 +107,7 @@ Public Class ManagerTests
     Public Sub CancelSavesNothing()
         Dim manager As New Manager
         WhenShown(manager, Sub()
-                               Tick(manager, 57, True)
+                               Tick(manager, 57)
                                Click(manager, "CancelUIButton")
                            End Sub)
         Assert.False(manager.DisplayEx("", "", ""))

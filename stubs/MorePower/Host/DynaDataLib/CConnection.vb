@@ -21,8 +21,9 @@ Public Class CConnection
         Using command As SqliteCommand = _connection.CreateCommand()
             command.CommandText = sql
             If parameters IsNot Nothing Then
-                For Each value As Object In parameters
-                    command.Parameters.Add(New SqliteParameter With {.Value = value})
+                Dim placeholders As Text.RegularExpressions.MatchCollection = Text.RegularExpressions.Regex.Matches(sql, "@\w+")
+                For i As Integer = 0 To parameters.Length - 1
+                    command.Parameters.Add(New SqliteParameter(placeholders(i).Value, parameters(i)))
                 Next
             End If
             Return command.ExecuteNonQuery()

@@ -92,6 +92,7 @@ Public Class CDatabase
     Private ReadOnly _connection As SqliteConnection
 
     Public Sub New(ByVal fileName As String)
+        Me.FileName = fileName
         _connection = New SqliteConnection("Data Source=" & fileName)
         _connection.Open()
         For Each table As String In New String() {"DynaPhoenixParams", "DynaParams", "CustomSettings"}
@@ -100,10 +101,6 @@ Public Class CDatabase
     End Sub
 
     Public ReadOnly Property FileName() As String
-        Get
-            Return _connection.DataSource
-        End Get
-    End Property
 
     Public Function GetNewCommandObject(ByVal sql As String) As Data.IDbCommand
         Dim command As SqliteCommand = _connection.CreateCommand()
