@@ -23,6 +23,7 @@ Module Program
         End While
 
         Application.Open(folder)
+        AddHandler System.Windows.Forms.Application.ThreadException, Sub(sender, e) Console.WriteLine("Error: " & e.Exception.Message)
         Dim result As Boolean
         If words(0) = "mode" Then
             Dim levels As Object = CreateObject("Tordezo.Accounting.MorePower.DidYouKnow.10")
@@ -40,6 +41,12 @@ Module Program
                 End While
             End Using
         End Using
+        For Each section As String In Application.AppObject.Utils.HelpSections
+            Console.WriteLine("Help asked: " & section)
+        Next
+        For Each asked As String() In DynaUtils.CUtils.ShellExecCalls
+            Console.WriteLine("Shell asked: " & String.Join(" ", asked))
+        Next
         Return 0
     End Function
 
