@@ -88,7 +88,15 @@ Public Class ActivationTests
 
     <Fact>
     Public Sub TrialRunsOnlyWhenTheHostAllowsIt()
+        ' Price levels may use the Gold edition as an option; the host answers with the parameter it needs.
+        Dim features As String = Instances.Application.Path & "MorePowerFeatures.xml"
+        File.WriteAllText(features, File.ReadAllText(features).Replace("Edition=""4"" EditionOption=""0""", "Edition=""4"" EditionOption=""5"""))
+        PriceServer.Prices("<Edition ID=""5"" baseprice=""200.00"" />")
         Dim manager As Manager = NewManager()
+        AddHandler manager.RequestUseOptionalEdition, Sub(id As FeatureID, ByRef use As Boolean, ByRef params As String, ByRef special As DynaPhoenixILib.PhoenixSpecializedEditionEnum)
+                                                          use = True
+                                                          params = "SegmentedBudgets"
+                                                      End Sub
         Dim company As Company = Application.AppObject.Company
         Dim refused As Boolean
         Answer = DialogResult.Yes
@@ -104,10 +112,11 @@ Public Class ActivationTests
         End Using
         Assert.True(refused)
         Assert.True(company.TrialRestartRequested)
-        Assert.Equal(DynaPhoenixILib.PhoenixEditionOverrideEnum.phxDeluxeEditionOverride, company.TrialEdition)
+        Assert.Equal(DynaPhoenixILib.PhoenixEditionOverrideEnum.phxGoldEditionOverride, company.TrialEdition)
         Assert.Equal(Text("508"), Messages.Last())
         Dim trial As New CDatabase(company.TrialFileName)
         Assert.Equal("-1", trial.GetParam("Feature_62", Nothing, "DynaPhoenixParams"))
+        Assert.Equal("-1", trial.GetParam("SegmentedBudgets", Nothing, "DynaPhoenixParams"))
     End Sub
 
     <Fact>
