@@ -855,11 +855,15 @@ Public Class Manager
                         If FeaturesGrid.CurrentColumn Is Nothing OrElse FeaturesGrid.CurrentColumn.Key <> "Enabled" Then
                             If Instances.Application.Security.CurrentUser Is Nothing OrElse Instances.Application.Security.CurrentUser.PowerUser = True Then
                                 With FeaturesGrid.SelectedItems(0).GetRow.Cells("Enabled")
-                                    .Row.BeginEdit()
-                                    .Value = Not CBool(.Value)
-                                    .Row.EndEdit()
+                                    Dim editing As New Janus.Windows.GridEX.EditingCellEventArgs(.Column, .Value)
+                                    FeaturesGrid_EditingCell(FeaturesGrid, editing)
+                                    If Not editing.Cancel Then
+                                        .Row.BeginEdit()
+                                        .Value = Not CBool(.Value)
+                                        .Row.EndEdit()
+                                    End If
                                 End With
-                                FeaturesGrid.Refresh()
+                                FeaturesGrid_CellValueChanged(FeaturesGrid, Nothing)
                             End If
                         End If
                     End If
