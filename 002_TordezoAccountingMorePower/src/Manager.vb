@@ -1048,6 +1048,7 @@ Public Class Manager
         doExpertiseModeChange = modeDialog.Display(False)
         If doExpertiseModeChange Then
             _features = modeDialog.Features
+            _features.RefreshAvailabilities()
             _expertiseMode = modeDialog.ExpertiseMode
             ' _features was replaced by the dialog's copy, so LoadFeatures only rebinds it and
             ' keeps the new level.
