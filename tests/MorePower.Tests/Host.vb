@@ -133,6 +133,7 @@ Public MustInherit Class HostTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Instances.Application.Path, True)
         If Fault IsNot Nothing Then Throw New InvalidOperationException("a user step failed", Fault)
     End Sub
 End Class
