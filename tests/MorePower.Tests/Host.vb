@@ -88,19 +88,21 @@ Friend Module Host
         Return String.Join(";", CType(Find(Of GridEX)(form, "FeaturesGrid").DataSource, Microsoft.VisualBasic.Collection).Cast(Of Feature)().Select(Function(f) CInt(f.ID).ToString()))
     End Function
 
-    ''' <summary>Clicks the check box of the feature's row in the manager's grid, as the user does.</summary>
-    Friend Sub Tick(ByVal form As Form, ByVal id As Integer)
+    ''' <summary>Selects the feature's row in the manager's grid and returns the grid.</summary>
+    Friend Function [Select](ByVal form As Form, ByVal id As Integer) As GridEX
         Dim grid As GridEX = Find(Of GridEX)(form, "FeaturesGrid")
         For i As Integer = 0 To grid.RowCount - 1
             grid.Row = i
-            If grid.GetRow().RowType = RowType.Record AndAlso CInt(CType(grid.GetRow().DataRow, Feature).ID) = id Then
-                Dim column As Integer = CType(grid, DataGridView).Columns("Enabled").Index
-                Dim click As New DataGridViewCellMouseEventArgs(column, i, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-                GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {click})
-                Return
-            End If
+            If grid.GetRow().RowType = RowType.Record AndAlso CInt(CType(grid.GetRow().DataRow, Feature).ID) = id Then Return grid
         Next
         Throw New ArgumentException("no row for feature " & id)
+    End Function
+
+    ''' <summary>Clicks the check box of the feature's row in the manager's grid, as the user does.</summary>
+    Friend Sub Tick(ByVal form As Form, ByVal id As Integer)
+        Dim grid As GridEX = [Select](form, id)
+        Dim click As New DataGridViewCellMouseEventArgs(CType(grid, DataGridView).Columns("Enabled").Index, grid.CurrentRow.Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {click})
     End Sub
 
     ''' <summary>Does what the user does in each dialog of type T that opens while the result is not disposed.</summary>

@@ -113,4 +113,21 @@ Public Class ManagerTests
         Assert.False(manager.DisplayEx("", "", ""))
         Assert.Empty(Params())
     End Sub
+
+    <Fact>
+    Public Sub SpaceOnAFeatureTicksItAndAsksForANewPrice()
+        Dim manager As New Manager
+        Dim seen As New List(Of String)
+        WhenShown(manager, Sub()
+                               Tick(manager, 57)
+                               seen.Add(CStr(Find(Of Button)(manager, "UpdatePriceUIButton").Enabled))
+                               Dim grid As DataGridView = [Select](manager, 62)
+                               grid.CurrentCell = grid.CurrentRow.Cells("Name")
+                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(manager, {New KeyEventArgs(Keys.Space)})
+                               seen.Add(CStr(Find(Of Button)(manager, "UpdatePriceUIButton").Enabled))
+                               Click(manager, "CancelUIButton")
+                           End Sub)
+        manager.DisplayEx("", "", "")
+        Assert.Equal({"False", "True"}, seen)
+    End Sub
 End Class
