@@ -109,11 +109,11 @@ Public NotInheritable Class APIUtils
 
     Private Declare Auto Function GetCurrentProcess Lib "kernel32.dll" () As IntPtr
     Private Declare Auto Function OpenProcessToken Lib "advapi32.dll" (ByVal h As IntPtr, ByVal acc As Int32, ByRef phtok As IntPtr) As Boolean
-    Private Declare Auto Function LookupPrivilegeValue Lib "advapi32.dll" (ByVal host As String, ByVal name As String, ByRef pluid As Long) As Boolean
+    Private Declare Auto Function LookupPrivilegeValue Lib "advapi32.dll" (<MarshalAs(UnmanagedType.LPTStr)> ByVal host As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal name As String, ByRef pluid As Long) As Boolean
     Private Declare Auto Function AdjustTokenPrivileges Lib "advapi32.dll" (ByVal htok As IntPtr, ByVal disall As Boolean, ByRef newst As TOKEN_PRIVILEGES, ByVal len As Int32, ByVal prev As IntPtr, ByVal relen As IntPtr) As Boolean
     Private Declare Auto Function SendDataMessage Lib "user32" Alias "SendMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByRef lParam As CopyData) As Boolean
     Private Declare Auto Function PostDataMessage Lib "user32" Alias "PostMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByRef lParam As CopyData) As Boolean
-    Private Declare Auto Function FindWindow Lib "user32" Alias "FindWindow" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Private Declare Auto Function FindWindow Lib "user32" Alias "FindWindow" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
     Private Declare Function DeleteMenu Lib "user32" Alias "DeleteMenu" (ByVal hMenu As Int32, ByVal uPosition As Int32, ByVal uFlags As Int32) As Boolean
     Private Declare Function GetSystemMenu Lib "user32" Alias "GetSystemMenu" (ByVal hWnd As Int32, ByVal bRevert As Boolean) As Integer
 

@@ -30,7 +30,7 @@ Public Class UpdatesDownloadList
 		' Only one item starts checked if there is any major update. The updater update overrides
 		' an upgrade even when it is listed later. With several updater updates, the last one
 		' wins. Among upgrades, the first one wins.
-		For Each oUpdate As Updates.UpdateItem In Manager.Updates
+		For Each oUpdate As UpdateItem In Manager.Updates
 			If AllowUpdate(oUpdate) Then
 				Dim oItem As ListViewItem = lvwUpdates.Items.Add(oUpdate.Description)
 				oItem.Tag = oUpdate
@@ -238,7 +238,6 @@ Public Class UpdatesDownloadList
 		' The form is created with Opacity 0. This branch runs only on the first activation,
 		' because Opacity is nonzero afterwards.
 		If Me.Opacity = 0 Then
-			Me.Hide()
 			Me.Opacity = 100.0
 		End If
 	End Sub

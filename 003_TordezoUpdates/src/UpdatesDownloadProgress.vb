@@ -37,8 +37,8 @@ Public Class UpdatesDownloadProgress
 
     Private Sub DownloadUpdate()
         'Set the status text
-        Me.lblDownloadingUpdate.Text = String.Format(Updates.Manager.GetMessage("DownloadingUpdate"), m_Update.Description)
-        Me.lblPercentComplete.Text = String.Format(Updates.Manager.GetMessage("PercentComplete"), 0)
+        Me.lblDownloadingUpdate.Text = String.Format(Updates.Manager.Message("DownloadingUpdate"), m_Update.Description)
+        Me.lblPercentComplete.Text = String.Format(Updates.Manager.Message("PercentComplete"), 0)
         'Determine the temporary filename
         Me.m_TempFile = Path.Combine(Path.GetDirectoryName(m_Update.LocalFile), _
             String.Concat(Guid.NewGuid.ToString("B"), ".tmp"))
@@ -64,10 +64,10 @@ Public Class UpdatesDownloadProgress
             'Download complete
             If result Then
                 Me.prgDownload.Value = percentDone
-                Me.lblPercentComplete.Text = Updates.Manager.GetMessage("DownloadComplete")
+                Me.lblPercentComplete.Text = Updates.Manager.Message("DownloadComplete")
             Else
                 Me.prgDownload.Value = 0
-                Me.lblPercentComplete.Text = Updates.Manager.GetMessage("DownloadFailed")
+                Me.lblPercentComplete.Text = Updates.Manager.Message("DownloadFailed")
             End If
             'Set the result
             m_Result = result
@@ -78,7 +78,7 @@ Public Class UpdatesDownloadProgress
             'Close this dialog
             Me.Close()
         Else
-            Me.lblPercentComplete.Text = String.Format(Updates.Manager.GetMessage("PercentComplete"), percentDone)
+            Me.lblPercentComplete.Text = String.Format(Updates.Manager.Message("PercentComplete"), percentDone)
             Me.prgDownload.Value = percentDone
         End If
     End Sub

@@ -532,11 +532,13 @@ Public Class UpdatesManager
     Private Function RetrieveUpdatesFromServer() As Boolean
         Try
             Dim server As New DynaUpdaterService.UpdateService
+            server.Url = Configuration.ConfigurationManager.AppSettings("UpdateServiceUrl")
             Dim result As String = server.GetUpdates(Me.m_Customer, Me.m_Product, Me.m_Language)
 
             ' Get result and then deserialize updates list.
             Dim document As New Xml.XmlDocument()
             document.LoadXml(result)
+            document.Save(IO.Path.Combine(Me.m_DataPath, UPDATES_FILE_NAME))
 
             Deserialize(document)
             Return True

@@ -99,10 +99,9 @@ Public Class UpdatesReady
     End Sub
 
     Private Sub UpdatesReady_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' The designer starts this form at zero opacity, so the first activation hides it unseen
-        ' and restores full opacity; ShowForm shows it later.
+        ' The designer starts this form at zero opacity, so the first activation restores full
+        ' opacity.
         If Opacity = 0.0 Then
-            Hide()
             Opacity = 100.0
         End If
     End Sub

@@ -242,7 +242,6 @@ Partial Public Class UpdatesSettings
         ' that is on the first activation. WinForms caps Opacity at 1, so 100 means fully
         ' opaque.
         If Me.Opacity = 0 Then
-            Me.Hide()
             Me.Opacity = 100
         End If
     End Sub
