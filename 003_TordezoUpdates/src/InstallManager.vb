@@ -151,7 +151,7 @@ Public Class InstallManager
             Select Case Result
                 Case 0
                     Return True
-                Case 3010
+                Case 3010, 3010 And &HFF ' a Unix exit status keeps the low 8 bits
                     Reboot = True
                     Return True
                 Case Else

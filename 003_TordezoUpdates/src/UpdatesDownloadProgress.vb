@@ -50,8 +50,10 @@ Public Class UpdatesDownloadProgress
     End Sub
 
     Private Sub ProgressChangedHandler(ByVal sender As Object, ByVal e As Tordezo.Updates.DownloadEventArgs)
-        'Updates progress
-        Me.BeginInvoke(New UpdateProgressDelegate(AddressOf UpdateProgress), e.PercentDone, True)
+        'Updates progress; completion comes from DownloadCompleteHandler once the file is closed
+        If e.PercentDone < 100 Then
+            Me.BeginInvoke(New UpdateProgressDelegate(AddressOf UpdateProgress), e.PercentDone, True)
+        End If
     End Sub
 
     Private Sub DownloadCompleteHandler(ByVal sender As Object, ByVal e As Tordezo.Updates.DownloadResultEventArgs)

@@ -58,7 +58,7 @@ Public Class UpdatesInstallList
                         .Checked = True
                     Else
                         'Tick only these that are major updates
-                        If updateItemValue.Kind = UpdateItem.UpdateKind.Upgrade Then
+                        If updateItemValue Is m_MajorUpdate Then
                             .Checked = True
                             ' m_MajorUpdateIndex is set only when a major update exists. It is
                             ' read only when m_MajorUpdate is not Nothing.

@@ -782,6 +782,7 @@ Public Class UpdatesManager
                     If UpdateInstallCompleteReboot.RestartSystem Then
                         ' User will have to restart system.
                         Me.m_ShutDown = True
+                        Global.Tordezo.Updates.Updates.Reboot = True
                     End If
 
                     UpdateInstallCompleteReboot.Dispose()
@@ -791,7 +792,7 @@ Public Class UpdatesManager
                     Dim UpdateInstallCompleteCancel As New UpdatesCompleteCancel
                     UpdateInstallCompleteCancel.ShowDialog()
                     If UpdateInstallCompleteCancel.RestartSystem Then
-                        Me.m_ShutDown = True
+                        Global.Tordezo.Updates.Updates.Reboot = True
                     End If
                     UpdateInstallCompleteCancel.Dispose()
                 Case UpdatesInstall.InstallationResult.Error
@@ -800,7 +801,7 @@ Public Class UpdatesManager
                     Dim UpdateInstallCompleteError As New UpdatesCompleteError
                     UpdateInstallCompleteError.ShowDialog()
                     If UpdateInstallCompleteError.RestartSystem Then
-                        Me.m_ShutDown = True
+                        Global.Tordezo.Updates.Updates.Reboot = True
                     End If
                     UpdateInstallCompleteError.Dispose()
             End Select
