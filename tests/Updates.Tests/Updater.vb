@@ -31,6 +31,9 @@ Friend NotInheritable Class Updater
             File.Copy(FileName, Path.Combine(Descriptions, Path.GetFileName(FileName)))
         Next
         Environment.SetEnvironmentVariable("TORDEZO_MSI_STORE", Path.Combine(Root, "msi"))
+        Environment.SetEnvironmentVariable("TORDEZO_EXITWINDOWS_LOG", Path.Combine(Root, "exitwindows.log"))
+        ' msiexec.exe is started without a path: under Mono it is found in the current directory.
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
 
         Dim Port As Integer = FreePort()
         If StartServer Then
@@ -47,6 +50,8 @@ Friend NotInheritable Class Updater
         If Not Manager.Initialize() Then
             Throw New InvalidOperationException("Initialize failed")
         End If
+        ' The tray icon that UpdatesManager_Load makes before any dialog shows.
+        GetType(UpdatesManager).GetProperty("m_NotifyIcon", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Manager, New SystemTrayIcon(Manager.Handle, "Tordezo.Updates.SmallIconXP.ico", False))
     End Sub
 
     Public ReadOnly Property CacheFile() As String
@@ -76,6 +81,40 @@ Friend NotInheritable Class Updater
         Directory.CreateDirectory(Path.Combine(Root, "msi"))
         Store.Save(Path.Combine(Root, "msi", "products.xml"))
     End Sub
+
+    ''' <summary>Copies a sample package to where the update's download puts it.</summary>
+    Public Shared Sub PlaceDownloaded(ByVal Update As UpdateItem)
+        Directory.CreateDirectory(Path.GetDirectoryName(Update.LocalFile))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-packages", Path.GetFileName(Update.LocalFile)), Update.LocalFile, True)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Show while the dialog it opens is answered by Answer (called on the dialog's first tick);
+    ''' a dialog still open after 30 seconds is closed, so a test never hangs.
+    ''' </summary>
+    Public Shared Sub Answering(ByVal Answer As Action(Of Windows.Forms.Form), ByVal Show As Action)
+        Dim Started As DateTime = DateTime.Now
+        Dim Answered As Boolean
+        Using Ticker As New Windows.Forms.Timer()
+            AddHandler Ticker.Tick, Sub()
+                                        Dim Open As Windows.Forms.Form() = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(f) f.Visible AndAlso f.GetType().Assembly Is GetType(UpdatesManager).Assembly AndAlso Not TypeOf f Is UpdatesManager).ToArray()
+                                        If Open.Length = 0 Then Return
+                                        If Not Answered Then
+                                            Answered = True
+                                            Answer(Open(Open.Length - 1))
+                                        ElseIf DateTime.Now - Started > TimeSpan.FromSeconds(30) Then
+                                            Open(Open.Length - 1).Close()
+                                        End If
+                                    End Sub
+            Ticker.Interval = 300
+            Ticker.Start()
+            Show()
+        End Using
+    End Sub
+
+    Public Shared Function Find(Of T As Windows.Forms.Control)(ByVal Form As Windows.Forms.Form, ByVal Name As String) As T
+        Return CType(Form.Controls.Find(Name, True)(0), T)
+    End Function
 
     Public Shared ReadOnly Property RepositoryRoot() As String
         Get
