@@ -76,6 +76,7 @@ Public Class UpdatesDownloadProgress
             If result Then
                 'We were successful, move the temp file to the local file
                 File.Move(Me.m_TempFile, Me.m_Update.LocalFile)
+                Updates.Manager.CompleteDownload(Me.m_Update)
             End If
             'Close this dialog
             Me.Close()

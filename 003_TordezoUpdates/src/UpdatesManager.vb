@@ -284,6 +284,7 @@ Public Class UpdatesManager
                         If IO.File.Exists(FilePath) Then
                             IO.File.Delete(FilePath)
                         End If
+                        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilePath))
                         IO.File.Copy(Update.LocalFile, FilePath, True)
                     Else
                         Trace("Copy target is outside the copy location: " & FilePath, "Updates.Manager.CompleteDownload")

@@ -21,12 +21,15 @@ Public Class JobsTests
             Assert.True(u.RetrieveUpdates())
             Dim Viewer As UpdateItem = Items(u)(2)
             Assert.False(u.Manager.UseBackgroundTransfer)
+            u.Manager.CopyUpdates = True
+            u.Manager.CopyLocation = Directory.CreateDirectory(Path.Combine(u.Root, "share")).FullName
 
             Updater.Answering(Sub(f) Assert.IsType(Of UpdatesDownloadProgress)(f), AddressOf Viewer.Download)
 
             Assert.True(Viewer.IsDownloaded())
             Assert.Equal(File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-packages", "viewer-1.0.msi")), File.ReadAllBytes(Viewer.LocalFile))
             Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(Viewer.LocalFile), "*.tmp"))
+            Assert.True(File.Exists(Path.Combine(u.Manager.CopyLocation, "Tordezo Sample Viewer 1.0", "viewer-1.0.msi")))
         End Using
     End Sub
 
@@ -82,6 +85,19 @@ Public Class JobsTests
         Using u As New Updater(StartServer:=False)
             Assert.True(APIUtils.ShutDownSystem(APIUtils.ExitWindowsFlags.EWX_RESET, APIUtils.ShutDownReasons.SHTDN_REASON_MINOR_INSTALLATION Or APIUtils.ShutDownReasons.SHTDN_REASON_FLAG_PLANNED Or APIUtils.ShutDownReasons.SHTDN_REASON_MAJOR_APPLICATION))
             Assert.Contains("ExitWindowsEx flags=0x6", File.ReadAllText(Path.Combine(u.Root, "exitwindows.log")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArgumentsForwardedToTheRunningInstance()
+        Using u As New Updater(StartServer:=False)
+            Dim Window As IntPtr = APIUtils.FindWindow("Tordezo Updater Process Callback")
+            Assert.Equal(u.Manager.Handle, Window)
+            APIUtils.SendCopyDataMessage(Window, IntPtr.Zero, "Tordezo.Updates.exe /lang 7")
+            Assert.True(Threading.SpinWait.SpinUntil(Function()
+                                                       Application.DoEvents()
+                                                       Return u.Manager.GetArguments.Contains("/lang 7")
+                                                   End Function, 10000))
         End Using
     End Sub
 
