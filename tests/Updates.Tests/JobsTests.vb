@@ -34,6 +34,26 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub BackgroundDownloadIsFoundAgainOnTheNextCheck()
+        Using u As New Updater()
+            ' BITS as on Windows XP or later (under Mono CheckBITSSupport finds a Unix platform).
+            GetType(UpdatesManager).GetField("m_IsBITSSupported", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(u.Manager, True)
+            Environment.SetEnvironmentVariable("TORDEZO_BITS_JOBS", Path.Combine(u.Root, "bits"))
+            Assert.True(u.RetrieveUpdates())
+            Items(u)(2).Download()
+            Assert.NotEqual(Guid.Empty, Items(u)(2).DownloadID)
+
+            ' The next check builds new items, which read the job back and complete it.
+            Assert.True(u.RetrieveUpdates())
+            Dim Viewer As UpdateItem = Items(u)(2)
+            Assert.NotEqual(Guid.Empty, Viewer.DownloadID)
+            Assert.True(Threading.SpinWait.SpinUntil(Function() Viewer.IsDownloaded(), 10000))
+            Assert.Equal(Guid.Empty, Viewer.DownloadID)
+            Assert.Equal(File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-packages", "viewer-1.0.msi")), File.ReadAllBytes(Viewer.LocalFile))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InstallsEachKindWithItsResult()
         Using u As New Updater()
             Dim Reboot As Boolean
