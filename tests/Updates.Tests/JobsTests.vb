@@ -101,6 +101,19 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub InstallFormRunsTheWorkerToItsResult()
+        Using u As New Updater()
+            Assert.True(u.RetrieveUpdates())
+            Dim Viewer As UpdateItem = Items(u)(2)
+            Updater.PlaceDownloaded(Viewer)
+            Dim Result As UpdatesInstall.InstallationResult = UpdatesInstall.InstallationResult.Cancelled
+            Updater.Answering(Sub(f) Assert.IsType(Of UpdatesInstall)(f), Sub() Result = New UpdatesInstall().Display(New ArrayList({Viewer})))
+            Assert.Equal(UpdatesInstall.InstallationResult.Success, Result)
+            Assert.True(New InstallManager().IsProductInstalled(Viewer.MSIProductCode))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RestartRequestReachesExitWindowsEx()
         Using u As New Updater(StartServer:=False)
             Assert.True(APIUtils.ShutDownSystem(APIUtils.ExitWindowsFlags.EWX_RESET, APIUtils.ShutDownReasons.SHTDN_REASON_MINOR_INSTALLATION Or APIUtils.ShutDownReasons.SHTDN_REASON_FLAG_PLANNED Or APIUtils.ShutDownReasons.SHTDN_REASON_MAJOR_APPLICATION))
