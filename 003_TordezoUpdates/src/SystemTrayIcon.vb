@@ -5,23 +5,17 @@ Imports System.Reflection
 ''' The icon comes from the manifest resource named.
 ''' </summary>
 Public Class SystemTrayIcon
-    Implements IDisposable
 
     Public Enum EBalloonIcon
-        None = 0
         Info = 1
-        Warning = 2
-        [Error] = 3
     End Enum
 
     Public Event DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
     Public Event BalloonClick(ByVal sender As Object)
 
     Private WithEvents m_Icon As NotifyIcon
-    Private m_Handle As IntPtr
 
     Public Sub New(ByVal hWnd As IntPtr, ByVal iconResourceName As String, ByVal visible As Boolean)
-        m_Handle = hWnd
         m_Icon = New NotifyIcon()
         Using Stream As IO.Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream(iconResourceName)
             m_Icon.Icon = New Icon(Stream)
@@ -55,10 +49,6 @@ Public Class SystemTrayIcon
 
     Private Sub m_Icon_BalloonTipClicked(ByVal sender As Object, ByVal e As EventArgs) Handles m_Icon.BalloonTipClicked
         RaiseEvent BalloonClick(Me)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        m_Icon.Dispose()
     End Sub
 
 End Class

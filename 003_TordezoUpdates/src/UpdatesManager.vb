@@ -793,6 +793,7 @@ Public Class UpdatesManager
                     Dim UpdateInstallCompleteCancel As New UpdatesCompleteCancel
                     UpdateInstallCompleteCancel.ShowDialog()
                     If UpdateInstallCompleteCancel.RestartSystem Then
+                        Me.m_ShutDown = True
                         Global.Tordezo.Updates.Updates.Reboot = True
                     End If
                     UpdateInstallCompleteCancel.Dispose()
@@ -802,6 +803,7 @@ Public Class UpdatesManager
                     Dim UpdateInstallCompleteError As New UpdatesCompleteError
                     UpdateInstallCompleteError.ShowDialog()
                     If UpdateInstallCompleteError.RestartSystem Then
+                        Me.m_ShutDown = True
                         Global.Tordezo.Updates.Updates.Reboot = True
                     End If
                     UpdateInstallCompleteError.Dispose()
