@@ -805,7 +805,7 @@ internal unsafe partial class Module1
         if (handle != 0)
         {
             IntPtr value = new IntPtr(handle);
-            return (ValueType)GCHandle.FromIntPtr(value);
+            return (ValueType)GCHandle.FromIntPtr(value).Target;
         }
 
         return null;
@@ -2298,6 +2298,8 @@ internal unsafe partial class Module1
             }
         }
 
+        // The target's previous string is released before the copy takes its place.
+        RtfCommandElementDestroy(__formal);
         *(int*)__formal = (int)intPtr;
         *(int*)((byte*)__formal + 4) = *(int*)((byte*)element + 4);
         return __formal;
