@@ -135,8 +135,8 @@ Public Class FeaturesMode
         If _expertiseMode = CType(-1, FeatureExpertiseLevel) Then
             DefaultRadioButton.Checked = True
         Else
-            ' A stored Custom value matches no case, so Intermediate stays checked from the
-            ' designer.
+            ' A stored Custom value is checked only where Custom is offered. Otherwise
+            ' Intermediate stays checked from the designer.
             Select Case _expertiseMode
                 Case FeatureExpertiseLevel.Minimum
                     MinRadioButton.Checked = True
@@ -146,6 +146,9 @@ Public Class FeaturesMode
 
                 Case FeatureExpertiseLevel.Advanced
                     MaxRadioButton.Checked = True
+
+                Case FeatureExpertiseLevel.Custom
+                    CustomRadioButton.Checked = _allowCustomizeOption
 
             End Select
         End If

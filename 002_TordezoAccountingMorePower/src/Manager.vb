@@ -360,7 +360,7 @@ Public Class Manager
         ' Hidden for this edition regardless of the user's rights.
         If Application.AppObject.Edition = PhoenixEditionEnum.neDynaMoney Then
             ChangeLevelLinkLabel.Visible = False
-        ElseIf Instances.Application.Security.CurrentUser Is Nothing OrElse Instances.Application.Security.CurrentUser.PowerUser = True Then
+        ElseIf _showMorePowerModeLink AndAlso (Instances.Application.Security.CurrentUser Is Nothing OrElse Instances.Application.Security.CurrentUser.PowerUser = True) Then
             ChangeLevelLinkLabel.Visible = True
         Else
             ChangeLevelLinkLabel.Visible = False
@@ -805,9 +805,9 @@ Public Class Manager
         CreateGridColumns()
         LoadFeatures()
         LoadBackgroundStretching()
-        ' Runs after LoadFeatures, so this assignment decides the link's visibility at load in
-        ' place of SetChangeExpertiseModeLink.
+        ' Runs after LoadFeatures and keeps SetChangeExpertiseModeLink's edition check.
         ChangeLevelLinkLabel.Visible = _showMorePowerModeLink AndAlso _
+                                            Application.AppObject.Edition <> PhoenixEditionEnum.neDynaMoney AndAlso _
                                             (Instances.Application.Security.CurrentUser Is Nothing OrElse _
                                             Instances.Application.Security.CurrentUser.PowerUser = True)
     End Sub
@@ -1031,7 +1031,7 @@ Public Class Manager
 
         OpenTordezoRedirectLink("memberslogin.asp", _
                         "CustId=" + dynaNCID + _
-                        "&password=" + password + _
+                        "&password=" + Uri.EscapeDataString(password) + _
                         "&ReturnUrl=%2fmembers%2finvitationstotender%2fadd.aspx", False)
     End Sub
 

@@ -136,31 +136,52 @@ Public Class ActivationTests
             End Using
             Assert.Equal(level.Value, Params())
         Next
+
+        ' Reopened on a stored Custom level, OK keeps the features as the user set them one by one.
+        Application.AppObject.Company.SetParam("Feature_65", "0")
+        Dim reopened As New FeaturesMode
+        WhenShown(reopened, Sub() Click(reopened, "OKUIButton"))
+        Using Answering(Of Manager)(Sub(manager) Click(manager, "OKUIButton"))
+            Assert.True(reopened.Display())
+        End Using
+        Assert.Equal({"Feature_56=-1", "Feature_57=-1", "FeaturesMode=3"}, Params())
     End Sub
 
     <Fact>
     Public Sub RedirectLinkOpensTheVersionedUrl()
         ' Mono 6.8 starts a URL given to the shell as a program path under the working directory (its
-        ' xdg-open fallback is never reached), so a recording program stands at the path the URL spells.
+        ' xdg-open fallback is never reached), so a recording program stands at the path each URL spells.
         Const url As String = "https://www.tordezo.com/redirects/memberslogin.asp?version=3.3&CustId=000042&ReturnUrl=x"
+        ' The members link sends the password as one encoded value.
+        Const membersUrl As String = "http://www.tordezo.com/redirects/memberslogin.asp?version=3.3&CustId=000042&password=a%26b&ReturnUrl=%2fmembers%2finvitationstotender%2fadd.aspx"
         Dim folder As String = Path.GetDirectoryName(Instances.Application.Database.FileName)
         Dim opened As String = Path.Combine(folder, "opened.txt")
-        Dim program As String = Path.Combine(folder, url.Replace("//", "/"))
-        Directory.CreateDirectory(Path.GetDirectoryName(program))
-        File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & opened & """" & vbLf)
-        Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        For Each link As String In {url, membersUrl}
+            Dim program As String = Path.Combine(folder, link.Replace("//", "/"))
+            Directory.CreateDirectory(Path.GetDirectoryName(program))
+            File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$0"" >> """ & opened & """" & vbLf)
+            Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        Next
+        Instances.Application.Licensing.ProductInfo.Customer = 42
+        Application.AppObject.ServiceSubscription.CustomerInformations.MemberSectionPassword = "a&b"
         Dim current As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = folder
         Try
             Utils.OpenTordezoRedirectLink("memberslogin.asp?ReturnUrl=x", "CustId=000042", True)
+            Dim manager As New Manager
+            WhenShown(manager, Sub()
+                                   GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of LinkLabel)(manager, "LinkLabel1"), {New LinkLabelLinkClickedEventArgs(Nothing)})
+                                   Click(manager, "CancelUIButton")
+                               End Sub)
+            manager.DisplayEx("", "", "")
             For i As Integer = 1 To 100
-                If File.Exists(opened) AndAlso File.ReadAllText(opened).Length > 0 Then Exit For
+                If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = 2 Then Exit For
                 Threading.Thread.Sleep(50)
             Next
         Finally
             Environment.CurrentDirectory = current
         End Try
-        Assert.EndsWith("/" & url, File.ReadAllText(opened).Trim())
+        Assert.Equal({url, membersUrl}, File.ReadAllLines(opened).Select(Function(line) line.Substring(line.IndexOf("http"))))
     End Sub
 
     <Fact>

@@ -115,6 +115,26 @@ Public Class ManagerTests
     End Sub
 
     <Fact>
+    Public Sub ModeLinkStaysHiddenWhereTheCallerOrTheEditionHidesIt()
+        Dim linkShown = Function(showLink As Boolean) As String
+                            Dim manager As New Manager
+                            Dim seen As New List(Of String)
+                            WhenShown(manager, Sub()
+                                                   seen.Add(CStr(Find(Of LinkLabel)(manager, "ChangeLevelLinkLabel").Visible))
+                                                   Find(Of UIComboBox)(manager, "VersionUiComboBox").SelectedValue = "3.2"
+                                                   seen.Add(CStr(Find(Of LinkLabel)(manager, "ChangeLevelLinkLabel").Visible))
+                                                   Click(manager, "CancelUIButton")
+                                               End Sub)
+                            manager.DisplayEx("", "", "", Nothing, showLink)
+                            Return String.Join(",", seen)
+                        End Function
+        Assert.Equal("True,True", linkShown(True))
+        Assert.Equal("False,False", linkShown(False))
+        Application.AppObject.Edition = DynaPhoenixILib.PhoenixEditionEnum.neDynaMoney
+        Assert.Equal("False,False", linkShown(True))
+    End Sub
+
+    <Fact>
     Public Sub SpaceOnAFeatureTicksItAndAsksForANewPrice()
         Dim manager As New Manager
         Dim seen As New List(Of String)
@@ -125,9 +145,17 @@ Public Class ManagerTests
                                grid.CurrentCell = grid.CurrentRow.Cells("Name")
                                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(manager, {New KeyEventArgs(Keys.Space)})
                                seen.Add(CStr(Find(Of Button)(manager, "UpdatePriceUIButton").Enabled))
+                               ' A feature that cannot be deactivated stays on, after the message.
+                               Tick(manager, 56)
+                               grid = [Select](manager, 56)
+                               grid.CurrentCell = grid.CurrentRow.Cells("Name")
+                               Using Answering(Of Form)(Sub(box) If box IsNot manager Then box.Close())
+                                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(manager, {New KeyEventArgs(Keys.Space)})
+                               End Using
+                               seen.Add(CStr(grid.CurrentRow.Cells("Enabled").Value))
                                Click(manager, "CancelUIButton")
                            End Sub)
         manager.DisplayEx("", "", "")
-        Assert.Equal({"False", "True"}, seen)
+        Assert.Equal({"False", "True", "True"}, seen)
     End Sub
 End Class
