@@ -23,8 +23,8 @@ Public Class HotKey
     Private _hotkeyID As Short
     Private _handle As IntPtr
 
-    Public Sub RegisterGlobalHotKey(ByVal form As Form, _
-            ByVal hotKey As Keys, ByVal modifiers As Integer)
+    Public Function RegisterGlobalHotKey(ByVal form As Form, _
+            ByVal hotKey As Keys, ByVal modifiers As Integer) As Boolean
         Dim hotkeyName As String
         Try
             ' The atom name joins the thread ID as eight hex digits with the form name, so thread
@@ -42,12 +42,14 @@ Public Class HotKey
                    "Unable to register hotkey. Error code: " & _
                    Marshal.GetLastWin32Error().ToString())
             End If
+            Return True
         Catch ex As Exception
             ' Releases the atom if it was allocated before the failure. The exception is not
-            ' rethrown.
+            ' rethrown; the caller gets False.
             UnregisterGlobalHotKey()
+            Return False
         End Try
-    End Sub
+    End Function
 
     Public Sub UnregisterGlobalHotKey()
         ' Zero means nothing is registered, so repeated calls do nothing.

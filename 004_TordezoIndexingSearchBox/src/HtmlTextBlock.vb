@@ -26,7 +26,7 @@ Public Class HtmlTextBlock : Inherits ContentControl
         Dim tb As New TextBlock()
         Dim boldcount As Boolean
 
-        Dim matches As MatchCollection = _htmlRegExp.Matches(CStr(e.NewValue))
+        Dim matches As MatchCollection = _htmlRegExp.Matches(If(CStr(e.NewValue), String.Empty))
         For Each m As Match In matches
             Select Case m.Value
                 Case "<b>", "<B>"

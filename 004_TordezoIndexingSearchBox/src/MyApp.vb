@@ -11,7 +11,8 @@ Public Class MyApp : Inherits Application
 
     Private Sub MyApp_Exit(ByVal sender As Object, _
             ByVal e As ExitEventArgs) Handles Me.Exit
-        _trayWindow.Close()
+        ' The tray exists only when this process was the first instance.
+        If _trayWindow IsNot Nothing Then _trayWindow.Close()
         _applicationMutex.Close()
         ' The search server exists only when the process was started with /server.
         If _searchServer IsNot Nothing Then _searchServer.StopService()
@@ -25,7 +26,7 @@ Public Class MyApp : Inherits Application
         ' The mutex is created already owned. newMutex reports whether this process created it.
         _applicationMutex = New Mutex(True, mutexName, newMutex)
 
-        If newMutex Or True Then
+        If newMutex Then
 
             Dim mainWindow As New SearchWindow
             _trayWindow = New SystemTrayWindow(mainWindow)

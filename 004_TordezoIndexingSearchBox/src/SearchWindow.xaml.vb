@@ -58,20 +58,29 @@ Public Class SearchWindow
 
         _startTime = DateTime.Now
 
-        If Configuration.ConfigurationManager.AppSettings("LocalSearch") Then
-            _searchResults.Source = SearchService.GetSearchUri(QueryTextBox.Text, _searchStartIndex)
-        Else
-            _searchResults.Document = GetResultsFromService()
-        End If
+        Try
+            If Configuration.ConfigurationManager.AppSettings("LocalSearch") Then
+                _searchResults.Source = SearchService.GetSearchUri(QueryTextBox.Text, _searchStartIndex)
+            Else
+                _searchResults.Document = GetResultsFromService()
+            End If
+        Catch ex As Exception
+            ' No search engine is registered, or the search server failed or did not answer XML.
+            ResultsMessage.Text = "Search failed."
+        End Try
     End Sub
 
     Private Function GetResultsFromService() As Xml.XmlDocument
         Dim searchClient As New SearchClient()
-        Dim reader As New Xml.XmlTextReader(searchClient.Search(QueryTextBox.Text, _searchStartIndex))
+        Dim reader As Xml.XmlTextReader = Nothing
         Dim document As New Xml.XmlDocument
-        document.Load(reader)
-        reader.Close()
-        searchClient.Close()
+        Try
+            reader = New Xml.XmlTextReader(searchClient.Search(QueryTextBox.Text, _searchStartIndex))
+            document.Load(reader)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            searchClient.Close()
+        End Try
 
         Return document
     End Function
@@ -79,6 +88,11 @@ Public Class SearchWindow
     Private Sub _searchResults_DataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _searchResults.DataChanged
         _searchDuration = (DateTime.Now - _startTime).TotalSeconds
 
+        ' The provider has no document when the search request failed or its reply was not XML.
+        If _searchResults.Document Is Nothing Then
+            ResultsMessage.Text = "Search failed."
+            Return
+        End If
         Dim resultCount As Integer = CInt(_searchResults.Document.SelectSingleNode("//results").Attributes.GetNamedItem("count").Value)
         Dim firstResultIndex As Integer = Math.Min(_searchStartIndex, resultCount)
         Dim lastResultIndex As Integer = Math.Min(resultCount, _searchStartIndex + 9)

@@ -95,3 +95,14 @@ Public Class SearchTests : Implements IClassFixture(Of SearchFixture)
         Assert.Equal(_fixture.SearchUrl & "a%20b%26c&format=xml&start=11", SearchService.GetSearchUri("a b&c", 11).AbsoluteUri)
     End Sub
 End Class
+
+Public Class HotKeyTests
+
+    ' Here the atom cannot be created (Mono has no kernel32 GlobalAddAtom), so registration fails.
+    <Fact>
+    Public Sub RegisterGlobalHotKeyReportsFailure()
+        Using form As New Windows.Forms.Form
+            Assert.False(New HotKey().RegisterGlobalHotKey(form, Windows.Forms.Keys.S, HotKey.MOD_WIN))
+        End Using
+    End Sub
+End Class
