@@ -13,7 +13,7 @@ Public NotInheritable Class APIUtils
         EWX_REBOOT = 2
         EWX_FORCE = 4
         EWX_POWEROFF = 8
-        EWX_FORCEIFHUNG = 10
+        EWX_FORCEIFHUNG = &H10
         ''' <summary>
         ''' 2 Or 4 = 6, a forced reboot. It is the default flag of ShutDownSystem.
         ''' </summary>
@@ -21,7 +21,7 @@ Public NotInheritable Class APIUtils
     End Enum
 
     <Flags()> _
-    Enum ShutDownReasons As Long
+    Enum ShutDownReasons As Integer
         SHTDN_REASON_FLAG_COMMENT_REQUIRED = &H1000000
         SHTDN_REASON_FLAG_DIRTY_PROBLEM_ID_REQUIRED = &H2000000
         SHTDN_REASON_FLAG_CLEAN_UI = &H4000000
@@ -100,7 +100,7 @@ Public NotInheritable Class APIUtils
     ''' </summary>
     Public Const WM_PROCESS_CALLBACK As Integer = WM_USER + 2
 
-    Private Declare Function ExitWindowsEx Lib "user32" (<MarshalAs(UnmanagedType.U4)> ByVal uFlags As ExitWindowsFlags, <MarshalAs(UnmanagedType.U8)> ByVal dwReason As ShutDownReasons) As Boolean
+    Private Declare Function ExitWindowsEx Lib "user32" (<MarshalAs(UnmanagedType.U4)> ByVal uFlags As ExitWindowsFlags, <MarshalAs(UnmanagedType.U4)> ByVal dwReason As ShutDownReasons) As Boolean
     Public Declare Auto Function PostMessage Lib "user32" Alias "PostMessage" _
                 (ByVal hWnd As IntPtr, _
                 ByVal Msg As Int32, _
@@ -176,6 +176,7 @@ Public NotInheritable Class APIUtils
         Else
             Call SendDataMessage(DestinationHandle, WM_COPYDATA, SenderHandle, Data)
         End If
+        Marshal.FreeHGlobal(Data.lpData)
     End Sub
 
     ''' <summary>

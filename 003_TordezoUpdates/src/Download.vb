@@ -79,6 +79,7 @@ Public Class Download
     Public Function BeginDownload() As Boolean
         Dim dd As DownloadDelegate = New DownloadDelegate(AddressOf StartDownload)
         dd.BeginInvoke(New AsyncCallback(AddressOf DownloadCallback), dd)
+        Return True
     End Function
 
     Private Function StartDownload() As Boolean

@@ -42,6 +42,9 @@ Public Class DownloadManager
             Return Id
         Catch ex As Exception
             Manager.Trace(ex.ToString, "DownloadManager.Download", False, False)
+            If Job IsNot Nothing Then
+                Job.Cancel()
+            End If
             Throw
         Finally
             If Job IsNot Nothing Then

@@ -256,14 +256,14 @@ Partial Public Class UpdateItem
             Case UpdateKind.Upgrade
                 Dim InstallSource As String = ""
                 im = New InstallManager()
-                If im.UnInstallProduct(m_MSIProductCode.ToString("B"), InstallSource, Reboot) Then
+                'The package is first extracted beside the download, so that one that does not
+                'extract leaves the installed version in place
+                If ExtractPackage(String.Empty).Length > 0 AndAlso im.UnInstallProduct(m_MSIProductCode.ToString("B"), InstallSource, Reboot) Then
                     MSIFile = ExtractPackage(InstallSource)
                     If MSIFile.Length > 0 Then
                         im = New InstallManager()
                         Install = InstallManager.InstallProduct(MSIFile, Reboot, m_Properties)
-                        If InstallSource = "" Then
-                            RemovePackage()
-                        End If
+                        RemovePackage()
                         Return Install
                     End If
                     Return False
@@ -472,8 +472,12 @@ Partial Public Class UpdateItem
         rp.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         If rp.Start() Then
             rp.WaitForExit()
+            'unrar exits with 0 only when the whole archive was extracted
+            Dim ExitCode As Integer = rp.ExitCode
             rp.Close()
-            If InstallSource = "" Then
+            If ExitCode <> 0 Then
+                Return String.Empty
+            ElseIf InstallSource = "" Then
                 Dim Directory As String = System.IO.Path.Combine(rardir, System.IO.Path.GetFileNameWithoutExtension(rarfile))
                 MsiFile = System.IO.Path.Combine(Directory, "setup.msi")
             Else

@@ -57,8 +57,10 @@ Public Class UpdatesDownloadProgress
     End Sub
 
     Private Sub DownloadCompleteHandler(ByVal sender As Object, ByVal e As Tordezo.Updates.DownloadResultEventArgs)
-        'Updates download complete
-        Me.Invoke(New UpdateProgressDelegate(AddressOf UpdateProgress), 100, e.Success)
+        'Updates download complete; a cancelled download's dialog is already closed
+        If Not m_Download.HasUserCancelled Then
+            Me.Invoke(New UpdateProgressDelegate(AddressOf UpdateProgress), 100, e.Success)
+        End If
     End Sub
 
     Private Sub UpdateProgress(ByVal percentDone As Integer, ByVal result As Boolean)
@@ -107,6 +109,8 @@ Public Class UpdatesDownloadProgress
     End Sub
 
     Private Sub UpdatesDownloadProgress_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+        'Cancel a download still running, as the Cancel button does
+        m_Download.HasUserCancelled = True
         'Remove form from manager
         Updates.Manager.PopForm()
     End Sub

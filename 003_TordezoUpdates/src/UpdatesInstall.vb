@@ -102,7 +102,8 @@ Public Class UpdatesInstall
         'Loop on the updates to install and install them
         For Each upd As UpdateItem In Me.m_Updates
 
-            'Display which update is starting
+            'Display which update is starting, in an array of its own, which the pending call keeps
+            ReDim Params(1)
             Params(0) = String.Format(Updates.Manager("InstallingUpdate"), upd.Description)
             Params(1) = Position
             MyBase.BeginInvoke(uD, Params)
@@ -150,6 +151,7 @@ Public Class UpdatesInstall
         Next
 
         'Inform that the installation has finished
+        ReDim Params(1)
         Params(0) = Updates.Manager("UpdatesComplete")
         ' Count equals prgProgress.Maximum, which is what makes UpdateProgress close the form.
         Params(1) = Me.m_Updates.Count

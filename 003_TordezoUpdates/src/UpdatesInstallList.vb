@@ -30,7 +30,7 @@ Public Class UpdatesInstallList
     End Function
 
     ''' <summary>
-    ''' Only one major update is offered. When one exists, only upgrades start ticked, so it is
+    ''' Only one major update is offered. When one exists, only it starts ticked, so it is
     ''' not preselected together with patches.
     ''' </summary>
     Protected Sub ListUpdates()
@@ -57,7 +57,7 @@ Public Class UpdatesInstallList
                         'No major update, tick everything
                         .Checked = True
                     Else
-                        'Tick only these that are major updates
+                        'Tick only the major update
                         If updateItemValue Is m_MajorUpdate Then
                             .Checked = True
                             ' m_MajorUpdateIndex is set only when a major update exists. It is

@@ -691,7 +691,7 @@ Public Class UpdatesManager
         ' If any of the commands (config, force or advertise) values are set to true, then
         ' we should first see whether any forms are loaded up, or whether any are pending for 
         ' direct user interaction.
-        If Config Or ForceExecute Then
+        If Config Or ForceExecute Or Advertise Then
             If Me.m_LoadedForms.Count > 0 Then
                 ShowBalloon(Me.m_LastBalloonMessage, Me.m_LastBalloonTitle)
             ElseIf Config Then

@@ -34,6 +34,20 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheProgressFormCancelsTheDownload()
+        Using u As New Updater(StartServer:=False), Slow As New Net.HttpListener()
+            Dim Package As New XmlDocument()
+            Package.LoadXml("<Update ID=""{5A1E3C7D-2B4F-4A60-8E9C-1D3F5B7A9C20}"" Description=""Slow"" Location=""" & Updater.ServeSlowly(Slow) & """ />")
+            Dim Slowly As New UpdateItem(Package.DocumentElement)
+
+            Updater.Answering(Sub(f) f.Close(), AddressOf Slowly.Download)
+
+            Assert.True(Threading.SpinWait.SpinUntil(Function() Directory.GetFiles(Path.GetDirectoryName(Slowly.LocalFile), "*.tmp").Length = 0, 5000))
+            Assert.False(Slowly.IsDownloaded())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BackgroundDownloadIsFoundAgainOnTheNextCheck()
         Using u As New Updater()
             ' BITS as on Windows XP or later (under Mono CheckBITSSupport finds a Unix platform).
@@ -101,6 +115,20 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub UpgradeWhosePackageDoesNotExtractKeepsTheInstalledVersion()
+        Using u As New Updater()
+            Dim Reboot As Boolean
+            Assert.True(InstallManager.InstallProduct(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-packages", "editor-1.0.msi"), Reboot))
+            Assert.True(u.RetrieveUpdates())
+            Dim Editor As UpdateItem = Items(u)(0)
+            Updater.PlaceDownloaded(Editor)
+            ' unrar.exe is looked for beside the test host, where there is none: the extraction fails.
+            Assert.ThrowsAny(Of Exception)(Function() Editor.Install(Reboot))
+            Assert.True(New InstallManager().IsProductInstalled(New Guid(Updater.Editor1Code)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InstallFormRunsTheWorkerToItsResult()
         Using u As New Updater()
             Assert.True(u.RetrieveUpdates())
@@ -122,6 +150,14 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Public Sub ForceIfHungReachesExitWindowsExAsItsFlag()
+        Using u As New Updater(StartServer:=False)
+            Assert.True(APIUtils.ShutDownSystem(APIUtils.ExitWindowsFlags.EWX_REBOOT Or APIUtils.ExitWindowsFlags.EWX_FORCEIFHUNG))
+            Assert.Contains("ExitWindowsEx flags=0x12", File.ReadAllText(Path.Combine(u.Root, "exitwindows.log")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ArgumentsForwardedToTheRunningInstance()
         Using u As New Updater(StartServer:=False)
             Dim Window As IntPtr = APIUtils.FindWindow("Tordezo Updater Process Callback")
@@ -130,6 +166,19 @@ Public Class JobsTests
             Assert.True(Threading.SpinWait.SpinUntil(Function()
                                                        Application.DoEvents()
                                                        Return u.Manager.GetArguments.Contains("/lang 7")
+                                                   End Function, 10000))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdvertiseForwardedToTheRunningInstanceStartsACheck()
+        Using u As New Updater(StartServer:=False)
+            ' The check it starts only closes the manager.
+            u.Manager.ShutDown = True
+            APIUtils.SendCopyDataMessage(APIUtils.FindWindow("Tordezo Updater Process Callback"), IntPtr.Zero, "Tordezo.Updates.exe /advertise")
+            Assert.True(Threading.SpinWait.SpinUntil(Function()
+                                                       Application.DoEvents()
+                                                       Return u.Manager.IsDisposed
                                                    End Function, 10000))
         End Using
     End Sub

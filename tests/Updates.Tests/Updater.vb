@@ -112,6 +112,31 @@ Friend NotInheritable Class Updater
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Serves every request with a package of 20 blocks of 64 KB, one block every 100 ms; returns its URL.
+    ''' </summary>
+    Public Shared Function ServeSlowly(ByVal Listener As HttpListener) As String
+        Listener.Prefixes.Add(String.Format("http://127.0.0.1:{0}/", FreePort()))
+        Listener.Start()
+        Threading.Tasks.Task.Run(Sub()
+                                     Do
+                                         Dim Context As HttpListenerContext = Listener.GetContext()
+                                         Threading.Tasks.Task.Run(Sub()
+                                                                      Try
+                                                                          Context.Response.ContentLength64 = 20 * 65536
+                                                                          For Block As Integer = 1 To 20
+                                                                              Context.Response.OutputStream.Write(New Byte(65535) {}, 0, 65536)
+                                                                              Threading.Thread.Sleep(100)
+                                                                          Next
+                                                                          Context.Response.Close()
+                                                                      Catch ex As Exception
+                                                                      End Try
+                                                                  End Sub)
+                                     Loop
+                                 End Sub)
+        Return Listener.Prefixes.First() & "packages/slow.msi"
+    End Function
+
     Public Shared Function Find(Of T As Windows.Forms.Control)(ByVal Form As Windows.Forms.Form, ByVal Name As String) As T
         Return CType(Form.Controls.Find(Name, True)(0), T)
     End Function

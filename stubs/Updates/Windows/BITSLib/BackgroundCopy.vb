@@ -39,6 +39,7 @@ End Interface
 Public Interface IBackgroundCopyJob
     Sub AddFile(ByVal RemoteUrl As String, ByVal LocalName As String)
     Sub [Resume]()
+    Sub Cancel()
     Sub Complete()
     Sub GetProgress(ByRef pVal As _BG_JOB_PROGRESS)
     Sub GetState(ByRef pVal As BG_JOB_STATE)
@@ -206,6 +207,20 @@ Public Class CopyJob
             pVal.BytesTransferred = m_BytesTransferred
             pVal.FilesTotal = If(m_RemoteUrl.Length > 0, 1UI, 0UI)
             pVal.FilesTransferred = If(m_State = BG_JOB_STATE.BG_JOB_STATE_TRANSFERRED, 1UI, 0UI)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Ends the job and drops its partial file.
+    ''' </summary>
+    Public Sub Cancel() Implements IBackgroundCopyJob.Cancel
+        SyncLock Me
+            m_State = BG_JOB_STATE.BG_JOB_STATE_CANCELLED
+            If m_LocalName.Length > 0 AndAlso File.Exists(TempFile) Then
+                File.Delete(TempFile)
+            End If
+            File.Delete(JobFile(m_ID))
+            BackgroundCopyManager.Forget(m_ID)
         End SyncLock
     End Sub
 

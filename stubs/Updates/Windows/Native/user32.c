@@ -99,7 +99,7 @@ static int post(XID hwnd, long msg, long wParam, long lParam)
 
 /* ---- restart request ---- */
 
-int ExitWindowsEx(unsigned int flags, unsigned long long reason)
+int ExitWindowsEx(unsigned int flags, unsigned int reason)
 {
     const char *file = getenv("TORDEZO_EXITWINDOWS_LOG");
     char path[4096];
@@ -112,7 +112,7 @@ int ExitWindowsEx(unsigned int flags, unsigned long long reason)
     }
     f = fopen(file, "a");
     if (f == NULL) return 0;
-    fprintf(f, "%ld ExitWindowsEx flags=0x%X reason=0x%llX\n", (long)time(NULL), flags, reason);
+    fprintf(f, "%ld ExitWindowsEx flags=0x%X reason=0x%X\n", (long)time(NULL), flags, reason);
     fclose(f);
     return 1;
 }
