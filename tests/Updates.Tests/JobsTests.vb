@@ -40,9 +40,14 @@ Public Class JobsTests
             Package.LoadXml("<Update ID=""{5A1E3C7D-2B4F-4A60-8E9C-1D3F5B7A9C20}"" Description=""Slow"" Location=""" & Updater.ServeSlowly(Slow) & """ />")
             Dim Slowly As New UpdateItem(Package.DocumentElement)
 
-            Updater.Answering(Sub(f) f.Close(), AddressOf Slowly.Download)
+            Dim Ended As New Threading.ManualResetEvent(False)
+            Updater.Answering(Sub(f)
+                                  AddHandler CType(GetType(UpdatesDownloadProgress).GetField("m_Download", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Download).DownloadComplete, Sub() Ended.Set()
+                                  f.Close()
+                              End Sub, AddressOf Slowly.Download)
 
-            Assert.True(Threading.SpinWait.SpinUntil(Function() Directory.GetFiles(Path.GetDirectoryName(Slowly.LocalFile), "*.tmp").Length = 0, 5000))
+            Assert.True(Ended.WaitOne(10000))
+            Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(Slowly.LocalFile), "*.tmp"))
             Assert.False(Slowly.IsDownloaded())
         End Using
     End Sub
