@@ -149,7 +149,13 @@ Public Class ManagerTests
                                Tick(manager, 56)
                                grid = [Select](manager, 56)
                                grid.CurrentCell = grid.CurrentRow.Cells("Name")
-                               Using Answering(Of Form)(Sub(box) If box IsNot manager Then box.Close())
+                               Using closer As New Timer With {.Interval = 100}
+                                   AddHandler closer.Tick, Sub()
+                                                               For Each box As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot manager AndAlso f.Visible).ToList()
+                                                                   box.Close()
+                                                               Next
+                                                           End Sub
+                                   closer.Start()
                                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(manager, {New KeyEventArgs(Keys.Space)})
                                End Using
                                seen.Add(CStr(grid.CurrentRow.Cells("Enabled").Value))
