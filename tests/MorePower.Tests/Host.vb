@@ -107,13 +107,23 @@ Friend Module Host
 
     ''' <summary>Does what the user does in each dialog of type T that opens while the result is not disposed.</summary>
     Friend Function Answering(Of T As Form)(ByVal user As Action(Of T)) As IDisposable
+        Dim seen As New Dictionary(Of Form, Date)
         Dim answered As New List(Of Form)
+        Dim answer As Action(Of Form) = Sub(open)
+                                            If answered.Contains(open) Then Return
+                                            answered.Add(open)
+                                            user(CType(open, T))
+                                        End Sub
         Dim timer As New Timer With {.Interval = 50}
+        ' A dialog is answered from its own loop once it is shown; one whose Shown went before is answered after a second.
         AddHandler timer.Tick, Sub()
                                    For Each open As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                                       If TypeOf open Is T AndAlso open.Visible AndAlso Not answered.Contains(open) Then
-                                           answered.Add(open)
-                                           user(CType(open, T))
+                                       If Not (TypeOf open Is T AndAlso open.Visible) OrElse answered.Contains(open) Then Continue For
+                                       If Not seen.ContainsKey(open) Then
+                                           seen(open) = Date.Now
+                                           AddHandler open.Shown, Sub() open.BeginInvoke(Sub() answer(open))
+                                       ElseIf (Date.Now - seen(open)).TotalSeconds > 1 Then
+                                           answer(open)
                                        End If
                                    Next
                                End Sub
