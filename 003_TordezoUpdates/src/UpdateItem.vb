@@ -257,9 +257,11 @@ Partial Public Class UpdateItem
                 Dim InstallSource As String = ""
                 im = New InstallManager()
                 'The package is first extracted beside the download, so that one that does not
-                'extract leaves the installed version in place
-                If ExtractPackage(String.Empty).Length > 0 AndAlso im.UnInstallProduct(m_MSIProductCode.ToString("B"), InstallSource, Reboot) Then
-                    MSIFile = ExtractPackage(InstallSource)
+                'extract leaves the installed version in place; it is extracted again only into
+                'an install source that the uninstall names
+                MSIFile = ExtractPackage(String.Empty)
+                If MSIFile.Length > 0 AndAlso im.UnInstallProduct(m_MSIProductCode.ToString("B"), InstallSource, Reboot) Then
+                    If InstallSource <> "" Then MSIFile = ExtractPackage(InstallSource)
                     If MSIFile.Length > 0 Then
                         im = New InstallManager()
                         Install = InstallManager.InstallProduct(MSIFile, Reboot, m_Properties)

@@ -236,14 +236,11 @@ Public Class CopyJob
                 End If
                 File.Move(TempFile, m_LocalName)
                 m_State = BG_JOB_STATE.BG_JOB_STATE_ACKNOWLEDGED
+                File.Delete(JobFile(m_ID))
+                BackgroundCopyManager.Forget(m_ID)
             Else
-                m_State = BG_JOB_STATE.BG_JOB_STATE_CANCELLED
-                If m_LocalName.Length > 0 AndAlso File.Exists(TempFile) Then
-                    File.Delete(TempFile)
-                End If
+                Cancel()
             End If
-            File.Delete(JobFile(m_ID))
-            BackgroundCopyManager.Forget(m_ID)
         End SyncLock
     End Sub
 
