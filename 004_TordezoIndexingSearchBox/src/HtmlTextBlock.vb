@@ -24,16 +24,16 @@ Public Class HtmlTextBlock : Inherits ContentControl
     Private Shared Sub OnHtmlTextPropertyChanged(ByVal d As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
 
         Dim tb As New TextBlock()
-        Dim boldcount As Boolean
+        Dim isBold As Boolean
 
         Dim matches As MatchCollection = _htmlRegExp.Matches(If(CStr(e.NewValue), String.Empty))
         For Each m As Match In matches
             Select Case m.Value
                 Case "<b>", "<B>"
                     ' Bold is on or off, not nested. One </b> ends bold even after two <b> tags.
-                    boldcount = True
+                    isBold = True
                 Case "</b>", "</B>"
-                    boldcount = False
+                    isBold = False
                 Case Else
                     ' In release builds, other tags are silently dropped. The assert fires only in
                     ' debug builds.
@@ -43,7 +43,7 @@ Public Class HtmlTextBlock : Inherits ContentControl
                     Else
                         ' Text is decoded after splitting on tags, so an entity such as &lt;
                         ' displays as "<" and is never read as a tag.
-                        If boldcount Then
+                        If isBold Then
                             tb.Inlines.Add(New Bold(New Run( _
                                 HttpUtility.HtmlDecode(m.Value))))
                         Else

@@ -60,7 +60,7 @@ Public Class SystemTrayWindow
         MyBase.WndProc(m)
 
         ' check if we got a hot key pressed.
-        If m.Msg = &H312 Then
+        If m.Msg = HotKey.WM_HOTKEY Then
             _searchWindow.Show()
         End If
     End Sub
