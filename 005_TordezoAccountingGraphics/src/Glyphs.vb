@@ -12,7 +12,7 @@ Public Class Glyphs
     ''' to "Tordezo.Accounting.Graphics." and must match the embedded file name exactly. The stream
     ''' stays open because the Image needs it.
     ''' </summary>
-    Private Shared Function GetImagesFromResource(ByVal name As String) As Image
+    Private Shared Function GetImageFromResource(ByVal name As String) As Image
         Return Image.FromStream(_executingAssembly.GetManifestResourceStream("Tordezo.Accounting.Graphics." + name))
     End Function
     ''' <summary>
@@ -20,27 +20,27 @@ Public Class Glyphs
     ''' </summary>
     Public Shared ReadOnly Property CustomForm() As Image
         Get
-            Return GetImagesFromResource("customform.png")
+            Return GetImageFromResource("customform.png")
         End Get
     End Property
     Public Shared ReadOnly Property CustomReport() As Image
         Get
-            Return GetImagesFromResource("customreport.png")
+            Return GetImageFromResource("customreport.png")
         End Get
     End Property
     Public Shared ReadOnly Property Designer() As Image
         Get
-            Return GetImagesFromResource("designer.png")
+            Return GetImageFromResource("designer.png")
         End Get
     End Property
     Public Shared ReadOnly Property Photo() As Image
         Get
-            Return GetImagesFromResource("photo.png")
+            Return GetImageFromResource("photo.png")
         End Get
     End Property
     Public Shared ReadOnly Property Info() As Image
         Get
-            Return GetImagesFromResource("info.png")
+            Return GetImageFromResource("info.png")
         End Get
     End Property
 End Class
