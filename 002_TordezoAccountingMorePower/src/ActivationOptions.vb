@@ -80,7 +80,7 @@ Public Class ActivationOptions
     End Sub
 
     Private Sub ActivationOptions_Load( ByVal sender As Object, ByVal e As System.EventArgs ) Handles Me.Load
-        Instances.Application.Utils.InitializeForm( Me, "Accounting" )
+        Instances.Application.Utils.InitializeForm( Me, Lang.Project )
 
         Me.LoadBackgroundStretching()
     End Sub

@@ -353,7 +353,7 @@ Public Class Features
         Else
             ' On mismatch nothing is written and the function returns False, with _lastSave left
             ' unchanged, so the caller's token is not replaced.
-            Instances.Application.ShowMessage(Instances.Resources.GetText("538", "Accounting"), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+            Instances.Application.ShowMessage(Instances.Resources.GetText(Lang.SaveConflict, Lang.Project), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
             Exit Function
         End If
 

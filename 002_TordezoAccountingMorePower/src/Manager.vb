@@ -223,9 +223,9 @@ Public Class Manager
             .HasValueList = True
             ' Maps the availability value bound from each feature to localized text. A value not
             ' in this list shows no mapped text.
-            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Free, Instances.Resources.GetText("534", "Accounting")))
-            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Include, Instances.Resources.GetText("535", "Accounting")))
-            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Unavailable, Instances.Resources.GetText("536", "Accounting")))
+            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Free, Instances.Resources.GetText(Lang.Free, Lang.Project)))
+            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Include, Instances.Resources.GetText(Lang.Include, Lang.Project)))
+            .ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem(FeatureAvailability.Unavailable, Instances.Resources.GetText(Lang.ToVerify, Lang.Project)))
         End With
         ' On ajoute ces colonnes pour faire fonctionner l"image"
         col = FeaturesGrid.RootTable.Columns.Add
@@ -798,7 +798,7 @@ Public Class Manager
 
 #Region "Events"
     Private Sub Manager_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Instances.Application.Utils.InitializeForm(Me, "Accounting")
+        Instances.Application.Utils.InitializeForm(Me, Lang.Project)
         ' The grid settings and columns must exist before LoadFeatures binds data and expands
         ' Groups(0).
         InitGrid()
@@ -883,7 +883,7 @@ Public Class Manager
             ' Without a current price, the user must agree to fetch one. Refusing, or having no
             ' connection, leaves the form open.
             If Not _priceAvailable Then
-                If Instances.Application.ShowMessage(Instances.Resources.GetText("507", "Accounting"), , System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                If Instances.Application.ShowMessage(Instances.Resources.GetText(Lang.MustCalculatePrice, Lang.Project), , System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
                     If Not UpdatePrice() Then
                         Exit Sub
                     End If
@@ -964,9 +964,9 @@ Public Class Manager
             If columnKey = "Enabled" Then
                 If FeaturesGrid.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.False Then
                     If Application.AppObject.AccountantCopyHelper.IsAccountantCopy Then
-                        System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText("539", "Accounting"), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+                        System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText(Lang.CannotToggleFeatureAccountantCopy, Lang.Project), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
                     Else
-                        System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText("526", "Accounting"), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+                        System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText(Lang.CannotToggleFeatureNotPowerUser, Lang.Project), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
                     End If
                 End If
             ElseIf columnKey = "Photo" Then
@@ -1084,7 +1084,7 @@ Public Class Manager
             ' is off is still allowed.
             If featureItem.CantDeactivate AndAlso featureItem.Enabled Then
                 e.Cancel = True
-                System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText("525", "Accounting"), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+                System.Windows.Forms.MessageBox.Show(Instances.Resources.GetText(Lang.CannotDeactivateFeature, Lang.Project), Instances.Application.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
             End If
         End If
     End Sub
