@@ -151,59 +151,59 @@ Public Class Feature
     ''' </summary>
     Friend Sub Load(ByVal element As Xml.XmlElement)
 
-        Dim a As Xml.XmlAttribute
-        For Each a In element.Attributes
+        Dim attribute As Xml.XmlAttribute
+        For Each attribute In element.Attributes
             Select Case True
-                Case string.Compare(a.Name, "ID", True) = 0
+                Case string.Compare(attribute.Name, "ID", True) = 0
                     ' Sets the Feature Ident.
-                    Me._featureID = CType(a.Value, FeatureID)
+                    Me._featureID = CType(attribute.Value, FeatureID)
 
-                Case string.Compare(a.Name, "Edition", True) = 0
+                Case string.Compare(attribute.Name, "Edition", True) = 0
                     ' Sets the Feature Edition.
-                    Me._edition = CType(a.Value, FeatureEdition)
+                    Me._edition = CType(attribute.Value, FeatureEdition)
 
-                Case string.Compare(a.Name, "EditionOption", True) = 0
+                Case string.Compare(attribute.Name, "EditionOption", True) = 0
                     ' Sets the Feature Edition Option.
-                    Me._editionOption = CType(a.Value, FeatureEdition)
+                    Me._editionOption = CType(attribute.Value, FeatureEdition)
 
                 ' Name, Category and Description pass through the language lookup. HelpContextID,
                 ' FeatureGUID and Version are stored as raw text.
-                Case string.Compare(a.Name, "Name", True) = 0
+                Case string.Compare(attribute.Name, "Name", True) = 0
                     ' Sets the Feature Name.
-                    Me._name = Instances.Application.Languages.GetLangFromXML(a.Value, True, Nothing)
+                    Me._name = Instances.Application.Languages.GetLangFromXML(attribute.Value, True, Nothing)
 
-                Case String.Compare(a.Name, "Category", True) = 0
+                Case String.Compare(attribute.Name, "Category", True) = 0
                     ' Sets the Feature Category.
-                    Me._category = Instances.Application.Languages.GetLangFromXML(a.Value, True, Nothing)
+                    Me._category = Instances.Application.Languages.GetLangFromXML(attribute.Value, True, Nothing)
 
-                Case String.Compare(a.Name, "Description", True) = 0
+                Case String.Compare(attribute.Name, "Description", True) = 0
                     ' Sets the Feature Descritpion.
-                    Me._description = Instances.Application.Languages.GetLangFromXML(a.Value, True, Nothing)
+                    Me._description = Instances.Application.Languages.GetLangFromXML(attribute.Value, True, Nothing)
 
-                Case string.Compare(a.Name, "HelpContextID", True) = 0
+                Case string.Compare(attribute.Name, "HelpContextID", True) = 0
                     ' Sets the Feature Help Context ID.
-                    Me._helpContextID = a.Value
+                    Me._helpContextID = attribute.Value
 
-                Case string.Compare(a.Name, "FeatureGUID", True) = 0
+                Case string.Compare(attribute.Name, "FeatureGUID", True) = 0
                     ' Sets the Feature GUID.
-                    Me._featureGUID = a.Value
+                    Me._featureGUID = attribute.Value
 
-                Case string.Compare(a.Name, "Version", True) = 0
+                Case string.Compare(attribute.Name, "Version", True) = 0
                     ' Sets the Version.
-                    Me._version = a.Value
+                    Me._version = attribute.Value
 
-                Case string.Compare(a.Name, "ExpertiseLevel", True) = 0
+                Case string.Compare(attribute.Name, "ExpertiseLevel", True) = 0
                     ' Sets the Expertise Level
-                    Me._expertiseLevel = CType(a.Value, FeatureExpertiseLevel)
+                    Me._expertiseLevel = CType(attribute.Value, FeatureExpertiseLevel)
 
                 ' The text must parse as a number. "1" and "-1" both give True, and "0" gives
                 ' False.
-                Case string.Compare(a.Name, "CantDeactivate", True) = 0
+                Case string.Compare(attribute.Name, "CantDeactivate", True) = 0
                     ' Sets if the Feature can not be deactivated,
-                    Me._cantDeactivate = CBool(Math.Abs(CInt(a.Value)))
+                    Me._cantDeactivate = CBool(Math.Abs(CInt(attribute.Value)))
 
             End Select
-        Next a
+        Next attribute
     End Sub
 
 #End Region

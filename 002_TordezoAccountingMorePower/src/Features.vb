@@ -298,27 +298,27 @@ Public Class Features
     ''' <param name="version">The only features which are avalaible for a version higher than this will be selected</param>
     ''' <returns>A collection ofcdFeatures</returns>
     Friend Function GetFeaturesFiltered(ByVal version As String) As Microsoft.VisualBasic.Collection
-        Dim options As New Microsoft.VisualBasic.Collection
+        Dim filteredFeatures As New Microsoft.VisualBasic.Collection
         Dim feature As Feature
-        Dim isHigher As Boolean
+        Dim matchesVersion As Boolean
 
         For Each feature In Me
             ' An empty version selects every feature. In LowerOrEqual mode features at or below
             ' the version are selected.
             If version = "" Then
-                isHigher = True
+                matchesVersion = True
             ElseIf _versionMode = VersionMode.OverOrEqual Then
-                isHigher = Double.Parse(feature.Version, System.Globalization.CultureInfo.InvariantCulture) >= Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
+                matchesVersion = Double.Parse(feature.Version, System.Globalization.CultureInfo.InvariantCulture) >= Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
             Else
-                isHigher = Double.Parse(feature.Version, System.Globalization.CultureInfo.InvariantCulture) <= Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
+                matchesVersion = Double.Parse(feature.Version, System.Globalization.CultureInfo.InvariantCulture) <= Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
             End If
 
-            If isHigher Then
-                options.Add(feature)
+            If matchesVersion Then
+                filteredFeatures.Add(feature)
             End If
         Next
 
-        Return options
+        Return filteredFeatures
     End Function
     ''' <summary>
     ''' List of all feature IDs

@@ -409,15 +409,15 @@ Public Class Manager
         ' makes OKUIButton_Click stop.
         If IsInternetConnectionAvailable() Then
             Dim doc As XmlDocument
-            Dim redirectUrl As String
+            Dim upgradeInfos As String
             Dim upgradableFeatures As New com.tordezo.www.UpgradableFeatures
 
-            redirectUrl = upgradableFeatures.GetUpgradeInfos(Instances.Application.Licensing.ProductInfo.Customer.ToString, GetUpdatePriceInputData())
+            upgradeInfos = upgradableFeatures.GetUpgradeInfos(Instances.Application.Licensing.ProductInfo.Customer.ToString, GetUpdatePriceInputData())
 
             doc = New XmlDocument
             ' Resources referenced by the response are not fetched while it is loaded.
             doc.XmlResolver = Nothing
-            doc.LoadXml(redirectUrl)
+            doc.LoadXml(upgradeInfos)
 
             Dim price As Decimal
             ' The response root either carries a "text" attribute, meaning a message and a "url"

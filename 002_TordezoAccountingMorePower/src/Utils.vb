@@ -210,13 +210,13 @@ Public Class Utils
         Dim higher As FeatureEdition = FeatureEdition.None
         For Each feature As Feature In features
             If feature.Enabled Then
-                Dim option1 As FeatureEdition
+                Dim edition As FeatureEdition
                 If feature.EditionOption = FeatureEdition.None OrElse Not useEditionOptions Then
-                    option1 = feature.Edition
+                    edition = feature.Edition
                 Else
-                    option1 = feature.EditionOption
+                    edition = feature.EditionOption
                 End If
-                If CompareEdition(option1, higher) = CompareEditionResult.Higher Then higher = option1
+                If CompareEdition(edition, higher) = CompareEditionResult.Higher Then higher = edition
             End If
         Next
         Return higher
@@ -326,13 +326,13 @@ Public Class Utils
     ''' 20160229 copied from Foundation
     ''' </summary>
     Public Shared Function GetAmountFromString(ByVal amount As String) As Decimal
-        Dim [global] As DynaUtils.CLocaleInfo = New DynaUtils.CLocaleInfo
+        Dim localeInfo As DynaUtils.CLocaleInfo = New DynaUtils.CLocaleInfo
 
         ' The input is assumed to use "." as its decimal mark. When the user locale uses
         ' another mark, the dot is swapped before CDec. With ",", "12.50" becomes "12,50",
         ' which parses as 12.5. Text that still cannot be parsed throws InvalidCastException.
-        If CStr([global].GetUserLocaleInfo(DynaUtils.LocaleInfoTypeEnum.phxDecimal)) <> "." Then
-            Return CDec(Replace(amount, ".", CStr([global].GetUserLocaleInfo(DynaUtils.LocaleInfoTypeEnum.phxDecimal))))
+        If CStr(localeInfo.GetUserLocaleInfo(DynaUtils.LocaleInfoTypeEnum.phxDecimal)) <> "." Then
+            Return CDec(Replace(amount, ".", CStr(localeInfo.GetUserLocaleInfo(DynaUtils.LocaleInfoTypeEnum.phxDecimal))))
         Else
             Return CDec(amount)
         End If
