@@ -58,10 +58,7 @@ Public Class Manager
     ''' stream, and Image.FromStream then throws.
     ''' </summary>
     Private Shared Function GetImageFromResource(ByVal name As String) As Image
-        Dim assembly1 As Assembly
-        assembly1 = Assembly.GetExecutingAssembly()
-
-        Return Image.FromStream(assembly1.GetManifestResourceStream("Tordezo.Accounting.MorePower." & name))
+        Return Image.FromStream(Assembly.GetExecutingAssembly().GetManifestResourceStream("Tordezo.Accounting.MorePower." & name))
     End Function
 
     ''' <summary>
@@ -548,10 +545,10 @@ Public Class Manager
 
         ' The root's first child must carry baseprice. GetNamedItem returns Nothing otherwise, and
         ' reading .Value throws.
-        price = GetAmountFromString(CStr(doc.FirstChild.FirstChild.Attributes.GetNamedItem("baseprice").Value))
+        price = GetAmountFromString(doc.FirstChild.FirstChild.Attributes.GetNamedItem("baseprice").Value)
         ' For example, a baseprice of 100 with option prices 25 and 40 gives 165.
         For Each featureElt In doc.GetElementsByTagName("AdditionalFeature")
-            price += GetAmountFromString(CStr(featureElt.GetAttribute("price")))
+            price += GetAmountFromString(featureElt.GetAttribute("price"))
         Next
 
         Return price
@@ -1041,12 +1038,10 @@ Public Class Manager
 
     Private Sub ChangeLevelLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ChangeLevelLinkLabel.LinkClicked
         Dim modeDialog As New FeaturesMode
-        Dim doExpertiseModeChange As Boolean
 
         modeDialog.ExpertiseMode = _expertiseMode
         modeDialog.Features = _features
-        doExpertiseModeChange = modeDialog.Display(False)
-        If doExpertiseModeChange Then
+        If modeDialog.Display(False) Then
             _features = modeDialog.Features
             _features.RefreshAvailabilities()
             _expertiseMode = modeDialog.ExpertiseMode
