@@ -48,11 +48,11 @@ Public Module PriceService
             Dim names As New XmlNamespaceManager(envelope.NameTable)
             names.AddNamespace("soap", SoapNamespace)
             names.AddNamespace("t", ServiceNamespace)
-            Dim call1 As XmlNode = envelope.SelectSingleNode("/soap:Envelope/soap:Body/t:GetUpgradeInfos", names)
-            If call1 Is Nothing Then Throw New InvalidOperationException("The body holds no GetUpgradeInfos element.")
+            Dim operation As XmlNode = envelope.SelectSingleNode("/soap:Envelope/soap:Body/t:GetUpgradeInfos", names)
+            If operation Is Nothing Then Throw New InvalidOperationException("The body holds no GetUpgradeInfos element.")
 
-            Dim custID As String = InnerTextOf(call1.SelectSingleNode("t:CustID", names))
-            result = GetUpgradeInfos(InnerTextOf(call1.SelectSingleNode("t:data", names)), priceListFile)
+            Dim custID As String = InnerTextOf(operation.SelectSingleNode("t:CustID", names))
+            result = GetUpgradeInfos(InnerTextOf(operation.SelectSingleNode("t:data", names)), priceListFile)
             Console.WriteLine("GetUpgradeInfos CustID=" & custID & " -> " & result)
         Catch ex As Exception
             fault = ex.Message
