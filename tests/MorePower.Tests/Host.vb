@@ -101,7 +101,7 @@ Friend Module Host
     ''' <summary>Clicks the check box of the feature's row in the manager's grid, as the user does.</summary>
     Friend Sub Tick(ByVal form As Form, ByVal id As Integer)
         Dim grid As GridEX = [Select](form, id)
-        Dim click As New DataGridViewCellMouseEventArgs(CType(grid, DataGridView).Columns("Enabled").Index, grid.CurrentRow.Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Dim click As New DataGridViewCellMouseEventArgs(grid.Columns("Enabled").Index, grid.CurrentRow.Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {click})
     End Sub
 
