@@ -61,9 +61,9 @@ Public Class DownloadManager
             Return False
         End If
         Try
-            Dim J As BG_JOB_STATE
-            Job.GetState(J)
-            Select Case J
+            Dim State As BG_JOB_STATE
+            Job.GetState(State)
+            Select Case State
                 Case BG_JOB_STATE.BG_JOB_STATE_ERROR
                     JobState = JobStateEnum.DownloadError
                     Job.Complete()
@@ -98,9 +98,9 @@ Public Class DownloadManager
         If Job Is Nothing Then
             Return ""
         End If
-        Dim P As _BG_JOB_PROGRESS
+        Dim Progress As _BG_JOB_PROGRESS
         Try
-            Job.GetProgress(P)
+            Job.GetProgress(Progress)
         Catch ex As Exception
             Manager.Trace(ex.ToString, "DownloadManager.GetJobProgress", False, False)
             Throw
@@ -110,17 +110,17 @@ Public Class DownloadManager
                 Job = Nothing
             End If
         End Try
-        Return String.Format("{0}/{1} bytes transferred", P.BytesTransferred, P.BytesTotal)
+        Return String.Format("{0}/{1} bytes transferred", Progress.BytesTransferred, Progress.BytesTotal)
     End Function
 
     Private Function GetJob(ByVal JobID As String) As BITSLib.IBackgroundCopyJob
         If JobID.Length > 0 Then
-            Dim J As IBackgroundCopyJob = Nothing
+            Dim Job As IBackgroundCopyJob = Nothing
             Dim Id As System.Guid = System.Guid.Empty
             Id = New System.Guid(JobID)
             Try
-                m_Manager.GetJob(Id, J)
-                Return J
+                m_Manager.GetJob(Id, Job)
+                Return Job
             Catch COMExc As System.Runtime.InteropServices.COMException
                 Try
                     If COMExc.ErrorCode = -2145386495 Then

@@ -16,16 +16,16 @@ Public Class InstallManager
     End Sub
 
     Public Function GetProductVersion(ByVal ProductCode As Guid) As Version
-        Dim S As MSI.Session = GetProductSession(GetActualProductCode(ProductCode.ToString("B")))
-        If S Is Nothing Then
+        Dim ProductSession As MSI.Session = GetProductSession(GetActualProductCode(ProductCode.ToString("B")))
+        If ProductSession Is Nothing Then
             Return Nothing
         End If
-        Dim V As Version = New Version(S.ProductProperty("ProductVersion"))
-        If S IsNot Nothing Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(S)
-            S = Nothing
+        Dim ProductVersion As Version = New Version(ProductSession.ProductProperty("ProductVersion"))
+        If ProductSession IsNot Nothing Then
+            Runtime.InteropServices.Marshal.ReleaseComObject(ProductSession)
+            ProductSession = Nothing
         End If
-        Return V
+        Return ProductVersion
     End Function
 
     ''' <summary>
@@ -92,12 +92,12 @@ Public Class InstallManager
     ''' <returns>True if installed false if not installed or error occured</returns>
     ''' <remarks></remarks>
     Public Function IsProductInstalled(ByVal ProductCode As Guid) As Boolean
-        Dim S As MSI.Session = GetProductSession(GetActualProductCode(ProductCode.ToString("B")))
-        If S Is Nothing Then
+        Dim ProductSession As MSI.Session = GetProductSession(GetActualProductCode(ProductCode.ToString("B")))
+        If ProductSession Is Nothing Then
             Return False
         End If
-        Runtime.InteropServices.Marshal.ReleaseComObject(S)
-        S = Nothing
+        Runtime.InteropServices.Marshal.ReleaseComObject(ProductSession)
+        ProductSession = Nothing
         Return True
     End Function
 
@@ -109,20 +109,20 @@ Public Class InstallManager
     ''' <returns>True if patch is installed false otherwise</returns>
     ''' <remarks></remarks>
     Public Function IsPatchInstalled(ByVal ProductCode As Guid, ByVal PatchCode As Guid) As Boolean
-        Dim S As MSI.StringList = GetProductPatches(GetActualProductCode(ProductCode.ToString("B")))
-        If S Is Nothing Then
+        Dim PatchList As MSI.StringList = GetProductPatches(GetActualProductCode(ProductCode.ToString("B")))
+        If PatchList Is Nothing Then
             Return False
         End If
-        Dim P As String = PatchCode.ToString("B").ToLower(System.Globalization.CultureInfo.InvariantCulture)
-        For Each Patch As String In S
-            If Patch.ToLower(System.Globalization.CultureInfo.InvariantCulture).CompareTo(P) = 0 Then
-                Runtime.InteropServices.Marshal.ReleaseComObject(S)
-                S = Nothing
+        Dim LowerPatchCode As String = PatchCode.ToString("B").ToLower(System.Globalization.CultureInfo.InvariantCulture)
+        For Each Patch As String In PatchList
+            If Patch.ToLower(System.Globalization.CultureInfo.InvariantCulture).CompareTo(LowerPatchCode) = 0 Then
+                Runtime.InteropServices.Marshal.ReleaseComObject(PatchList)
+                PatchList = Nothing
                 Return True
             End If
         Next
-        Runtime.InteropServices.Marshal.ReleaseComObject(S)
-        S = Nothing
+        Runtime.InteropServices.Marshal.ReleaseComObject(PatchList)
+        PatchList = Nothing
         Return False
     End Function
 
@@ -139,15 +139,15 @@ Public Class InstallManager
     End Function
 
     Private Shared Function InstallPackage(ByVal Arguments As String, ByRef Reboot As Boolean) As Boolean
-        Dim P As New System.Diagnostics.Process
-        P.StartInfo.FileName = "msiexec.exe"
-        P.StartInfo.Arguments = String.Format("{0} /l*! ""{1}""", Arguments, Updates.Manager.InstallLogFilePath)
-        P.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        P.EnableRaisingEvents = True
-        If P.Start() Then
-            P.WaitForExit()
-            Dim Result As Integer = P.ExitCode
-            P.Close()
+        Dim Msiexec As New System.Diagnostics.Process
+        Msiexec.StartInfo.FileName = "msiexec.exe"
+        Msiexec.StartInfo.Arguments = String.Format("{0} /l*! ""{1}""", Arguments, Updates.Manager.InstallLogFilePath)
+        Msiexec.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        Msiexec.EnableRaisingEvents = True
+        If Msiexec.Start() Then
+            Msiexec.WaitForExit()
+            Dim Result As Integer = Msiexec.ExitCode
+            Msiexec.Close()
             Select Case Result
                 Case 0
                     Return True
@@ -209,21 +209,21 @@ Public Class InstallManager
     End Function
 
     Private Function GetActualProductCode(ByVal ProductCode As String) As String
-        Dim S As MSI.Session = Nothing
+        Dim ProductSession As MSI.Session = Nothing
         Try
-            S = Me.m_Installer.OpenProduct(ProductCode)
+            ProductSession = Me.m_Installer.OpenProduct(ProductCode)
         Catch ex As Exception
         End Try
-        If S Is Nothing Then
-            Dim RP As MSI.StringList = Me.GetRelatedProducts(ProductCode)
-            If RP IsNot Nothing AndAlso RP.Count > 0 Then
-                Return RP.Item(0)
+        If ProductSession Is Nothing Then
+            Dim RelatedProducts As MSI.StringList = Me.GetRelatedProducts(ProductCode)
+            If RelatedProducts IsNot Nothing AndAlso RelatedProducts.Count > 0 Then
+                Return RelatedProducts.Item(0)
             Else
                 Return ""
             End If
         Else
-            Runtime.InteropServices.Marshal.ReleaseComObject(S)
-            S = Nothing
+            Runtime.InteropServices.Marshal.ReleaseComObject(ProductSession)
+            ProductSession = Nothing
             Return ProductCode
         End If
     End Function

@@ -189,14 +189,14 @@ Partial Public Class UpdateItem
 
     Public Sub New(ByVal FileName As String)
         If File.Exists(FileName) Then
-            Dim d As New Xml.XmlDocument()
+            Dim Document As New Xml.XmlDocument()
             Try
-                d.Load(FileName)
+                Document.Load(FileName)
             Catch ex As Exception
                 Updates.Manager.Trace(ex.ToString(), "UpdateItem.New", False, False)
                 Exit Sub
             End Try
-            Initialize(d.DocumentElement)
+            Initialize(Document.DocumentElement)
         End If
     End Sub
 
@@ -220,8 +220,8 @@ Partial Public Class UpdateItem
 
         Else
             'We do no use BITS, so revert to http asyncronous download
-            Dim d As New UpdatesDownloadProgress()
-            d.Display(Me)
+            Dim ProgressForm As New UpdatesDownloadProgress()
+            ProgressForm.Display(Me)
         End If
     End Sub
 

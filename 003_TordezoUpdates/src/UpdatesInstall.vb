@@ -90,7 +90,7 @@ Public Class UpdatesInstall
 
     Private Sub InstallUpdates()
 
-        Dim uD As UpdateProgressDelegate = New UpdateProgressDelegate(AddressOf UpdateProgress)
+        Dim progressDisplay As UpdateProgressDelegate = New UpdateProgressDelegate(AddressOf UpdateProgress)
         Dim displayInfo As DialogResult
         Dim delayDisplay As DisplayProgressListDelegate = New DisplayProgressListDelegate(AddressOf DisplayProgressList)
         Dim Params(1) As Object
@@ -106,7 +106,7 @@ Public Class UpdatesInstall
             ReDim Params(1)
             Params(0) = String.Format(Updates.Manager("InstallingUpdate"), upd.Description)
             Params(1) = Position
-            MyBase.BeginInvoke(uD, Params)
+            MyBase.BeginInvoke(progressDisplay, Params)
 
             Try
 
@@ -155,7 +155,7 @@ Public Class UpdatesInstall
         Params(0) = Updates.Manager("UpdatesComplete")
         ' Count equals prgProgress.Maximum, which is what makes UpdateProgress close the form.
         Params(1) = Me.m_Updates.Count
-        MyBase.BeginInvoke(uD, Params)
+        MyBase.BeginInvoke(progressDisplay, Params)
 
     End Sub
 

@@ -69,15 +69,15 @@ Friend NotInheritable Class Updater
     Public Sub SetInstalled(ByVal Code As String, ByVal Version As String, ParamArray Patches As String())
         Dim Store As New XmlDocument()
         Store.LoadXml("<Installer />")
-        Dim P As XmlElement = Store.CreateElement("Product")
-        P.SetAttribute("Code", Code)
-        P.SetAttribute("UpgradeCode", EditorUpgradeCode)
-        P.SetAttribute("Version", Version)
-        P.SetAttribute("Name", "Tordezo Sample Editor")
+        Dim Installed As XmlElement = Store.CreateElement("Product")
+        Installed.SetAttribute("Code", Code)
+        Installed.SetAttribute("UpgradeCode", EditorUpgradeCode)
+        Installed.SetAttribute("Version", Version)
+        Installed.SetAttribute("Name", "Tordezo Sample Editor")
         For Each PatchCode As String In Patches
-            P.AppendChild(Store.CreateElement("Patch")).Attributes.Append(Store.CreateAttribute("Code")).Value = PatchCode
+            Installed.AppendChild(Store.CreateElement("Patch")).Attributes.Append(Store.CreateAttribute("Code")).Value = PatchCode
         Next
-        Store.DocumentElement.AppendChild(P)
+        Store.DocumentElement.AppendChild(Installed)
         Directory.CreateDirectory(Path.Combine(Root, "msi"))
         Store.Save(Path.Combine(Root, "msi", "products.xml"))
     End Sub
