@@ -122,9 +122,9 @@ Public Class UpdatesDownloadList
 	End Sub
 
 	Private Sub btnLater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLater.Click
-		Dim oSettingsForm As New UpdatesLater
+		Dim oLaterForm As New UpdatesLater
 
-		If oSettingsForm.Display() Then
+		If oLaterForm.Display() Then
 			m_Result = False
 			Me.Close()
 		End If

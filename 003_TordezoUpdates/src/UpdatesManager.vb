@@ -723,7 +723,7 @@ Public Class UpdatesManager
         ' or if the user does not need to be asked.
 
         Dim UpdateList As New UpdatesDownloadList
-        Dim fCanDownload As Boolean
+        Dim fHasDownloaded As Boolean
         Dim updatesList As ArrayList = Me.m_Updates
         If Not Me.m_NotifyBeforeDownload OrElse UpdateList.Display(updatesList) Then
             ' Only if the user does not need prompting for updates, or prompted and 
@@ -737,14 +737,14 @@ Public Class UpdatesManager
                     Update.Download()
 
                     If Update.IsDownloaded Then
-                        fCanDownload = True
+                        fHasDownloaded = True
                     End If
                 End If
             Next Update
 
             ' One downloaded update is enough to offer installation, even if other downloads
             ' failed.
-            If fCanDownload Then
+            If fHasDownloaded Then
                 ' One file has been downloaded. This means that whether it was the full or partial
                 ' set of updates to be downloaded, is not an issue - as long as some update has been
                 ' downloaded it means the user can install them.
