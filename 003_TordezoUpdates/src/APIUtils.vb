@@ -17,7 +17,7 @@ Public NotInheritable Class APIUtils
         ''' <summary>
         ''' 2 Or 4 = 6, a forced reboot. It is the default flag of ShutDownSystem.
         ''' </summary>
-        EWX_RESET = 2 Or 4
+        EWX_RESET = EWX_REBOOT Or EWX_FORCE
     End Enum
 
     <Flags()> _

@@ -1092,15 +1092,15 @@ Public Class UpdatesManager
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Select Case m.Msg
-            ' WM_COPYDATA from a second instance. The text is only stored here, and &H402
-            ' (WM_USER + 2) is posted to this window. Parsing then runs after the sender's
-            ' SendMessage has returned. A second WM_COPYDATA that arrives before the post is
-            ' handled overwrites the stored text.
-            Case &H4A ' WM_COPYDATA
+            ' WM_COPYDATA from a second instance. The text is only stored here, and
+            ' WM_PROCESS_CALLBACK (WM_USER + 2) is posted to this window. Parsing then runs
+            ' after the sender's SendMessage has returned. A second WM_COPYDATA that arrives
+            ' before the post is handled overwrites the stored text.
+            Case APIUtils.WM_COPYDATA
                 ' Read message and keep it in a member until the arguments get parsed.
                 m_ReceivedArguments = APIUtils.ReceiveCopyDataMessage(m)
-                APIUtils.PostMessage(Me.Handle, &H402, New IntPtr(0), New IntPtr(0))
-            Case &H402 ' Set arguments
+                APIUtils.PostMessage(Me.Handle, APIUtils.WM_PROCESS_CALLBACK, New IntPtr(0), New IntPtr(0))
+            Case APIUtils.WM_PROCESS_CALLBACK ' Set arguments
                 ' Handle arguments.
                 If m_ReceivedArguments <> "" Then
                     ProcessArguments(m_ReceivedArguments)
