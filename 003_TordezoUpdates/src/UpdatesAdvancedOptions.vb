@@ -39,7 +39,7 @@ Public Class UpdatesAdvancedOptions
             Location = m_Location
             ' Background transfer is reported only when the system supports it, so a stored True
             ' comes back False on systems without support.
-            UseBackgroundTransfer = CBool(Manager.IsBITSSupported AndAlso m_UseBackgroundTransfer)
+            UseBackgroundTransfer = Manager.IsBITSSupported AndAlso m_UseBackgroundTransfer
         End If
 
         Return m_Result
@@ -64,7 +64,7 @@ Public Class UpdatesAdvancedOptions
         Dim FolderBrowse As FolderBrowserDialog = New FolderBrowserDialog
 
         'set properties
-        FolderBrowse.Description = CStr(Manager("FileBrowserDialogDescription"))
+        FolderBrowse.Description = Manager("FileBrowserDialogDescription")
         FolderBrowse.ShowNewFolderButton = True
 
         ' Preselect only a folder that exists.
