@@ -116,8 +116,7 @@ Public Class DownloadManager
     Private Function GetJob(ByVal JobID As String) As BITSLib.IBackgroundCopyJob
         If JobID.Length > 0 Then
             Dim Job As IBackgroundCopyJob = Nothing
-            Dim Id As System.Guid = System.Guid.Empty
-            Id = New System.Guid(JobID)
+            Dim Id As New System.Guid(JobID)
             Try
                 m_Manager.GetJob(Id, Job)
                 Return Job

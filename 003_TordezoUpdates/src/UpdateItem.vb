@@ -236,7 +236,6 @@ Partial Public Class UpdateItem
             Case UpdateKind.Patch
                 MSIFile = ExtractPackage(String.Empty)
                 If MSIFile.Length > 0 Then
-                    im = New InstallManager()
                     Install = InstallManager.InstallPatch(MSIFile, Reboot, m_Properties)
                     RemovePackage()
                     Return Install
@@ -246,7 +245,6 @@ Partial Public Class UpdateItem
             Case UpdateKind.NewInstallation
                 MSIFile = ExtractPackage(String.Empty)
                 If MSIFile.Length > 0 Then
-                    im = New InstallManager()
                     Install = InstallManager.InstallProduct(MSIFile, Reboot, m_Properties)
                     RemovePackage()
                     Return Install
@@ -263,7 +261,6 @@ Partial Public Class UpdateItem
                 If MSIFile.Length > 0 AndAlso im.UnInstallProduct(m_MSIProductCode.ToString("B"), InstallSource, Reboot) Then
                     If InstallSource <> "" Then MSIFile = ExtractPackage(InstallSource)
                     If MSIFile.Length > 0 Then
-                        im = New InstallManager()
                         Install = InstallManager.InstallProduct(MSIFile, Reboot, m_Properties)
                         RemovePackage()
                         Return Install

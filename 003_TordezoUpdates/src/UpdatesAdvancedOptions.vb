@@ -118,8 +118,6 @@ Public Class UpdatesAdvancedOptions
     Private Sub lnkView_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkView.LinkClicked
 
         If Directory.Exists(txtLocation.Text) = True Then
-            Dim Explorer As Diagnostics.Process = New Diagnostics.Process
-
             Diagnostics.Process.Start(txtLocation.Text)
         Else
             MessageBox.Show(Manager.Message("FolderDoesNotExist"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)

@@ -162,9 +162,7 @@ Public Class UpdatesInstall
     Private Function DisplayProgressList(ByVal processList As ArrayList) As DialogResult
 
         Dim processesForm As RunningProcesses = New RunningProcesses()
-        Dim Result As DialogResult = DialogResult.Retry
-
-        Result = processesForm.Display(processList)
+        Dim Result As DialogResult = processesForm.Display(processList)
         processesForm.Close()
         processesForm.Dispose()
         Return Result

@@ -396,7 +396,6 @@ Public Class UpdatesManager
             ' In order not to take recursion any further, first call UpdatesSettings.InitializeSettings
             ' shared method to re-initialize Installation defaults. Then proceed to LoadConfig without
             ' looking back to this clause.
-            Dim settingsForm As New UpdatesSettings
             ' The next call only leaves this branch if InitializeSettings writes the config
             ' file. If the file is still missing while m_Advertise is set, LoadConfig comes
             ' back here again.
@@ -611,8 +610,7 @@ Public Class UpdatesManager
         ' Index 0 is the executable path. Tokens that match no switch are skipped, so the
         ' extra pieces a path with spaces splits into fall through, unless one of them equals
         ' a switch.
-        Dim start As Integer = 1
-        For index As Integer = start To Arguments.Length - 1
+        For index As Integer = 1 To Arguments.Length - 1
             Select Case Arguments(index).ToLower(Globalization.CultureInfo.InvariantCulture)
                 Case "/config"
                     Config = True
@@ -854,13 +852,12 @@ Public Class UpdatesManager
             ' plus the 128-byte ANSI service pack buffer give 148. GetVersionExA checks this
             ' field against the size it expects.
             info.dwOSVersionInfoSize = 148
-            Dim return_value As Short = GetVersionExA(info)
+            GetVersionExA(info)
             ' szCSDVersion holds text such as "Service Pack 3", which becomes "3" and then 3.
             ' An empty string or any other wording fails to parse and counts as 0.
             Dim servicePackVersionString As String = info.szCSDVersion.Replace("Service Pack ", String.Empty)
             Try
-                Dim servicePackNumber As Integer = Integer.Parse(servicePackVersionString)
-                Return servicePackNumber
+                Return Integer.Parse(servicePackVersionString)
             Catch ex As Exception
                 Return 0
             End Try
