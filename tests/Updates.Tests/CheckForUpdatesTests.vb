@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Xml
 Imports Xunit
 
-''' <summary>Job 1: check for updates (RetrieveUpdates, then each update's kind, as ProcessUpdates does).</summary>
+''' <summary>Checking for updates (RetrieveUpdates, then each update's kind, as ProcessUpdates does).</summary>
 <Collection("Updater")>
 Public Class CheckForUpdatesTests
 

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports System.Xml
 Imports Xunit
 
-''' <summary>Jobs 2 to 8: download, install, restart, Later, Settings.</summary>
+''' <summary>Download, install, restart, Later, Settings and arguments from a second start.</summary>
 <Collection("Updater")>
 Public Class JobsTests
 

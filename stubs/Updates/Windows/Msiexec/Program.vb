@@ -1,6 +1,6 @@
 ' Stand-in for msiexec.exe: /i <package>, /p <package> and /x <product code>, with /q.. and /l*[!] <log>
 ' and NAME=value properties (INSTALLDIR or TARGETDIR places a product's files). Packages are plain XML
-' files (see stubs/Updates/Windows/sample-packages/README.md); the result goes into the product store
+' files (as in stubs/Updates/Windows/sample-packages); the result goes into the product store
 ' that the MSI stand-in reads, and the exit code is the one the package names (0, 3010 or a failure).
 Imports MSI
 
