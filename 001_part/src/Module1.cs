@@ -3002,7 +3002,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe std.fc* StyleDequeConstIteratorConstruct(std.fc* to, std.fc* from)
+    internal static unsafe std.fc* StyleDequeIteratorConstruct(std.fc* to, std.fc* from)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
@@ -3078,7 +3078,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe std.fb* StyleDequeIteratorConstruct(std.fb* to, std.fb* _Right)
+    internal static unsafe std.fb* StyleDequeConstIteratorConstruct(std.fb* to, std.fb* _Right)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
@@ -3160,7 +3160,7 @@ internal unsafe partial class Module1
     {
     }
 
-    internal static unsafe std.fc* StyleDequeConstIteratorConstruct(std.fc* retval, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.fc* StyleDequeIteratorConstruct(std.fc* retval, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)retval = 0;
         if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
@@ -3176,12 +3176,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe RtfStyle* StyleDequeConstIteratorValue(std.fc* pThis)
+    internal static unsafe RtfStyle* StyleDequeIteratorValue(std.fc* pThis)
     {
         return awc((std.fb*)pThis);
     }
 
-    internal static unsafe std.fb* StyleDequeIteratorConstruct(std.fb* retval, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.fb* StyleDequeConstIteratorConstruct(std.fb* retval, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)retval = 0;
         if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
@@ -3299,7 +3299,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)_Dest + 4) = *(int*)_Src;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleIteratorCategory(std.random_access_iterator_tag* retval, std.fb* param)
+    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorCategory(std.random_access_iterator_tag* retval, std.fb* param)
     {
         return retval;
     }
@@ -3352,7 +3352,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 4) = (int)_Base;
     }
 
-    internal static unsafe int StyleConstIteratorDifference(std.fc* left, std.fb* right)
+    internal static unsafe int StyleIteratorDifference(std.fc* left, std.fb* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3366,7 +3366,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StyleIteratorNotEqual(std.fb* left, std.fb* right)
+    internal static unsafe bool StyleConstIteratorNotEqual(std.fb* left, std.fb* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3377,7 +3377,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe int StyleIteratorDifference(std.fb* left, std.fb* right)
+    internal static unsafe int StyleConstIteratorDifference(std.fb* left, std.fb* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3391,7 +3391,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StyleIteratorEquals(std.fb* left, std.fb* right)
+    internal static unsafe bool StyleConstIteratorEquals(std.fb* left, std.fb* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3429,7 +3429,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe std.fi* UncheckedStyleConstIteratorConstruct(std.fi* to, std.fi* from)
+    internal static unsafe std.fi* UncheckedStyleIteratorConstruct(std.fi* to, std.fi* from)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
@@ -3443,7 +3443,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe std.fh* UncheckedStyleIteratorConstruct(std.fh* to, std.fh* _Right)
+    internal static unsafe std.fh* UncheckedStyleConstIteratorConstruct(std.fh* to, std.fh* _Right)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
@@ -3465,7 +3465,7 @@ internal unsafe partial class Module1
         *(int*)_Off = *(int*)_Off + (int)num4;
     }
 
-    internal static unsafe std.fh* UncheckStyleIterator(std.fh* retval, std.fb* _It)
+    internal static unsafe std.fh* UncheckStyleConstIterator(std.fh* retval, std.fb* _It)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3473,12 +3473,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleIteratorPairCategory(std.random_access_iterator_tag* retval, std.fb* param, std.fc* param0)
+    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorPairCategory(std.random_access_iterator_tag* retval, std.fb* param, std.fc* param0)
     {
         return retval;
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.fb* param, std.fc* param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.fb* param, std.fc* param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
@@ -3490,7 +3490,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe std.fi* UncheckStyleConstIterator(std.fi* retval, std.fc* _It)
+    internal static unsafe std.fi* UncheckStyleIterator(std.fi* retval, std.fc* _It)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3498,12 +3498,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorPairCategory(std.random_access_iterator_tag* retval, std.fc* param, std.fc* param0)
+    internal static unsafe std.random_access_iterator_tag* StyleIteratorPairCategory(std.random_access_iterator_tag* retval, std.fc* param, std.fc* param0)
     {
         return retval;
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.fc* param, std.fc* param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.fc* param, std.fc* param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
@@ -3530,21 +3530,21 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int UncheckedStyleIteratorDifference(std.fh* left, std.fh* right)
+    internal static unsafe int UncheckedStyleConstIteratorDifference(std.fh* left, std.fh* right)
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
         return (int)((num <= num2) ? (num2 - num) : (num2 - num));
     }
 
-    internal static unsafe int UncheckedStyleConstIteratorDifference(std.fi* left, std.fh* right)
+    internal static unsafe int UncheckedStyleIteratorDifference(std.fi* left, std.fh* right)
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
         return (int)((num <= num2) ? (num2 - num) : (num2 - num));
     }
 
-    internal static unsafe std.fh* UncheckStyleIteratorTagged(std.fh* retval, std.fb* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe std.fh* UncheckStyleConstIteratorTagged(std.fh* retval, std.fb* _It, std._Different_checked_iterator_base_type_tag param)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3552,7 +3552,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fi* UncheckStyleConstIteratorTagged(std.fi* retval, std.fc* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe std.fi* UncheckStyleIteratorTagged(std.fi* retval, std.fc* _It, std._Different_checked_iterator_base_type_tag param)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3574,7 +3574,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe std.fi* StyleConstIteratorUnchecked(std.fc* _It, std.fi* retval)
+    internal static unsafe std.fi* StyleIteratorUnchecked(std.fc* _It, std.fi* retval)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3582,7 +3582,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fh* StyleIteratorUnchecked(std.fb* _It, std.fh* retval)
+    internal static unsafe std.fh* StyleConstIteratorUnchecked(std.fb* _It, std.fh* retval)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3590,36 +3590,36 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fh* UncheckedStyleIteratorIncrement(std.fh* pThis)
+    internal static unsafe std.fh* UncheckedStyleConstIteratorIncrement(std.fh* pThis)
     {
         *(int*)((byte*)pThis + 8) += 1;
         return pThis;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool UncheckedStyleIteratorNotEqual(std.fh* left, std.fh* right)
+    internal static unsafe bool UncheckedStyleConstIteratorNotEqual(std.fh* left, std.fh* right)
     {
         return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe RtfStyle* UncheckedStyleConstIteratorValue(std.fi* pThis)
+    internal static unsafe RtfStyle* UncheckedStyleIteratorValue(std.fi* pThis)
     {
         return ayr((std.fh*)pThis);
     }
 
-    internal static unsafe std.fi* UncheckedStyleConstIteratorIncrement(std.fi* pThis)
+    internal static unsafe std.fi* UncheckedStyleIteratorIncrement(std.fi* pThis)
     {
         *(int*)((byte*)pThis + 8) += 1;
         return pThis;
     }
 
-    internal static unsafe std.fi* UncheckedStyleConstIteratorDecrement(std.fi* pThis)
+    internal static unsafe std.fi* UncheckedStyleIteratorDecrement(std.fi* pThis)
     {
         *(int*)((byte*)pThis + 8) -= 1;
         return pThis;
     }
 
-    internal static unsafe std.fh* UncheckedStyleIteratorConstruct(std.fh* to, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.fh* UncheckedStyleConstIteratorConstruct(std.fh* to, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = (int)_Pdeque;
@@ -3627,19 +3627,19 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe std.fh* UncheckedStyleIteratorDecrement(std.fh* pThis)
+    internal static unsafe std.fh* UncheckedStyleConstIteratorDecrement(std.fh* pThis)
     {
         *(int*)((byte*)pThis + 8) -= 1;
         return pThis;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool UncheckedStyleIteratorEquals(std.fh* left, std.fh* right)
+    internal static unsafe bool UncheckedStyleConstIteratorEquals(std.fh* left, std.fh* right)
     {
         return *(int*)((byte*)left + 8) == *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe std.fi* UncheckedStyleConstIteratorConstruct(std.fi* to, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.fi* UncheckedStyleIteratorConstruct(std.fi* to, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = (int)_Pdeque;
@@ -4102,7 +4102,7 @@ internal unsafe partial class Module1
         return 1073741823u;
     }
 
-    internal static unsafe std.fj* MakeIntIterator(std.fj* retval, int* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.fj* MakeIntConstIterator(std.fj* retval, int* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -4118,7 +4118,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fk* MakeIntConstIterator(std.fk* retval, int* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.fk* MakeIntIterator(std.fk* retval, int* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -4134,7 +4134,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe int IntConstIteratorDifference(std.fk* left, std.fj* right)
+    internal static unsafe int IntIteratorDifference(std.fk* left, std.fj* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4156,7 +4156,7 @@ internal unsafe partial class Module1
         return 1073741823u;
     }
 
-    internal static unsafe int IntIteratorDifference(std.fj* left, std.fj* right)
+    internal static unsafe int IntConstIteratorDifference(std.fj* left, std.fj* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4168,7 +4168,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool IntIteratorNotEqual(std.fj* left, std.fj* right)
+    internal static unsafe bool IntConstIteratorNotEqual(std.fj* left, std.fj* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4180,7 +4180,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool IntIteratorEquals(std.fj* left, std.fj* right)
+    internal static unsafe bool IntConstIteratorEquals(std.fj* left, std.fj* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4378,12 +4378,12 @@ internal unsafe partial class Module1
         return ptr;
     }
 
-    internal static unsafe int* IntIteratorPointer(std.fj* _It)
+    internal static unsafe int* IntConstIteratorPointer(std.fj* _It)
     {
         return (int*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe std._Scalar_ptr_iterator_tag IntIteratorPointerTag(std.fj* param, int** param0)
+    internal static unsafe std._Scalar_ptr_iterator_tag IntConstIteratorPointerTag(std.fj* param, int** param0)
     {
         std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
         return result;
@@ -4458,7 +4458,7 @@ internal unsafe partial class Module1
         return ptr;
     }
 
-    internal static unsafe int* CheckedIntPointer(std.fj* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe int* CheckedIntConstPointer(std.fj* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (int*)*(int*)((byte*)_It + 4);
     }
@@ -4484,7 +4484,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int* IntIteratorBase(std.fj* pThis)
+    internal static unsafe int* IntConstIteratorBase(std.fj* pThis)
     {
         return (int*)*(int*)((byte*)pThis + 4);
     }
