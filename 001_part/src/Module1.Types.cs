@@ -2,9 +2,9 @@
 // Module1's offsets imply (32-bit layout). Types whose size nothing implies are left empty.
 using System.Runtime.InteropServices;
 
-[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct e { }
-[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct i { }
-[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct br { }
+[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct StringHandle { }
+[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct GcRoot { }
+[StructLayout(LayoutKind.Sequential, Size = 4)] internal struct IntPtrHandle { }
 internal struct _s__ThrowInfo { }
 internal struct _EXCEPTION_POINTERS { }
 internal enum __enative_startup_state { __native_startup_state_uninitialized }

@@ -49,7 +49,7 @@ internal unsafe partial class Module1
     internal static Progress.State initStateFour;
 
     [FixedAddressValueType]
-    internal static i lockHandle;
+    internal static GcRoot lockHandle;
 
     /// <summary>
     /// Start of the per-appdomain exit callback list. The memory comes from Marshal.AllocHGlobal in
@@ -559,7 +559,7 @@ internal unsafe partial class Module1
     {
         // The handle string is set before the step runs, so a failure inside acz is reported with
         // this message.
-        SetHandleTarget((e*)r, "The C++ module failed to load while attempting to initialize the default appdomain.\n");
+        SetHandleTarget((StringHandle*)r, "The C++ module failed to load while attempting to initialize the default appdomain.\n");
         acz();
     }
 
@@ -567,7 +567,7 @@ internal unsafe partial class Module1
     internal static unsafe void RegisterUninitializer(LanguageSupport* r)
     {
         // Registers DomainUnload so that the exit callbacks run when the appdomain unloads.
-        SetHandleTarget((e*)r, "The C++ module failed to load during registration for the unload events.\n");
+        SetHandleTarget((StringHandle*)r, "The C++ module failed to load during registration for the unload events.\n");
         RegisterModuleUninitializer(new EventHandler(DomainUnload));
     }
 
@@ -651,7 +651,7 @@ internal unsafe partial class Module1
         try
         {
             // Stored first so that a failure anywhere below reports a meaningful load message.
-            SetHandleTarget((e*)r, "The C++ module failed to load.\n");
+            SetHandleTarget((StringHandle*)r, "The C++ module failed to load.\n");
             RuntimeHelpers.PrepareConstrainedRegions();
             // The empty try with the work in finally is a constrained region: a thread abort
             // cannot land between the increment and setting flag, so flag is true exactly when the
@@ -678,7 +678,7 @@ internal unsafe partial class Module1
 
             // Reads the message that the most recent SetHandleTarget stored, which names the step
             // that failed.
-            ThrowModuleLoadException(GetHandleString((e*)r), ex);
+            ThrowModuleLoadException(GetHandleString((StringHandle*)r), ex);
         }
         catch
         {
@@ -687,23 +687,23 @@ internal unsafe partial class Module1
                 CleanupLanguageSupport(r, null);
             }
 
-            ThrowModuleLoadException(GetHandleString((e*)r), (Exception)null);
+            ThrowModuleLoadException(GetHandleString((StringHandle*)r), (Exception)null);
         }
     }
 
     internal static unsafe LanguageSupport* LanguageSupportConstruct(LanguageSupport* r)
     {
-        AllocHandle((e*)r);
+        AllocHandle((StringHandle*)r);
         return r;
     }
 
     internal static unsafe void LanguageSupportDestroy(LanguageSupport* r)
     {
-        FreeHandle((e*)r);
+        FreeHandle((StringHandle*)r);
     }
 
     [DebuggerStepThrough]
-    internal static unsafe e* AllocHandle(e* gcHandle)
+    internal static unsafe StringHandle* AllocHandle(StringHandle* gcHandle)
     {
         IntPtr intPtr = (IntPtr)GCHandle.Alloc(null);
         *(int*)gcHandle = (int)intPtr.ToPointer();
@@ -711,7 +711,7 @@ internal unsafe partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal static unsafe void FreeHandle(e* gcHandle)
+    internal static unsafe void FreeHandle(StringHandle* gcHandle)
     {
         // The handle must have come from AllocHandle. The slot is zeroed after Free so that a
         // stale handle is never reused.
@@ -721,7 +721,7 @@ internal unsafe partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal static unsafe e* SetHandleTarget(e* gcHandle, string target)
+    internal static unsafe StringHandle* SetHandleTarget(StringHandle* gcHandle, string target)
     {
         IntPtr value = new IntPtr(*(int*)gcHandle);
         GCHandle gCHandle = (GCHandle)value;
@@ -729,7 +729,7 @@ internal unsafe partial class Module1
         return gcHandle;
     }
 
-    internal static unsafe string GetHandleString(e* gcHandle)
+    internal static unsafe string GetHandleString(StringHandle* gcHandle)
     {
         IntPtr value = new IntPtr(*(int*)gcHandle);
         GCHandle gCHandle = (GCHandle)value;
@@ -791,14 +791,14 @@ internal unsafe partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal static unsafe void GcRootConstruct(i* root, object value)
+    internal static unsafe void GcRootConstruct(GcRoot* root, object value)
     {
         *(int*)root = 0;
         aep(root, value);
     }
 
     [DebuggerStepThrough]
-    internal static unsafe ValueType GcRootGetValue(i* root)
+    internal static unsafe ValueType GcRootGetValue(GcRoot* root)
     {
         uint handle = (uint)*(int*)root;
         // A zero slot holds no handle, and the method returns null.
@@ -863,7 +863,7 @@ internal unsafe partial class Module1
     {
         // A begin past the end means the vector is corrupt, and the invalid-parameter handler is
         // called.
-        br* intPtr = (br*)*(int*)((byte*)pThis + 4);
+        IntPtrHandle* intPtr = (IntPtrHandle*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
         if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
         {
@@ -877,7 +877,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std.bh* HandleVectorEnd(std.bg* pThis, std.bh* retval)
     {
-        br* intPtr = (br*)*(int*)((byte*)pThis + 8);
+        IntPtrHandle* intPtr = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
         if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
         {
@@ -903,7 +903,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe br* HandleRefConstruct(br* managedStringRef, nint s)
+    internal static unsafe IntPtrHandle* HandleRefConstruct(IntPtrHandle* managedStringRef, nint s)
     {
         // Each element is a GCHandle, so the native vector keeps its managed target alive until
         // the handle is freed.
@@ -913,7 +913,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe br* HandleRefConstruct(br* to, br* from)
+    internal static unsafe IntPtrHandle* HandleRefConstruct(IntPtrHandle* to, IntPtrHandle* from)
     {
         IntPtr target = new IntPtr(*(int*)from);
         // Copying allocates a new handle to the same target, so each copy can be freed on its own
@@ -924,14 +924,14 @@ internal unsafe partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal static unsafe void HandleRefDestroy(br* managedStringRef)
+    internal static unsafe void HandleRefDestroy(IntPtrHandle* managedStringRef)
     {
         IntPtr value = new IntPtr(*(int*)managedStringRef);
         ((GCHandle)value).Free();
         *(int*)managedStringRef = 0;
     }
 
-    internal static unsafe nint HandleRefGet(br* managedStringRef)
+    internal static unsafe nint HandleRefGet(IntPtrHandle* managedStringRef)
     {
         IntPtr value = new IntPtr(*(int*)managedStringRef);
         return (nint)((GCHandle)value).Target;
@@ -992,7 +992,7 @@ internal unsafe partial class Module1
             agb();
         }
 
-        br* num = agd((std.bt*)_Buf, _Capacity);
+        IntPtrHandle* num = agd((std.bt*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
@@ -1004,8 +1004,8 @@ internal unsafe partial class Module1
         uint num = *(uint*)((byte*)pThis + 4);
         if (num != 0)
         {
-            br* num2 = (br*)num;
-            br* num3 = (br*)*(int*)((byte*)pThis + 8);
+            IntPtrHandle* num2 = (IntPtrHandle*)num;
+            IntPtrHandle* num3 = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
             if (num2 != num3)
             {
                 // Every handle is freed before the block is deleted; otherwise the managed targets
@@ -1015,7 +1015,7 @@ internal unsafe partial class Module1
                     IntPtr intPtr = new IntPtr(*(int*)num2);
                     ((GCHandle)intPtr).Free();
                     *(int*)num2 = 0;
-                    num2 = (br*)((byte*)num2 + 4);
+                    num2 = (IntPtrHandle*)((byte*)num2 + 4);
                 }
                 while (num2 != num3);
             }
@@ -1056,7 +1056,7 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) == *(int*)((byte*)right + 4)) ? true : false;
     }
 
-    internal static unsafe std.bh* MakeHandleIterator(std.bh* retval, br* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.bh* MakeHandleIterator(std.bh* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1077,9 +1077,9 @@ internal unsafe partial class Module1
         return 1073741823u;
     }
 
-    internal static unsafe void HandleVectorDestroyRange(std.bg* pThis, br* _First, br* _Last)
+    internal static unsafe void HandleVectorDestroyRange(std.bg* pThis, IntPtrHandle* _First, IntPtrHandle* _Last)
     {
-        br* current = _First;
+        IntPtrHandle* current = _First;
         if (_First != _Last)
         {
             do
@@ -1087,18 +1087,18 @@ internal unsafe partial class Module1
                 IntPtr intPtr = new IntPtr(*(int*)current);
                 ((GCHandle)intPtr).Free();
                 *(int*)current = 0;
-                current = (br*)((byte*)current + 4);
+                current = (IntPtrHandle*)((byte*)current + 4);
             }
             while (current != _Last);
         }
     }
 
-    internal static unsafe void HandleAllocatorDeallocate(std.bt* pThis, br* _Ptr, uint __formal)
+    internal static unsafe void HandleAllocatorDeallocate(std.bt* pThis, IntPtrHandle* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe std.bs* MakeHandleConstIterator(std.bs* retval, br* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.bs* MakeHandleConstIterator(std.bs* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1148,9 +1148,9 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
     }
 
-    internal static unsafe void DestroyHandleRange(br* _First, br* _Last, std.bt* _Al)
+    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.bt* _Al)
     {
-        br* ptr = _First;
+        IntPtrHandle* ptr = _First;
         if (_First != _Last)
         {
             do
@@ -1158,34 +1158,34 @@ internal unsafe partial class Module1
                 IntPtr value = new IntPtr(*(int*)ptr);
                 ((GCHandle)value).Free();
                 *(int*)ptr = 0;
-                ptr = (br*)((byte*)ptr + 4);
+                ptr = (IntPtrHandle*)((byte*)ptr + 4);
             }
             while (ptr != _Last);
         }
     }
 
-    internal static unsafe void FillHandleRange(br* _First, br* _Last, br* _Val)
+    internal static unsafe void FillHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, IntPtrHandle* _Val)
     {
         FillHandles(_First, _Last, _Val);
     }
 
-    internal static unsafe br* UncheckedHandlePointer(br** _It)
+    internal static unsafe IntPtrHandle* UncheckedHandlePointer(IntPtrHandle** _It)
     {
-        return (br*)*(int*)_It;
+        return (IntPtrHandle*)*(int*)_It;
     }
 
-    internal static unsafe std.random_access_iterator_tag* HandleIteratorCategory(std.random_access_iterator_tag* retval, br** param, br** param0)
+    internal static unsafe std.random_access_iterator_tag* HandleIteratorCategory(std.random_access_iterator_tag* retval, IntPtrHandle** param, IntPtrHandle** param0)
     {
         return retval;
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag HandlePointerTag(br** param, br** param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag HandlePointerTag(IntPtrHandle** param, IntPtrHandle** param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
     }
 
-    internal static unsafe void DestroyHandleRange(br* _First, br* _Last, std.bt* _Al, std._Nonscalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.bt* _Al, std._Nonscalar_ptr_iterator_tag param)
     {
         if (_First != _Last)
         {
@@ -1194,13 +1194,13 @@ internal unsafe partial class Module1
                 IntPtr value = new IntPtr(*(int*)_First);
                 ((GCHandle)value).Free();
                 *(int*)_First = 0;
-                _First = (br*)((byte*)_First + 4);
+                _First = (IntPtrHandle*)((byte*)_First + 4);
             }
             while (_First != _Last);
         }
     }
 
-    internal static unsafe void FillHandles(br* _First, br* _Last, br* _Val)
+    internal static unsafe void FillHandles(IntPtrHandle* _First, IntPtrHandle* _Last, IntPtrHandle* _Val)
     {
         if (_First != _Last)
         {
@@ -1216,21 +1216,21 @@ internal unsafe partial class Module1
                 intPtr = new IntPtr(*(int*)_First);
                 GCHandle gCHandle2 = (GCHandle)intPtr;
                 gCHandle2.Target = intPtr2;
-                _First = (br*)((byte*)_First + 4);
+                _First = (IntPtrHandle*)((byte*)_First + 4);
             }
             while (_First != _Last);
         }
     }
 
-    internal static unsafe std._Undefined_move_tag HandleMoveTag(br** __formal)
+    internal static unsafe std._Undefined_move_tag HandleMoveTag(IntPtrHandle** __formal)
     {
         std._Undefined_move_tag result = default(std._Undefined_move_tag);
         return result;
     }
 
-    internal static unsafe void HandleAllocatorConstructElement(std.bt* pThis, br* _Ptr, br* _Val)
+    internal static unsafe void HandleAllocatorConstructElement(std.bt* pThis, IntPtrHandle* _Ptr, IntPtrHandle* _Val)
     {
-        br* ptr = _Ptr;
+        IntPtrHandle* ptr = _Ptr;
         bool flag = false;
         try
         {
@@ -1254,14 +1254,14 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void HandleAllocatorDestroyElement(std.bt* __formal, br* _Ptr)
+    internal static unsafe void HandleAllocatorDestroyElement(std.bt* __formal, IntPtrHandle* _Ptr)
     {
         IntPtr value = new IntPtr(*(int*)_Ptr);
         ((GCHandle)value).Free();
         *(int*)_Ptr = 0;
     }
 
-    internal static unsafe br* AssignHandle(br* _Dest, br* _Source)
+    internal static unsafe IntPtrHandle* AssignHandle(IntPtrHandle* _Dest, IntPtrHandle* _Source)
     {
         IntPtr target = new IntPtr(*(int*)_Source);
         nint target2 = (nint)((GCHandle)target).Target;
@@ -1271,12 +1271,12 @@ internal unsafe partial class Module1
         return _Dest;
     }
 
-    internal static unsafe br* UncheckedHandlePointer(br** _It, std._Unchanged_checked_iterator_base_type_tag param)
+    internal static unsafe IntPtrHandle* UncheckedHandlePointer(IntPtrHandle** _It, std._Unchanged_checked_iterator_base_type_tag param)
     {
-        return (br*)*(int*)_It;
+        return (IntPtrHandle*)*(int*)_It;
     }
 
-    internal static unsafe br* CopyHandles(br* _First, br* _Last, br* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe IntPtrHandle* CopyHandles(IntPtrHandle* _First, IntPtrHandle* _Last, IntPtrHandle* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         if (_First != _Last)
         {
@@ -1287,8 +1287,8 @@ internal unsafe partial class Module1
                 IntPtr value2 = new IntPtr(*(int*)_Dest);
                 GCHandle destination = (GCHandle)value2;
                 destination.Target = intPtr;
-                _Dest = (br*)((byte*)_Dest + 4);
-                _First = (br*)((byte*)_First + 4);
+                _Dest = (IntPtrHandle*)((byte*)_Dest + 4);
+                _First = (IntPtrHandle*)((byte*)_First + 4);
             }
             while (_First != _Last);
         }
@@ -1296,9 +1296,9 @@ internal unsafe partial class Module1
         return _Dest;
     }
 
-    internal static unsafe void ConstructHandle(br* _Ptr, br* _Val)
+    internal static unsafe void ConstructHandle(IntPtrHandle* _Ptr, IntPtrHandle* _Val)
     {
-        br* ptr = _Ptr;
+        IntPtrHandle* ptr = _Ptr;
         bool flag = false;
         try
         {
@@ -1320,14 +1320,14 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void DestroyHandle(br* _Ptr)
+    internal static unsafe void DestroyHandle(IntPtrHandle* _Ptr)
     {
         IntPtr value = new IntPtr(*(int*)_Ptr);
         ((GCHandle)value).Free();
         *(int*)_Ptr = 0;
     }
 
-    internal static unsafe void* HandleRefDeletingDestructor(br* _Ptr, uint r)
+    internal static unsafe void* HandleRefDeletingDestructor(IntPtrHandle* _Ptr, uint r)
     {
         IntPtr value = new IntPtr(*(int*)_Ptr);
         ((GCHandle)value).Free();
@@ -1340,7 +1340,7 @@ internal unsafe partial class Module1
         return _Ptr;
     }
 
-    internal static unsafe br* CopyHandlesBackward(br* _First, br* _Last, br* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe IntPtrHandle* CopyHandlesBackward(IntPtrHandle* _First, IntPtrHandle* _Last, IntPtrHandle* _Dest, std.forward_iterator_tag param, std._Nonscalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         if (_First != _Last)
         {
@@ -1348,8 +1348,8 @@ internal unsafe partial class Module1
             {
                 // Copies from the back, so overlapping ranges that move toward higher addresses
                 // are not overwritten before they are read.
-                _Last = (br*)((byte*)_Last - 4);
-                _Dest = (br*)((byte*)_Dest - 4);
+                _Last = (IntPtrHandle*)((byte*)_Last - 4);
+                _Dest = (IntPtrHandle*)((byte*)_Dest - 4);
                 IntPtr value = new IntPtr(*(int*)_Last);
                 IntPtr intPtr = (IntPtr)((GCHandle)value).Target;
                 IntPtr value2 = new IntPtr(*(int*)_Dest);
