@@ -121,11 +121,11 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe HtmlWriter* amm(HtmlWriter* pThis, std.bf* stream);
+    public extern static unsafe HtmlWriter* amm(HtmlWriter* pThis, std.OutputStream* stream);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfReader* aty(RtfReader* pThis, std.bw* stream, WriterInterface* writer);
+    public extern static unsafe RtfReader* aty(RtfReader* pThis, std.InputStream* stream, WriterInterface* writer);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -137,7 +137,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void aln(std.bf* stream, sbyte character);
+    public extern static unsafe void aln(std.OutputStream* stream, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]

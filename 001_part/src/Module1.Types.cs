@@ -45,20 +45,20 @@ namespace DoxEngine
 
 namespace std
 {
-    [StructLayout(LayoutKind.Sequential, Size = 28)] internal struct av { }
-    internal struct am { }
+    [StructLayout(LayoutKind.Sequential, Size = 28)] internal struct String { }
+    internal struct WideString { }
     internal struct an { }
     internal struct aw { }
     [StructLayout(LayoutKind.Sequential, Size = 12)] internal struct exception { }
     [StructLayout(LayoutKind.Sequential, Size = 40)] internal struct runtime_error { }
     [StructLayout(LayoutKind.Sequential, Size = 40)] internal struct logic_error { }
     internal struct ios_base { }
-    internal struct be { }
-    internal struct bf { [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct sentry { } }
-    internal struct bv { }
-    internal struct bw { }
-    internal struct bj { }
-    internal struct bk { }
+    internal struct StreamBuffer { }
+    internal struct OutputStream { [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct sentry { } }
+    internal struct Ios { }
+    internal struct InputStream { }
+    internal struct InputStringStream { }
+    internal struct OutputStringStream { }
     [StructLayout(LayoutKind.Sequential, Size = 16)] internal struct bg { }
     [StructLayout(LayoutKind.Sequential, Size = 16)] internal struct da { }
     [StructLayout(LayoutKind.Sequential, Size = 16)] internal struct eh { }
@@ -71,8 +71,8 @@ namespace std
     [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct ef { }
     [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct fj { }
     [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct fk { }
-    [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct dj { }
-    [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct dk { }
+    [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct StringIterator { }
+    [StructLayout(LayoutKind.Sequential, Size = 8)] internal struct StringConstIterator { }
     [StructLayout(LayoutKind.Sequential, Size = 20)] internal struct ex { }
     [StructLayout(LayoutKind.Sequential, Size = 20)] internal struct ew { }
     [StructLayout(LayoutKind.Sequential, Size = 12)] internal struct fb { }

@@ -135,7 +135,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void StringDestroy(std.av* pThis);
+    public extern static unsafe void StringDestroy(std.String* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -143,11 +143,11 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe sbyte* StringCStr(std.av* pThis);
+    public extern static unsafe sbyte* StringCStr(std.String* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringConstruct(std.av* pThis, std.av* other);
+    public extern static unsafe std.String* StringConstruct(std.String* pThis, std.String* other);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001??3@YAXPAX@Z", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -156,23 +156,23 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void InputStreamDestroy(std.bj* pThis);
+    public extern static unsafe void InputStreamDestroy(std.InputStringStream* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void OutputStringStreamDestroy(std.bk* pThis);
+    public extern static unsafe void OutputStringStreamDestroy(std.OutputStringStream* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bj* InputStreamConstruct(std.bj* pThis, std.av* text, int mode, int protection);
+    public extern static unsafe std.InputStringStream* InputStreamConstruct(std.InputStringStream* pThis, std.String* text, int mode, int protection);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bk* OutputStringStreamConstruct(std.bk* pThis, int mode, int protection);
+    public extern static unsafe std.OutputStringStream* OutputStringStreamConstruct(std.OutputStringStream* pThis, int mode, int protection);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* OutputStringStreamStr(std.bk* pThis, std.av* result);
+    public extern static unsafe std.String* OutputStringStreamStr(std.OutputStringStream* pThis, std.String* result);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -219,31 +219,31 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.am* WideStringConstruct(std.am* pThis);
+    public extern static unsafe std.WideString* WideStringConstruct(std.WideString* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.am* WideStringConstruct(std.am* pThis, std.am* other);
+    public extern static unsafe std.WideString* WideStringConstruct(std.WideString* pThis, std.WideString* other);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.am* WideStringConstruct(std.am* pThis, char* text);
+    public extern static unsafe std.WideString* WideStringConstruct(std.WideString* pThis, char* text);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringConstruct(std.av* pThis);
+    public extern static unsafe std.String* StringConstruct(std.String* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringConstruct(std.av* pThis, sbyte* text);
+    public extern static unsafe std.String* StringConstruct(std.String* pThis, sbyte* text);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe char* WideStringCStr(std.am* pThis);
+    public extern static unsafe char* WideStringCStr(std.WideString* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void WideStringDestroy(std.am* pThis);
+    public extern static unsafe void WideStringDestroy(std.WideString* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -252,44 +252,44 @@ internal unsafe partial class Module1
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
     [return: MarshalAs(UnmanagedType.U1)]
-    public extern static unsafe bool StringComparePrimary(std.av* left, std.av* right);
+    public extern static unsafe bool StringComparePrimary(std.String* left, std.String* right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
     [return: MarshalAs(UnmanagedType.U1)]
-    public extern static unsafe bool StringEquals(std.av* left, std.av* right);
+    public extern static unsafe bool StringEquals(std.String* left, std.String* right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringAppend(std.av* pThis, std.av* other);
+    public extern static unsafe std.String* StringAppend(std.String* pThis, std.String* other);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.dj* StringBegin(std.av* pThis, std.dj* result);
+    public extern static unsafe std.StringIterator* StringBegin(std.String* pThis, std.StringIterator* result);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe uint StringLength(std.av* pThis);
+    public extern static unsafe uint StringLength(std.String* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe uint StringFind(std.av* pThis, sbyte* text, uint offset);
+    public extern static unsafe uint StringFind(std.String* pThis, sbyte* text, uint offset);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringSubstring(std.av* pThis, std.av* result, uint offset, uint count);
+    public extern static unsafe std.String* StringSubstring(std.String* pThis, std.String* result, uint offset, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe int StreamGet(std.bw* pThis);
+    public extern static unsafe int StreamGet(std.InputStream* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe int StreamBufferPutN(std.be* pThis, sbyte* text, int count);
+    public extern static unsafe int StreamBufferPutN(std.StreamBuffer* pThis, sbyte* text, int count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe sbyte IosFill(std.bv* pThis);
+    public extern static unsafe sbyte IosFill(std.Ios* pThis);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001_purecall", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -302,7 +302,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe int StreamBufferPutChar(std.be* pThis, sbyte character);
+    public extern static unsafe int StreamBufferPutChar(std.StreamBuffer* pThis, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -310,7 +310,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void StreamBufferLock(std.be* pThis);
+    public extern static unsafe void StreamBufferLock(std.StreamBuffer* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -319,19 +319,19 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void OutputStreamOsfx(std.bf* pThis);
+    public extern static unsafe void OutputStreamOsfx(std.OutputStream* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* OutputStreamFlush(std.bf* pThis);
+    public extern static unsafe std.OutputStream* OutputStreamFlush(std.OutputStream* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void StreamBufferUnlock(std.be* pThis);
+    public extern static unsafe void StreamBufferUnlock(std.StreamBuffer* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* IosTie(std.bv* pThis);
+    public extern static unsafe std.OutputStream* IosTie(std.Ios* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -344,7 +344,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe void IosSetState(std.bv* pThis, int state, [MarshalAs(UnmanagedType.U1)] bool reraise);
+    public extern static unsafe void IosSetState(std.Ios* pThis, int state, [MarshalAs(UnmanagedType.U1)] bool reraise);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -353,7 +353,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.be* IosRdbuf(std.bv* pThis);
+    public extern static unsafe std.StreamBuffer* IosRdbuf(std.Ios* pThis);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001_initatexit_m", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -367,19 +367,19 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe sbyte* StringData(std.av* pThis);
+    public extern static unsafe sbyte* StringData(std.String* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe int StringCompare(std.av* pThis, sbyte* text);
+    public extern static unsafe int StringCompare(std.String* pThis, sbyte* text);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* WriteEndLine(std.bf* stream);
+    public extern static unsafe std.OutputStream* WriteEndLine(std.OutputStream* stream);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* OutputStreamInsertString(std.bf* stream, std.av* text);
+    public extern static unsafe std.OutputStream* OutputStreamInsertString(std.OutputStream* stream, std.String* text);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001toupper", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -388,16 +388,16 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.dj* StringEnd(std.av* pThis, std.dj* result);
+    public extern static unsafe std.StringIterator* StringEnd(std.String* pThis, std.StringIterator* result);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
     [return: MarshalAs(UnmanagedType.U1)]
-    public extern static unsafe bool StringEquals(std.av* left, sbyte* right);
+    public extern static unsafe bool StringEquals(std.String* left, sbyte* right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringAssignChar(std.av* pThis, sbyte character);
+    public extern static unsafe std.String* StringAssignChar(std.String* pThis, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -406,28 +406,28 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringAppend(std.av* pThis, sbyte character);
+    public extern static unsafe std.String* StringAppend(std.String* pThis, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* OutputStreamInsertInt(std.bf* pThis, int value);
+    public extern static unsafe std.OutputStream* OutputStreamInsertInt(std.OutputStream* pThis, int value);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
     [return: MarshalAs(UnmanagedType.U1)]
-    public extern static unsafe bool StringCompareSecondary(std.av* left, std.av* right);
+    public extern static unsafe bool StringCompareSecondary(std.String* left, std.String* right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringConstruct(std.av* pThis, std.av* other, uint offset, uint count);
+    public extern static unsafe std.String* StringConstruct(std.String* pThis, std.String* other, uint offset, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* OutputStreamInsertNumber(std.bf* pThis, int value);
+    public extern static unsafe std.OutputStream* OutputStreamInsertNumber(std.OutputStream* pThis, int value);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bw* InputStreamAdvance(std.bw* pThis);
+    public extern static unsafe std.InputStream* InputStreamAdvance(std.InputStream* pThis);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001memmove_s", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -436,7 +436,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringAssign(std.av* pThis, sbyte* text);
+    public extern static unsafe std.String* StringAssign(std.String* pThis, sbyte* text);
 
     [DllImport("msvcrt120_clr0400.dll", CallingConvention = CallingConvention.Cdecl, EntryPoint = "\u0001atoi", SetLastError = true)]
     [SuppressUnmanagedCodeSecurity]
@@ -445,11 +445,11 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe sbyte* StringAt(std.av* pThis, uint position);
+    public extern static unsafe sbyte* StringAt(std.String* pThis, uint position);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.av* StringAssignRepeated(std.av* pThis, uint count, sbyte character);
+    public extern static unsafe std.String* StringAssignRepeated(std.String* pThis, uint count, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
@@ -461,7 +461,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged)]
-    public extern static unsafe std.bf* OutputStreamPutChar(std.bf* pThis, sbyte character);
+    public extern static unsafe std.OutputStream* OutputStreamPutChar(std.OutputStream* pThis, sbyte character);
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static bool DllMainReasonKnown()
@@ -832,7 +832,7 @@ internal unsafe partial class Module1
     internal static unsafe sbyte* RuntimeErrorWhat(std.runtime_error* pThis)
     {
         // The message string is stored 12 bytes into the exception object.
-        return StringCStr((std.av*)((byte*)pThis + 12));
+        return StringCStr((std.String*)((byte*)pThis + 12));
     }
 
     internal static unsafe void* HandleVectorDeletingDestructor(std.bg* pThis, uint r)
@@ -1379,10 +1379,10 @@ internal unsafe partial class Module1
 
     internal static unsafe sbyte* LogicErrorWhat(std.logic_error* pThis)
     {
-        return StringCStr((std.av*)((byte*)pThis + 12));
+        return StringCStr((std.String*)((byte*)pThis + 12));
     }
 
-    internal static unsafe WriterInterface* CreateHtmlWriter(DoxFactory* pThis, std.bf* stream)
+    internal static unsafe WriterInterface* CreateHtmlWriter(DoxFactory* pThis, std.OutputStream* stream)
     {
         // 20 bytes is the size of the writer object. If construction throws, the flag stays false
         // and the raw block is deleted.
@@ -1415,7 +1415,7 @@ internal unsafe partial class Module1
         return (WriterInterface*)result;
     }
 
-    internal static unsafe ReaderInterface* CreateRtfReader(DoxFactory* pThis, std.bw* stream, WriterInterface* writer)
+    internal static unsafe ReaderInterface* CreateRtfReader(DoxFactory* pThis, std.InputStream* stream, WriterInterface* writer)
     {
         // 32 bytes is the size of the reader object; the same clean-up rule applies as for the
         // HTML writer.
@@ -1448,7 +1448,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void HtmlCharacterMapDestroy(HtmlCharacterMap* pThis)
     {
-        std.av* ptr = (std.av*)*(int*)pThis;
+        std.String* ptr = (std.String*)*(int*)pThis;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -1458,7 +1458,7 @@ internal unsafe partial class Module1
         delete((void*)*(int*)((byte*)pThis + 4));
     }
 
-    internal static unsafe void* StringDeletingDestructor(std.av* pThis, uint r)
+    internal static unsafe void* StringDeletingDestructor(std.String* pThis, uint r)
     {
         StringDestroy(pThis);
         if ((r & 1u) != 0)
@@ -1470,15 +1470,15 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool HtmlCharacterMapEquals(HtmlCharacterMap* left, std.av* right)
+    internal static unsafe bool HtmlCharacterMapEquals(HtmlCharacterMap* left, std.String* right)
     {
-        return StringEquals((std.av*)*(int*)left, right);
+        return StringEquals((std.String*)*(int*)left, right);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool HtmlCharacterMapCompare(HtmlCharacterMap* left, std.av* right)
+    internal static unsafe bool HtmlCharacterMapCompare(HtmlCharacterMap* left, std.String* right)
     {
-        return StringComparePrimary((std.av*)*(int*)left, right);
+        return StringComparePrimary((std.String*)*(int*)left, right);
     }
 
     internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* pThis)
@@ -1643,7 +1643,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr = (std.av*)*(int*)current;
+                std.String* ptr = (std.String*)*(int*)current;
                 if (ptr != null)
                 {
                     StringDestroy(ptr);
@@ -1734,7 +1734,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr2 = (std.av*)*(int*)ptr;
+                std.String* ptr2 = (std.String*)*(int*)ptr;
                 if (ptr2 != null)
                 {
                     StringDestroy(ptr2);
@@ -1760,7 +1760,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr = (std.av*)*(int*)_First;
+                std.String* ptr = (std.String*)*(int*)_First;
                 if (ptr != null)
                 {
                     StringDestroy(ptr);
@@ -1814,7 +1814,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void CharacterMapAllocatorDestroyElement(std.db* __formal, HtmlCharacterMap* _Ptr)
     {
-        std.av* ptr = (std.av*)*(int*)_Ptr;
+        std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -1853,7 +1853,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void DestroyCharacterMap(HtmlCharacterMap* _Ptr)
     {
-        std.av* ptr = (std.av*)*(int*)_Ptr;
+        std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -1865,7 +1865,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void* CharacterMapDeletingDestructor(HtmlCharacterMap* _Ptr, uint r)
     {
-        std.av* ptr = (std.av*)*(int*)_Ptr;
+        std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -1932,7 +1932,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StringIteratorNotEqual(std.dk* left, std.dk* right)
+    internal static unsafe bool StringIteratorNotEqual(std.StringConstIterator* left, std.StringConstIterator* right)
     {
         uint num = *(uint*)left;
         // Iterators tagged with this value skip the same-container check.
@@ -1947,7 +1947,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe std.dj* StringIteratorInit(std.dj* pThis)
+    internal static unsafe std.StringIterator* StringIteratorInit(std.StringIterator* pThis)
     {
         *(int*)pThis = 0;
         *(int*)((byte*)pThis + 4) = 0;
@@ -1994,7 +1994,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.dk* StringConstIteratorInit(std.dk* pThis)
+    internal static unsafe std.StringConstIterator* StringConstIteratorInit(std.StringConstIterator* pThis)
     {
         *(int*)pThis = 0;
         *(int*)((byte*)pThis + 4) = 0;
@@ -2002,7 +2002,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StringIteratorEquals(std.dk* left, std.dk* right)
+    internal static unsafe bool StringIteratorEquals(std.StringConstIterator* left, std.StringConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num != 4294967294u)
@@ -2033,13 +2033,13 @@ internal unsafe partial class Module1
         return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe HtmlCharacterMap* FindCharacterMap(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.av* _Val)
+    internal static unsafe HtmlCharacterMap* FindCharacterMap(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.String* _Val)
     {
         if (_First != _Last)
         {
             // Linear search by string equality. It returns _Last when nothing matches, and also
             // when the range is empty.
-            while (!StringEquals((std.av*)*(int*)_First, _Val))
+            while (!StringEquals((std.String*)*(int*)_First, _Val))
             {
                 _First = (HtmlCharacterMap*)((byte*)_First + 8);
                 if (_First == _Last)
@@ -2094,7 +2094,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool SentryIsOk(std.bf.sentry* pThis)
+    internal static unsafe bool SentryIsOk(std.OutputStream.sentry* pThis)
     {
         // The byte at offset 4 is the sentry's ok flag.
         return (byte)((byte*)pThis)[4] != 0;
@@ -2165,7 +2165,7 @@ internal unsafe partial class Module1
         int num;
         do
         {
-            num = StreamGet((std.bw*)*(int*)intPtr);
+            num = StreamGet((std.InputStream*)*(int*)intPtr);
             if (num == 123)
             {
                 result++;
@@ -2209,7 +2209,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void* RtfCommandElementDeletingDestructor(RtfCommandElement* pThis, uint r)
     {
-        std.av* ptr = (std.av*)*(int*)pThis;
+        std.String* ptr = (std.String*)*(int*)pThis;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -2236,14 +2236,14 @@ internal unsafe partial class Module1
     {
         // 28 bytes is the size of the string object. Each element gets its own copy of the command
         // text, so the two elements can be destroyed independently.
-        std.av* ptr = (std.av*)@new(28u);
+        std.String* ptr = (std.String*)@new(28u);
         bool flag = false;
-        std.av* intPtr;
+        std.String* intPtr;
         try
         {
             if (ptr != null)
             {
-                intPtr = StringConstruct(ptr, (std.av*)*(int*)element);
+                intPtr = StringConstruct(ptr, (std.String*)*(int*)element);
             }
             else
             {
@@ -2274,14 +2274,14 @@ internal unsafe partial class Module1
         }
 
         // A new string copy is built for the target element.
-        std.av* ptr = (std.av*)@new(28u);
+        std.String* ptr = (std.String*)@new(28u);
         bool flag = false;
-        std.av* intPtr;
+        std.String* intPtr;
         try
         {
             if (ptr != null)
             {
-                intPtr = StringConstruct(ptr, (std.av*)*(int*)element);
+                intPtr = StringConstruct(ptr, (std.String*)*(int*)element);
             }
             else
             {
@@ -2307,7 +2307,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void RtfCommandElementDestroy(RtfCommandElement* pThis)
     {
-        std.av* ptr = (std.av*)*(int*)pThis;
+        std.String* ptr = (std.String*)*(int*)pThis;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -2318,25 +2318,25 @@ internal unsafe partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool RtfCommandElementCompare(RtfCommandElement* left, RtfCommandElement* right)
     {
-        return StringCompareSecondary((std.av*)*(int*)left, (std.av*)*(int*)right);
+        return StringCompareSecondary((std.String*)*(int*)left, (std.String*)*(int*)right);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool RtfCommandElementCompare(RtfCommandElement* left, std.av* right)
+    internal static unsafe bool RtfCommandElementCompare(RtfCommandElement* left, std.String* right)
     {
-        return StringCompareSecondary((std.av*)*(int*)left, right);
+        return StringCompareSecondary((std.String*)*(int*)left, right);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool RtfCommandElementEquals(RtfCommandElement* left, RtfCommandElement* right)
     {
-        return StringEquals((std.av*)*(int*)left, (std.av*)*(int*)right);
+        return StringEquals((std.String*)*(int*)left, (std.String*)*(int*)right);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool RtfCommandElementEquals(RtfCommandElement* left, std.av* right)
+    internal static unsafe bool RtfCommandElementEquals(RtfCommandElement* left, std.String* right)
     {
-        return StringEquals((std.av*)*(int*)left, right);
+        return StringEquals((std.String*)*(int*)left, right);
     }
 
     internal static unsafe std.eh* CommandVectorConstruct(std.eh* pThis)
@@ -2450,7 +2450,7 @@ internal unsafe partial class Module1
             {
                 do
                 {
-                    std.av* ptr = (std.av*)*(int*)num2;
+                    std.String* ptr = (std.String*)*(int*)num2;
                     if (ptr != null)
                     {
                         StringDestroy(ptr);
@@ -2498,7 +2498,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr2 = (std.av*)*(int*)ptr;
+                std.String* ptr2 = (std.String*)*(int*)ptr;
                 if (ptr2 != null)
                 {
                     StringDestroy(ptr2);
@@ -2550,7 +2550,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr2 = (std.av*)*(int*)ptr;
+                std.String* ptr2 = (std.String*)*(int*)ptr;
                 if (ptr2 != null)
                 {
                     StringDestroy(ptr2);
@@ -2605,7 +2605,7 @@ internal unsafe partial class Module1
         {
             do
             {
-                std.av* ptr = (std.av*)*(int*)_First;
+                std.String* ptr = (std.String*)*(int*)_First;
                 if (ptr != null)
                 {
                     StringDestroy(ptr);
@@ -2672,7 +2672,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void CommandAllocatorDestroyElement(std.ei* __formal, RtfCommandElement* _Ptr)
     {
-        std.av* ptr = (std.av*)*(int*)_Ptr;
+        std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -2722,14 +2722,14 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                std.av* ptr2 = (std.av*)@new(28u);
+                std.String* ptr2 = (std.String*)@new(28u);
                 bool flag2 = false;
-                std.av* intPtr;
+                std.String* intPtr;
                 try
                 {
                     if (ptr2 != null)
                     {
-                        intPtr = StringConstruct(ptr2, (std.av*)*(int*)_Val);
+                        intPtr = StringConstruct(ptr2, (std.String*)*(int*)_Val);
                     }
                     else
                     {
@@ -2763,7 +2763,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void DestroyCommand(RtfCommandElement* _Ptr)
     {
-        std.av* ptr = (std.av*)*(int*)_Ptr;
+        std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
         {
             StringDestroy(ptr);
@@ -2955,7 +2955,7 @@ internal unsafe partial class Module1
         int num;
         do
         {
-            num = StreamGet((std.bw*)*(int*)intPtr);
+            num = StreamGet((std.InputStream*)*(int*)intPtr);
             if (num == 123)
             {
                 result++;
@@ -3277,11 +3277,11 @@ internal unsafe partial class Module1
         return (RtfCommandElement*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe RtfCommandElement* FindCommand(RtfCommandElement* _First, RtfCommandElement* _Last, std.av* _Val)
+    internal static unsafe RtfCommandElement* FindCommand(RtfCommandElement* _First, RtfCommandElement* _Last, std.String* _Val)
     {
         if (_First != _Last)
         {
-            while (!StringEquals((std.av*)*(int*)_First, _Val))
+            while (!StringEquals((std.String*)*(int*)_First, _Val))
             {
                 _First = (RtfCommandElement*)((byte*)_First + 8);
                 if (_First == _Last)
@@ -4509,7 +4509,7 @@ internal unsafe partial class Module1
         // Only ASCII code points (below 128) are written; any other character is dropped.
         if (num < 128)
         {
-            aln((std.bf*)*(int*)((byte*)pThis + 4), (sbyte)num);
+            aln((std.OutputStream*)*(int*)((byte*)pThis + 4), (sbyte)num);
         }
     }
 
@@ -4628,7 +4628,7 @@ internal unsafe partial class Module1
         int num = *(int*)character;
         if (num < 128)
         {
-            OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), (sbyte)num);
+            OutputStreamPutChar((std.OutputStream*)*(int*)((byte*)pThis + 4), (sbyte)num);
         }
     }
 
@@ -4642,14 +4642,14 @@ internal unsafe partial class Module1
             {
                 case BreakType.Pagebreak:
                     {
-                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
+                        OutputStreamPutChar((std.OutputStream*)*(int*)((byte*)pThis + 4), 10);
                         break;
                     }
 
                 case BreakType.Columnbreak:
                     {
-                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
-                        OutputStreamPutChar((std.bf*)*(int*)((byte*)pThis + 4), 10);
+                        OutputStreamPutChar((std.OutputStream*)*(int*)((byte*)pThis + 4), 10);
+                        OutputStreamPutChar((std.OutputStream*)*(int*)((byte*)pThis + 4), 10);
                         break;
                     }
             }
