@@ -77,7 +77,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe IntPtrHandle* agd(std.bt* pThis, uint count);
+    public extern static unsafe IntPtrHandle* agd(std.HandleAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -85,7 +85,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe HtmlCharacterMap* aji(std.db* pThis, uint count);
+    public extern static unsafe HtmlCharacterMap* aji(std.CharacterMapAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -93,7 +93,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void aiq(std.da* __formal, std.da* _Right);
+    public extern static unsafe void aiq(std.CharacterMapVector* __formal, std.CharacterMapVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -101,11 +101,11 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfCommandElement* ash(std.ei* pThis, uint count);
+    public extern static unsafe RtfCommandElement* ash(std.CommandAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void arp(std.eh* __formal, std.eh* _Right);
+    public extern static unsafe void arp(std.CommandVector* __formal, std.CommandVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -113,7 +113,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe int* bat(std.fm* pThis, uint count);
+    public extern static unsafe int* bat(std.IntAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -141,23 +141,23 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void ava(std.ex* __formal, std.ex* _Right);
+    public extern static unsafe void ava(std.StyleDeque* __formal, std.StyleDeque* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* avf(std.ex* pThis);
+    public extern static unsafe RtfStyle* avf(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avg(std.ex* pThis, RtfStyle* _Val);
+    public extern static unsafe void avg(std.StyleDeque* pThis, RtfStyle* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avh(std.ex* pThis);
+    public extern static unsafe void avh(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avi(std.ex* pThis);
+    public extern static unsafe void avi(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -165,21 +165,21 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* awc(std.fb* pThis);
+    public extern static unsafe RtfStyle* awc(std.StyleDequeConstIterator* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* ayr(std.fh* pThis);
+    public extern static unsafe RtfStyle* ayr(std.UncheckedStyleConstIterator* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void azx(std.fl* __formal, std.fl* _Right);
+    public extern static unsafe void azx(std.IntVectorBase* __formal, std.IntVectorBase* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void bac(std.fl* pThis, int* _Val);
+    public extern static unsafe void bac(std.IntVectorBase* pThis, int* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void bah(std.fl* pThis);
+    public extern static unsafe void bah(std.IntVectorBase* pThis);
 }

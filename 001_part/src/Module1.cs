@@ -835,7 +835,7 @@ internal unsafe partial class Module1
         return StringCStr((std.String*)((byte*)pThis + 12));
     }
 
-    internal static unsafe void* HandleVectorDeletingDestructor(std.bg* pThis, uint r)
+    internal static unsafe void* HandleVectorDeletingDestructor(std.HandleVector* pThis, uint r)
     {
         HandleVectorTidy(pThis);
         if ((r & 1u) != 0)
@@ -846,7 +846,7 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.bg* HandleVectorConstruct(std.bg* pThis)
+    internal static unsafe std.HandleVector* HandleVectorConstruct(std.HandleVector* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -854,12 +854,12 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void HandleVectorDestroy(std.bg* pThis)
+    internal static unsafe void HandleVectorDestroy(std.HandleVector* pThis)
     {
         HandleVectorTidy(pThis);
     }
 
-    internal static unsafe std.bh* HandleVectorBegin(std.bg* pThis, std.bh* retval)
+    internal static unsafe std.HandleIterator* HandleVectorBegin(std.HandleVector* pThis, std.HandleIterator* retval)
     {
         // A begin past the end means the vector is corrupt, and the invalid-parameter handler is
         // called.
@@ -875,7 +875,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.bh* HandleVectorEnd(std.bg* pThis, std.bh* retval)
+    internal static unsafe std.HandleIterator* HandleVectorEnd(std.HandleVector* pThis, std.HandleIterator* retval)
     {
         IntPtrHandle* intPtr = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -890,7 +890,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool HandleIteratorNotEqual(std.bs* left, std.bs* right)
+    internal static unsafe bool HandleIteratorNotEqual(std.HandleConstIterator* left, std.HandleConstIterator* right)
     {
         uint num = *(uint*)left;
         // Both iterators must belong to the same non-null container before their positions are
@@ -937,7 +937,7 @@ internal unsafe partial class Module1
         return (nint)((GCHandle)value).Target;
     }
 
-    internal static unsafe uint HandleVectorCapacity(std.bg* pThis)
+    internal static unsafe uint HandleVectorCapacity(std.HandleVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -957,7 +957,7 @@ internal unsafe partial class Module1
         return (uint)result;
     }
 
-    internal static unsafe uint HandleVectorSize(std.bg* pThis)
+    internal static unsafe uint HandleVectorSize(std.HandleVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -976,7 +976,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool HandleVectorBuy(std.bg* _Buf, uint _Capacity)
+    internal static unsafe bool HandleVectorBuy(std.HandleVector* _Buf, uint _Capacity)
     {
         *(int*)((byte*)_Buf + 4) = 0;
         *(int*)((byte*)_Buf + 8) = 0;
@@ -992,14 +992,14 @@ internal unsafe partial class Module1
             agb();
         }
 
-        IntPtrHandle* num = agd((std.bt*)_Buf, _Capacity);
+        IntPtrHandle* num = agd((std.HandleAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
         return true;
     }
 
-    internal static unsafe void HandleVectorTidy(std.bg* pThis)
+    internal static unsafe void HandleVectorTidy(std.HandleVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         if (num != 0)
@@ -1028,24 +1028,24 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.bx* HandleAllocatorRebind(std.bx* thisObj, std.bt* __formal)
+    internal static unsafe std.bx* HandleAllocatorRebind(std.bx* thisObj, std.HandleAllocator* __formal)
     {
         return thisObj;
     }
 
-    internal static unsafe std.bt* HandleAllocatorConstruct(std.bt* __formal)
+    internal static unsafe std.HandleAllocator* HandleAllocatorConstruct(std.HandleAllocator* __formal)
     {
         return __formal;
     }
 
     [SpecialName]
-    internal static unsafe std.bt* HandleAllocatorConstruct(std.bt* to, std.bt* from)
+    internal static unsafe std.HandleAllocator* HandleAllocatorConstruct(std.HandleAllocator* to, std.HandleAllocator* from)
     {
         return to;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool HandleIteratorEquals(std.bs* left, std.bs* right)
+    internal static unsafe bool HandleIteratorEquals(std.HandleConstIterator* left, std.HandleConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1056,7 +1056,7 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) == *(int*)((byte*)right + 4)) ? true : false;
     }
 
-    internal static unsafe std.bh* MakeHandleIterator(std.bh* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.HandleIterator* MakeHandleIterator(std.HandleIterator* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1072,12 +1072,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint HandleVectorMaxSize(std.bg* pThis)
+    internal static unsafe uint HandleVectorMaxSize(std.HandleVector* pThis)
     {
         return 1073741823u;
     }
 
-    internal static unsafe void HandleVectorDestroyRange(std.bg* pThis, IntPtrHandle* _First, IntPtrHandle* _Last)
+    internal static unsafe void HandleVectorDestroyRange(std.HandleVector* pThis, IntPtrHandle* _First, IntPtrHandle* _Last)
     {
         IntPtrHandle* current = _First;
         if (_First != _Last)
@@ -1093,12 +1093,12 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void HandleAllocatorDeallocate(std.bt* pThis, IntPtrHandle* _Ptr, uint __formal)
+    internal static unsafe void HandleAllocatorDeallocate(std.HandleAllocator* pThis, IntPtrHandle* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe std.bs* MakeHandleConstIterator(std.bs* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.HandleConstIterator* MakeHandleConstIterator(std.HandleConstIterator* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1114,7 +1114,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe int HandleIteratorDifference(std.bh* left, std.bs* right)
+    internal static unsafe int HandleIteratorDifference(std.HandleIterator* left, std.HandleConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1126,18 +1126,18 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
     }
 
-    internal static unsafe std.bz* HandleIteratorBaseInit(std.bz* pThis)
+    internal static unsafe std.HandleIteratorBase* HandleIteratorBaseInit(std.HandleIteratorBase* pThis)
     {
         *(int*)pThis = 0;
         return pThis;
     }
 
-    internal static unsafe uint HandleAllocatorMaxSize(std.bt* pThis)
+    internal static unsafe uint HandleAllocatorMaxSize(std.HandleAllocator* pThis)
     {
         return 1073741823u;
     }
 
-    internal static unsafe int HandleConstIteratorDifference(std.bs* left, std.bs* right)
+    internal static unsafe int HandleConstIteratorDifference(std.HandleConstIterator* left, std.HandleConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1148,7 +1148,7 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
     }
 
-    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.bt* _Al)
+    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.HandleAllocator* _Al)
     {
         IntPtrHandle* ptr = _First;
         if (_First != _Last)
@@ -1185,7 +1185,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.bt* _Al, std._Nonscalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.HandleAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
     {
         if (_First != _Last)
         {
@@ -1228,7 +1228,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void HandleAllocatorConstructElement(std.bt* pThis, IntPtrHandle* _Ptr, IntPtrHandle* _Val)
+    internal static unsafe void HandleAllocatorConstructElement(std.HandleAllocator* pThis, IntPtrHandle* _Ptr, IntPtrHandle* _Val)
     {
         IntPtrHandle* ptr = _Ptr;
         bool flag = false;
@@ -1254,7 +1254,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void HandleAllocatorDestroyElement(std.bt* __formal, IntPtrHandle* _Ptr)
+    internal static unsafe void HandleAllocatorDestroyElement(std.HandleAllocator* __formal, IntPtrHandle* _Ptr)
     {
         IntPtr value = new IntPtr(*(int*)_Ptr);
         ((GCHandle)value).Free();
@@ -1489,7 +1489,7 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.da* CharacterMapVectorConstruct(std.da* pThis)
+    internal static unsafe std.CharacterMapVector* CharacterMapVectorConstruct(std.CharacterMapVector* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -1497,7 +1497,7 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void CharacterMapVectorDestroy(std.da* pThis)
+    internal static unsafe void CharacterMapVectorDestroy(std.CharacterMapVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         if (num != 0)
@@ -1511,7 +1511,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe uint CharacterMapVectorCapacity(std.da* pThis)
+    internal static unsafe uint CharacterMapVectorCapacity(std.CharacterMapVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -1530,7 +1530,7 @@ internal unsafe partial class Module1
         return (uint)result;
     }
 
-    internal static unsafe std.cz* CharacterMapVectorEnd(std.da* pThis, std.cz* retval)
+    internal static unsafe std.CharacterMapIterator* CharacterMapVectorEnd(std.CharacterMapVector* pThis, std.CharacterMapIterator* retval)
     {
         HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -1544,7 +1544,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint CharacterMapVectorSize(std.da* pThis)
+    internal static unsafe uint CharacterMapVectorSize(std.CharacterMapVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -1563,7 +1563,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CharacterMapVectorBuy(std.da* _Buf, uint _Capacity)
+    internal static unsafe bool CharacterMapVectorBuy(std.CharacterMapVector* _Buf, uint _Capacity)
     {
         *(int*)((byte*)_Buf + 4) = 0;
         *(int*)((byte*)_Buf + 8) = 0;
@@ -1580,14 +1580,14 @@ internal unsafe partial class Module1
             ajg();
         }
 
-        HtmlCharacterMap* num = aji((std.db*)_Buf, _Capacity);
+        HtmlCharacterMap* num = aji((std.CharacterMapAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
         return true;
     }
 
-    internal static unsafe void CharacterMapVectorTidy(std.da* pThis)
+    internal static unsafe void CharacterMapVectorTidy(std.CharacterMapVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         if (num != 0)
@@ -1601,23 +1601,23 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.dd* CharacterMapAllocatorRebind(std.dd* pThis, std.db* __formal)
+    internal static unsafe std.dd* CharacterMapAllocatorRebind(std.dd* pThis, std.CharacterMapAllocator* __formal)
     {
         return pThis;
     }
 
-    internal static unsafe std.db* CharacterMapAllocatorConstruct(std.db* __formal)
+    internal static unsafe std.CharacterMapAllocator* CharacterMapAllocatorConstruct(std.CharacterMapAllocator* __formal)
     {
         return __formal;
     }
 
     [SpecialName]
-    internal static unsafe std.db* CharacterMapAllocatorConstruct(std.db* to, std.db* from)
+    internal static unsafe std.CharacterMapAllocator* CharacterMapAllocatorConstruct(std.CharacterMapAllocator* to, std.CharacterMapAllocator* from)
     {
         return to;
     }
 
-    internal static unsafe std.cz* CharacterMapVectorBegin(std.da* pThis, std.cz* retval)
+    internal static unsafe std.CharacterMapIterator* CharacterMapVectorBegin(std.CharacterMapVector* pThis, std.CharacterMapIterator* retval)
     {
         HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -1631,12 +1631,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint CharacterMapVectorMaxSize(std.da* pThis)
+    internal static unsafe uint CharacterMapVectorMaxSize(std.CharacterMapVector* pThis)
     {
         return 536870911u;
     }
 
-    internal static unsafe void CharacterMapVectorDestroyRange(std.da* pThis, HtmlCharacterMap* _First, HtmlCharacterMap* _Last)
+    internal static unsafe void CharacterMapVectorDestroyRange(std.CharacterMapVector* pThis, HtmlCharacterMap* _First, HtmlCharacterMap* _Last)
     {
         HtmlCharacterMap* current = _First;
         if (_First != _Last)
@@ -1657,12 +1657,12 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void CharacterMapAllocatorDeallocate(std.db* pThis, HtmlCharacterMap* _Ptr, uint __formal)
+    internal static unsafe void CharacterMapAllocatorDeallocate(std.CharacterMapAllocator* pThis, HtmlCharacterMap* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe std.cz* MakeCharacterMapIterator(std.cz* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.CharacterMapIterator* MakeCharacterMapIterator(std.CharacterMapIterator* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1678,7 +1678,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe int CharacterMapIteratorDifference(std.cz* left, std.de* right)
+    internal static unsafe int CharacterMapIteratorDifference(std.CharacterMapIterator* left, std.CharacterMapConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1689,12 +1689,12 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
     }
 
-    internal static unsafe uint CharacterMapAllocatorMaxSize(std.db* pThis)
+    internal static unsafe uint CharacterMapAllocatorMaxSize(std.CharacterMapAllocator* pThis)
     {
         return 536870911u;
     }
 
-    internal static unsafe std.de* MakeCharacterMapConstIterator(std.de* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.CharacterMapConstIterator* MakeCharacterMapConstIterator(std.CharacterMapConstIterator* retval, HtmlCharacterMap* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -1710,7 +1710,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe int CharacterMapConstIteratorDifference(std.de* left, std.de* right)
+    internal static unsafe int CharacterMapConstIteratorDifference(std.CharacterMapConstIterator* left, std.CharacterMapConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1721,13 +1721,13 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
     }
 
-    internal static unsafe std.df* CharacterMapIteratorBaseInit(std.df* pThis)
+    internal static unsafe std.CharacterMapIteratorBase* CharacterMapIteratorBaseInit(std.CharacterMapIteratorBase* pThis)
     {
         *(int*)pThis = 0;
         return pThis;
     }
 
-    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.db* _Al)
+    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.CharacterMapAllocator* _Al)
     {
         HtmlCharacterMap* ptr = _First;
         if (_First != _Last)
@@ -1754,7 +1754,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.db* _Al, std._Nonscalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.CharacterMapAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
     {
         if (_First != _Last)
         {
@@ -1790,7 +1790,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void CharacterMapAllocatorConstructElement(std.db* pThis, HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
+    internal static unsafe void CharacterMapAllocatorConstructElement(std.CharacterMapAllocator* pThis, HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
     {
         HtmlCharacterMap* ptr = _Ptr;
         bool flag = false;
@@ -1812,7 +1812,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void CharacterMapAllocatorDestroyElement(std.db* __formal, HtmlCharacterMap* _Ptr)
+    internal static unsafe void CharacterMapAllocatorDestroyElement(std.CharacterMapAllocator* __formal, HtmlCharacterMap* _Ptr)
     {
         std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
@@ -1884,7 +1884,7 @@ internal unsafe partial class Module1
     [SpecialName]
     internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* __formal, HtmlCharacterMaps* _Right)
     {
-        aiq((std.da*)__formal, (std.da*)_Right);
+        aiq((std.CharacterMapVector*)__formal, (std.CharacterMapVector*)_Right);
         return __formal;
     }
 
@@ -1901,7 +1901,7 @@ internal unsafe partial class Module1
         uint num = *(uint*)intPtr;
         if (num != 0)
         {
-            CharacterMapVectorDestroyRange((std.da*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
             delete((void*)*(int*)intPtr);
         }
 
@@ -1922,7 +1922,7 @@ internal unsafe partial class Module1
         uint num = *(uint*)intPtr;
         if (num != 0)
         {
-            CharacterMapVectorDestroyRange((std.da*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
             delete((void*)*(int*)intPtr);
         }
 
@@ -1955,7 +1955,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CharacterMapConstIteratorNotEqual(std.de* left, std.de* right)
+    internal static unsafe bool CharacterMapConstIteratorNotEqual(std.CharacterMapConstIterator* left, std.CharacterMapConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -1966,7 +1966,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe std.de* CharacterMapVectorBegin(std.da* pThis, std.de* retval)
+    internal static unsafe std.CharacterMapConstIterator* CharacterMapVectorBegin(std.CharacterMapVector* pThis, std.CharacterMapConstIterator* retval)
     {
         HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -1980,7 +1980,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.de* CharacterMapVectorEnd(std.da* pThis, std.de* retval)
+    internal static unsafe std.CharacterMapConstIterator* CharacterMapVectorEnd(std.CharacterMapVector* pThis, std.CharacterMapConstIterator* retval)
     {
         HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -2017,7 +2017,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CharacterMapConstIteratorEquals(std.de* left, std.de* right)
+    internal static unsafe bool CharacterMapConstIteratorEquals(std.CharacterMapConstIterator* left, std.CharacterMapConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -2028,7 +2028,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe HtmlCharacterMap* CharacterMapIteratorPointer(std.cz* _It)
+    internal static unsafe HtmlCharacterMap* CharacterMapIteratorPointer(std.CharacterMapIterator* _It)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
     }
@@ -2052,43 +2052,43 @@ internal unsafe partial class Module1
         return _First;
     }
 
-    internal static unsafe void SetCharacterMapIterator(std.cz* _Dest, HtmlCharacterMap** _Src)
+    internal static unsafe void SetCharacterMapIterator(std.CharacterMapIterator* _Dest, HtmlCharacterMap** _Src)
     {
         *(int*)((byte*)_Dest + 4) = *(int*)_Src;
     }
 
-    internal static unsafe void CharacterMapIteratorSetBase(std.cz* pThis, HtmlCharacterMap* _Base)
+    internal static unsafe void CharacterMapIteratorSetBase(std.CharacterMapIterator* pThis, HtmlCharacterMap* _Base)
     {
         *(int*)((byte*)pThis + 4) = (int)_Base;
     }
 
-    internal static unsafe HtmlCharacterMap* CheckedCharacterMapPointer(std.cz* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe HtmlCharacterMap* CheckedCharacterMapPointer(std.CharacterMapIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorPointer(std.de* _It)
+    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorPointer(std.CharacterMapConstIterator* _It)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapConstPointerTag(std.de* param, HtmlCharacterMap** param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapConstPointerTag(std.CharacterMapConstIterator* param, HtmlCharacterMap** param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
     }
 
-    internal static unsafe HtmlCharacterMap* CharacterMapIteratorBase(std.cz* pThis)
+    internal static unsafe HtmlCharacterMap* CharacterMapIteratorBase(std.CharacterMapIterator* pThis)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
     }
 
-    internal static unsafe HtmlCharacterMap* CheckedCharacterMapConstPointer(std.de* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe HtmlCharacterMap* CheckedCharacterMapConstPointer(std.CharacterMapConstIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorBase(std.de* pThis)
+    internal static unsafe HtmlCharacterMap* CharacterMapConstIteratorBase(std.CharacterMapConstIterator* pThis)
     {
         return (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
     }
@@ -2204,7 +2204,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void RtfCommandVectorDestroy(RtfCommandVector* pThis)
     {
-        CommandVectorTidy((std.eh*)pThis);
+        CommandVectorTidy((std.CommandVector*)pThis);
     }
 
     internal static unsafe void* RtfCommandElementDeletingDestructor(RtfCommandElement* pThis, uint r)
@@ -2227,7 +2227,7 @@ internal unsafe partial class Module1
     [SpecialName]
     internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* __formal, RtfCommandVector* _Right)
     {
-        arp((std.eh*)__formal, (std.eh*)_Right);
+        arp((std.CommandVector*)__formal, (std.CommandVector*)_Right);
         return __formal;
     }
 
@@ -2339,7 +2339,7 @@ internal unsafe partial class Module1
         return StringEquals((std.String*)*(int*)left, right);
     }
 
-    internal static unsafe std.eh* CommandVectorConstruct(std.eh* pThis)
+    internal static unsafe std.CommandVector* CommandVectorConstruct(std.CommandVector* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -2347,12 +2347,12 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void CommandVectorDestroy(std.eh* pThis)
+    internal static unsafe void CommandVectorDestroy(std.CommandVector* pThis)
     {
         CommandVectorTidy(pThis);
     }
 
-    internal static unsafe uint CommandVectorCapacity(std.eh* pThis)
+    internal static unsafe uint CommandVectorCapacity(std.CommandVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -2370,7 +2370,7 @@ internal unsafe partial class Module1
         return (uint)result;
     }
 
-    internal static unsafe std.ef* CommandVectorBegin(std.eh* pThis, std.ef* retval)
+    internal static unsafe std.CommandConstIterator* CommandVectorBegin(std.CommandVector* pThis, std.CommandConstIterator* retval)
     {
         RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -2384,7 +2384,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.ef* CommandVectorEnd(std.eh* pThis, std.ef* retval)
+    internal static unsafe std.CommandConstIterator* CommandVectorEnd(std.CommandVector* pThis, std.CommandConstIterator* retval)
     {
         RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -2398,7 +2398,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint CommandVectorSize(std.eh* pThis)
+    internal static unsafe uint CommandVectorSize(std.CommandVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -2417,7 +2417,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CommandVectorBuy(std.eh* _Buf, uint _Capacity)
+    internal static unsafe bool CommandVectorBuy(std.CommandVector* _Buf, uint _Capacity)
     {
         *(int*)((byte*)_Buf + 4) = 0;
         *(int*)((byte*)_Buf + 8) = 0;
@@ -2432,14 +2432,14 @@ internal unsafe partial class Module1
             asf();
         }
 
-        RtfCommandElement* num = ash((std.ei*)_Buf, _Capacity);
+        RtfCommandElement* num = ash((std.CommandAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
         return true;
     }
 
-    internal static unsafe void CommandVectorTidy(std.eh* pThis)
+    internal static unsafe void CommandVectorTidy(std.CommandVector* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         if (num != 0)
@@ -2470,28 +2470,28 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.ek* CommandAllocatorRebind(std.ek* pThis, std.ei* __formal)
+    internal static unsafe std.ek* CommandAllocatorRebind(std.ek* pThis, std.CommandAllocator* __formal)
     {
         return pThis;
     }
 
-    internal static unsafe std.ei* CommandAllocatorConstruct(std.ei* __formal)
+    internal static unsafe std.CommandAllocator* CommandAllocatorConstruct(std.CommandAllocator* __formal)
     {
         return __formal;
     }
 
     [SpecialName]
-    internal static unsafe std.ei* CommandAllocatorConstruct(std.ei* to, std.ei* from)
+    internal static unsafe std.CommandAllocator* CommandAllocatorConstruct(std.CommandAllocator* to, std.CommandAllocator* from)
     {
         return to;
     }
 
-    internal static unsafe uint CommandVectorMaxSize(std.eh* pThis)
+    internal static unsafe uint CommandVectorMaxSize(std.CommandVector* pThis)
     {
         return 536870911u;
     }
 
-    internal static unsafe void CommandVectorDestroyRange(std.eh* pThis, RtfCommandElement* _First, RtfCommandElement* _Last)
+    internal static unsafe void CommandVectorDestroyRange(std.CommandVector* pThis, RtfCommandElement* _First, RtfCommandElement* _Last)
     {
         RtfCommandElement* ptr = _First;
         if (_First != _Last)
@@ -2511,12 +2511,12 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void CommandAllocatorDeallocate(std.ei* pThis, RtfCommandElement* _Ptr, uint __formal)
+    internal static unsafe void CommandAllocatorDeallocate(std.CommandAllocator* pThis, RtfCommandElement* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe int CommandIteratorDifference(std.eg* left, std.ef* right)
+    internal static unsafe int CommandIteratorDifference(std.CommandIterator* left, std.CommandConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -2527,12 +2527,12 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
     }
 
-    internal static unsafe uint CommandAllocatorMaxSize(std.ei* pThis)
+    internal static unsafe uint CommandAllocatorMaxSize(std.CommandAllocator* pThis)
     {
         return 536870911u;
     }
 
-    internal static unsafe int CommandConstIteratorDifference(std.ef* left, std.ef* right)
+    internal static unsafe int CommandConstIteratorDifference(std.CommandConstIterator* left, std.CommandConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -2543,7 +2543,7 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 8;
     }
 
-    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.ei* _Al)
+    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.CommandAllocator* _Al)
     {
         RtfCommandElement* ptr = _First;
         if (_First != _Last)
@@ -2599,7 +2599,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.ei* _Al, std._Nonscalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.CommandAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
     {
         if (_First != _Last)
         {
@@ -2665,12 +2665,12 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe void CommandAllocatorConstructElement(std.ei* __formal, RtfCommandElement* _Ptr, RtfCommandElement* _Val)
+    internal static unsafe void CommandAllocatorConstructElement(std.CommandAllocator* __formal, RtfCommandElement* _Ptr, RtfCommandElement* _Val)
     {
         ConstructCommand(_Ptr, _Val);
     }
 
-    internal static unsafe void CommandAllocatorDestroyElement(std.ei* __formal, RtfCommandElement* _Ptr)
+    internal static unsafe void CommandAllocatorDestroyElement(std.CommandAllocator* __formal, RtfCommandElement* _Ptr)
     {
         std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
@@ -2680,12 +2680,12 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe RtfCommandElement* CommandConstIteratorPointer(std.ef* _It)
+    internal static unsafe RtfCommandElement* CommandConstIteratorPointer(std.CommandConstIterator* _It)
     {
         return (RtfCommandElement*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag CommandConstPointerTag(std.ef* param, RtfCommandElement** param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag CommandConstPointerTag(std.CommandConstIterator* param, RtfCommandElement** param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
@@ -2771,7 +2771,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe RtfCommandElement* CheckedCommandConstPointer(std.ef* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe RtfCommandElement* CheckedCommandConstPointer(std.CommandConstIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (RtfCommandElement*)*(int*)((byte*)_It + 4);
     }
@@ -2792,12 +2792,12 @@ internal unsafe partial class Module1
         return _Dest;
     }
 
-    internal static unsafe RtfCommandElement* CommandConstIteratorBase(std.ef* pThis)
+    internal static unsafe RtfCommandElement* CommandConstIteratorBase(std.CommandConstIterator* pThis)
     {
         return (RtfCommandElement*)*(int*)((byte*)pThis + 4);
     }
 
-    internal static unsafe std.eg* CommandVectorBegin(std.eh* pThis, std.eg* retval)
+    internal static unsafe std.CommandIterator* CommandVectorBegin(std.CommandVector* pThis, std.CommandIterator* retval)
     {
         RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -2811,7 +2811,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.eg* MakeCommandIterator(std.eg* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.CommandIterator* MakeCommandIterator(std.CommandIterator* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -2827,7 +2827,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.ef* MakeCommandConstIterator(std.ef* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.CommandConstIterator* MakeCommandConstIterator(std.CommandConstIterator* retval, RtfCommandElement* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -2843,13 +2843,13 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.eu* CommandIteratorBaseInit(std.eu* pThis)
+    internal static unsafe std.CommandIteratorBase* CommandIteratorBaseInit(std.CommandIteratorBase* pThis)
     {
         *(int*)pThis = 0;
         return pThis;
     }
 
-    internal static unsafe std.eg* CommandVectorEnd(std.eh* pThis, std.eg* retval)
+    internal static unsafe std.CommandIterator* CommandVectorEnd(std.CommandVector* pThis, std.CommandIterator* retval)
     {
         RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -2897,28 +2897,28 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void StyleStackContainerDestroy(std.ew* pThis)
+    internal static unsafe void StyleStackContainerDestroy(std.StyleStack* pThis)
     {
-        avi((std.ex*)pThis);
+        avi((std.StyleDeque*)pThis);
     }
 
     [SpecialName]
     internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* __formal, RtfStyleStack* _Right)
     {
-        ava((std.ex*)__formal, (std.ex*)_Right);
+        ava((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
         return __formal;
     }
 
     [SpecialName]
-    internal static unsafe std.ew* StyleStackContainerConstruct(std.ew* __formal, std.ew* _Right)
+    internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* __formal, std.StyleStack* _Right)
     {
-        ava((std.ex*)__formal, (std.ex*)_Right);
+        ava((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
         return __formal;
     }
 
     internal static unsafe void* RtfCommandVectorDeletingDestructor(RtfCommandVector* pThis, uint r)
     {
-        CommandVectorTidy((std.eh*)pThis);
+        CommandVectorTidy((std.CommandVector*)pThis);
         if ((r & 1u) != 0)
         {
             delete(pThis);
@@ -2929,7 +2929,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void* RtfStyleStackDeletingDestructor(RtfStyleStack* pThis, uint r)
     {
-        avi((std.ex*)pThis);
+        avi((std.StyleDeque*)pThis);
         if ((r & 1u) != 0)
         {
             delete(pThis);
@@ -2940,7 +2940,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void RtfStyleStackDestroy(RtfStyleStack* pThis)
     {
-        avi((std.ex*)pThis);
+        avi((std.StyleDeque*)pThis);
     }
 
     internal static unsafe int RtfReaderDefaultValue(RtfReader* pThis)
@@ -2972,7 +2972,7 @@ internal unsafe partial class Module1
         while (result != 0);
     }
 
-    internal static unsafe std.ew* StyleStackContainerConstruct(std.ew* pThis)
+    internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -2981,28 +2981,28 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe RtfStyle* StyleStackTop(std.ew* pThis)
+    internal static unsafe RtfStyle* StyleStackTop(std.StyleStack* pThis)
     {
-        return avf((std.ex*)pThis);
+        return avf((std.StyleDeque*)pThis);
     }
 
-    internal static unsafe void StyleStackPush(std.ew* pThis, RtfStyle* _Val)
+    internal static unsafe void StyleStackPush(std.StyleStack* pThis, RtfStyle* _Val)
     {
-        avg((std.ex*)pThis, _Val);
+        avg((std.StyleDeque*)pThis, _Val);
     }
 
-    internal static unsafe void StyleStackPop(std.ew* pThis)
+    internal static unsafe void StyleStackPop(std.StyleStack* pThis)
     {
-        avh((std.ex*)pThis);
+        avh((std.StyleDeque*)pThis);
     }
 
-    internal static unsafe void StyleDequeDestroy(std.ex* pThis)
+    internal static unsafe void StyleDequeDestroy(std.StyleDeque* pThis)
     {
         avi(pThis);
     }
 
     [SpecialName]
-    internal static unsafe std.fc* StyleDequeIteratorConstruct(std.fc* to, std.fc* from)
+    internal static unsafe std.StyleDequeIterator* StyleDequeIteratorConstruct(std.StyleDequeIterator* to, std.StyleDequeIterator* from)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
@@ -3010,7 +3010,7 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe std.ex* StyleDequeConstruct(std.ex* pThis)
+    internal static unsafe std.StyleDeque* StyleDequeConstruct(std.StyleDeque* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -3019,7 +3019,7 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.fc* StyleDequeBegin(std.ex* pThis, std.fc* retval)
+    internal static unsafe std.StyleDequeIterator* StyleDequeBegin(std.StyleDeque* pThis, std.StyleDequeIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
         uint num2 = num;
@@ -3034,7 +3034,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fb* StyleDequeBegin(std.ex* pThis, std.fb* retval)
+    internal static unsafe std.StyleDequeConstIterator* StyleDequeBegin(std.StyleDeque* pThis, std.StyleDequeConstIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
         uint num2 = num;
@@ -3049,7 +3049,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fb* StyleDequeEnd(std.ex* pThis, std.fb* retval)
+    internal static unsafe std.StyleDequeConstIterator* StyleDequeEnd(std.StyleDeque* pThis, std.StyleDequeConstIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
         // End = first offset + count. Offsets keep counting upward instead of wrapping inside this
@@ -3066,19 +3066,19 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fd* StyleAllocatorRebind(std.fd* pThis, std.ey* __formal)
+    internal static unsafe std.fd* StyleAllocatorRebind(std.fd* pThis, std.StyleAllocator* __formal)
     {
         return pThis;
     }
 
     [SpecialName]
-    internal static unsafe std.ey* StyleAllocatorConstruct(std.ey* to, std.ey* from)
+    internal static unsafe std.StyleAllocator* StyleAllocatorConstruct(std.StyleAllocator* to, std.StyleAllocator* from)
     {
         return to;
     }
 
     [SpecialName]
-    internal static unsafe std.fb* StyleDequeConstIteratorConstruct(std.fb* to, std.fb* _Right)
+    internal static unsafe std.StyleDequeConstIterator* StyleDequeConstIteratorConstruct(std.StyleDequeConstIterator* to, std.StyleDequeConstIterator* _Right)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
@@ -3086,13 +3086,13 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe std.fe* StyleIteratorBaseInit(std.fe* pThis)
+    internal static unsafe std.StyleIteratorBase* StyleIteratorBaseInit(std.StyleIteratorBase* pThis)
     {
         *(int*)pThis = 0;
         return pThis;
     }
 
-    internal static unsafe std.fc* StyleDequeEnd(std.ex* pThis, std.fc* retval)
+    internal static unsafe std.StyleDequeIterator* StyleDequeEnd(std.StyleDeque* pThis, std.StyleDequeIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
         uint num2 = (uint)(*(int*)((byte*)pThis + 16) + (int)num);
@@ -3108,28 +3108,28 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StyleDequeEmpty(std.ex* pThis)
+    internal static unsafe bool StyleDequeEmpty(std.StyleDeque* pThis)
     {
         // The deque is empty exactly when its count word (offset 16) is 0.
         return *(int*)((byte*)pThis + 16) == 0;
     }
 
-    internal static unsafe std.ff* StyleMapAllocatorRebind(std.ff* pThis, std.ey* __formal)
+    internal static unsafe std.ff* StyleMapAllocatorRebind(std.ff* pThis, std.StyleAllocator* __formal)
     {
         return pThis;
     }
 
-    internal static unsafe std.ey* StyleAllocatorConstruct(std.ey* __formal)
+    internal static unsafe std.StyleAllocator* StyleAllocatorConstruct(std.StyleAllocator* __formal)
     {
         return __formal;
     }
 
-    internal static unsafe void StyleAllocatorDeallocate(std.ey* pThis, RtfStyle* _Ptr, uint __formal)
+    internal static unsafe void StyleAllocatorDeallocate(std.StyleAllocator* pThis, RtfStyle* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe void StyleAllocatorConstructElement(std.ey* pThis, RtfStyle* _Ptr, RtfStyle* _Val)
+    internal static unsafe void StyleAllocatorConstructElement(std.StyleAllocator* pThis, RtfStyle* _Ptr, RtfStyle* _Val)
     {
         RtfStyle* ptr = _Ptr;
         bool flag = false;
@@ -3151,37 +3151,16 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void StyleMapAllocatorDeallocate(std.fg* pThis, RtfStyle** _Ptr, uint __formal)
+    internal static unsafe void StyleMapAllocatorDeallocate(std.StyleMapAllocator* pThis, RtfStyle** _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe void StyleMapAllocatorDestroyElement(std.fg* pThis, RtfStyle** _Ptr)
+    internal static unsafe void StyleMapAllocatorDestroyElement(std.StyleMapAllocator* pThis, RtfStyle** _Ptr)
     {
     }
 
-    internal static unsafe std.fc* StyleDequeIteratorConstruct(std.fc* retval, uint _Off, std._Container_base* _Pdeque)
-    {
-        *(int*)retval = 0;
-        if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
-        {
-            *(int*)((byte*)retval + 4) = (int)_Pdeque;
-            *(uint*)((byte*)retval + 8) = _Off;
-            return retval;
-        }
-
-        _invalid_parameter_noinfo();
-        *(int*)((byte*)retval + 4) = (int)_Pdeque;
-        *(uint*)((byte*)retval + 8) = _Off;
-        return retval;
-    }
-
-    internal static unsafe RtfStyle* StyleDequeIteratorValue(std.fc* pThis)
-    {
-        return awc((std.fb*)pThis);
-    }
-
-    internal static unsafe std.fb* StyleDequeConstIteratorConstruct(std.fb* retval, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.StyleDequeIterator* StyleDequeIteratorConstruct(std.StyleDequeIterator* retval, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)retval = 0;
         if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
@@ -3197,17 +3176,38 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint StyleDequeMaxSize(std.ex* pThis)
+    internal static unsafe RtfStyle* StyleDequeIteratorValue(std.StyleDequeIterator* pThis)
+    {
+        return awc((std.StyleDequeConstIterator*)pThis);
+    }
+
+    internal static unsafe std.StyleDequeConstIterator* StyleDequeConstIteratorConstruct(std.StyleDequeConstIterator* retval, uint _Off, std._Container_base* _Pdeque)
+    {
+        *(int*)retval = 0;
+        if (_Pdeque != null && *(uint*)((byte*)_Pdeque + 12) <= _Off && _Off <= (uint)(*(int*)((byte*)_Pdeque + 16) + (int)*(uint*)((byte*)_Pdeque + 12)))
+        {
+            *(int*)((byte*)retval + 4) = (int)_Pdeque;
+            *(uint*)((byte*)retval + 8) = _Off;
+            return retval;
+        }
+
+        _invalid_parameter_noinfo();
+        *(int*)((byte*)retval + 4) = (int)_Pdeque;
+        *(uint*)((byte*)retval + 8) = _Off;
+        return retval;
+    }
+
+    internal static unsafe uint StyleDequeMaxSize(std.StyleDeque* pThis)
     {
         return 82595524u;
     }
 
-    internal static unsafe uint StyleAllocatorMaxSize(std.ey* pThis)
+    internal static unsafe uint StyleAllocatorMaxSize(std.StyleAllocator* pThis)
     {
         return 82595524u;
     }
 
-    internal static unsafe RtfStyle** CopyStylePointers(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.fg* _Al)
+    internal static unsafe RtfStyle** CopyStylePointers(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.StyleMapAllocator* _Al)
     {
         // The byte count is rounded down to a whole number of 4-byte pointers. memmove_s copes
         // with overlapping ranges.
@@ -3221,7 +3221,7 @@ internal unsafe partial class Module1
         return (RtfStyle**)num2;
     }
 
-    internal static unsafe void FillStylePointers(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.fg* _Al)
+    internal static unsafe void FillStylePointers(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.StyleMapAllocator* _Al)
     {
         uint num = _Count;
         RtfStyle** ptr = _First;
@@ -3237,11 +3237,11 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.fg* _Al)
+    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.StyleMapAllocator* _Al)
     {
     }
 
-    internal static unsafe std.fg* StyleMapAllocatorConstruct(std.fg* __formal, std.ey* retval)
+    internal static unsafe std.StyleMapAllocator* StyleMapAllocatorConstruct(std.StyleMapAllocator* __formal, std.StyleAllocator* retval)
     {
         return __formal;
     }
@@ -3272,7 +3272,7 @@ internal unsafe partial class Module1
     {
     }
 
-    internal static unsafe RtfCommandElement* CommandIteratorPointer(std.eg* _It)
+    internal static unsafe RtfCommandElement* CommandIteratorPointer(std.CommandIterator* _It)
     {
         return (RtfCommandElement*)*(int*)((byte*)_It + 4);
     }
@@ -3294,12 +3294,12 @@ internal unsafe partial class Module1
         return _First;
     }
 
-    internal static unsafe void SetCommandIterator(std.eg* _Dest, RtfCommandElement** _Src)
+    internal static unsafe void SetCommandIterator(std.CommandIterator* _Dest, RtfCommandElement** _Src)
     {
         *(int*)((byte*)_Dest + 4) = *(int*)_Src;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorCategory(std.random_access_iterator_tag* retval, std.fb* param)
+    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorCategory(std.random_access_iterator_tag* retval, std.StyleDequeConstIterator* param)
     {
         return retval;
     }
@@ -3315,7 +3315,7 @@ internal unsafe partial class Module1
         return result;
     }
 
-    internal static unsafe RtfStyle** CopyStylePointersChecked(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.fg* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe RtfStyle** CopyStylePointersChecked(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.StyleMapAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -3327,7 +3327,7 @@ internal unsafe partial class Module1
         return (RtfStyle**)num2;
     }
 
-    internal static unsafe void FillStylePointersChecked(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.fg* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe void FillStylePointersChecked(RtfStyle** _First, uint _Count, RtfStyle** _Val, std.StyleMapAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         uint num = _Count;
         RtfStyle** ptr = _First;
@@ -3343,16 +3343,16 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.fg* _Al, std._Scalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyStylePointerRange(RtfStyle** _First, RtfStyle** _Last, std.StyleMapAllocator* _Al, std._Scalar_ptr_iterator_tag param)
     {
     }
 
-    internal static unsafe void CommandIteratorSetBase(std.eg* pThis, RtfCommandElement* _Base)
+    internal static unsafe void CommandIteratorSetBase(std.CommandIterator* pThis, RtfCommandElement* _Base)
     {
         *(int*)((byte*)pThis + 4) = (int)_Base;
     }
 
-    internal static unsafe int StyleIteratorDifference(std.fc* left, std.fb* right)
+    internal static unsafe int StyleIteratorDifference(std.StyleDequeIterator* left, std.StyleDequeConstIterator* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3366,7 +3366,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StyleConstIteratorNotEqual(std.fb* left, std.fb* right)
+    internal static unsafe bool StyleConstIteratorNotEqual(std.StyleDequeConstIterator* left, std.StyleDequeConstIterator* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3377,7 +3377,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe int StyleConstIteratorDifference(std.fb* left, std.fb* right)
+    internal static unsafe int StyleConstIteratorDifference(std.StyleDequeConstIterator* left, std.StyleDequeConstIterator* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3391,7 +3391,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool StyleConstIteratorEquals(std.fb* left, std.fb* right)
+    internal static unsafe bool StyleConstIteratorEquals(std.StyleDequeConstIterator* left, std.StyleDequeConstIterator* right)
     {
         uint num = *(uint*)((byte*)left + 4);
         if (num == 0 || (int)num != *(int*)((byte*)right + 4))
@@ -3402,7 +3402,7 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 8) == *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe RtfCommandElement* CheckedCommandPointer(std.eg* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe RtfCommandElement* CheckedCommandPointer(std.CommandIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (RtfCommandElement*)*(int*)((byte*)_It + 4);
     }
@@ -3429,7 +3429,7 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe std.fi* UncheckedStyleIteratorConstruct(std.fi* to, std.fi* from)
+    internal static unsafe std.UncheckedStyleIterator* UncheckedStyleIteratorConstruct(std.UncheckedStyleIterator* to, std.UncheckedStyleIterator* from)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)from + 4);
@@ -3437,13 +3437,13 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe RtfCommandElement* CommandIteratorBase(std.eg* pThis)
+    internal static unsafe RtfCommandElement* CommandIteratorBase(std.CommandIterator* pThis)
     {
         return (RtfCommandElement*)*(int*)((byte*)pThis + 4);
     }
 
     [SpecialName]
-    internal static unsafe std.fh* UncheckedStyleConstIteratorConstruct(std.fh* to, std.fh* _Right)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckedStyleConstIteratorConstruct(std.UncheckedStyleConstIterator* to, std.UncheckedStyleConstIterator* _Right)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = *(int*)((byte*)_Right + 4);
@@ -3451,7 +3451,7 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe void AdvanceStyleDistance(std.fb* _First, std.fb* param, uint* _Off, std.random_access_iterator_tag param0)
+    internal static unsafe void AdvanceStyleDistance(std.StyleDequeConstIterator* _First, std.StyleDequeConstIterator* param, uint* _Off, std.random_access_iterator_tag param0)
     {
         uint num = *(uint*)((byte*)param + 4);
         if (num == 0 || (int)num != *(int*)((byte*)_First + 4))
@@ -3465,7 +3465,7 @@ internal unsafe partial class Module1
         *(int*)_Off = *(int*)_Off + (int)num4;
     }
 
-    internal static unsafe std.fh* UncheckStyleConstIterator(std.fh* retval, std.fb* _It)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckStyleConstIterator(std.UncheckedStyleConstIterator* retval, std.StyleDequeConstIterator* _It)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3473,24 +3473,24 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorPairCategory(std.random_access_iterator_tag* retval, std.fb* param, std.fc* param0)
+    internal static unsafe std.random_access_iterator_tag* StyleConstIteratorPairCategory(std.random_access_iterator_tag* retval, std.StyleDequeConstIterator* param, std.StyleDequeIterator* param0)
     {
         return retval;
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.fb* param, std.fc* param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.StyleDequeConstIterator* param, std.StyleDequeIterator* param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
     }
 
-    internal static unsafe std._Range_checked_iterator_tag StyleRangeCheckedTag(std.fc* param)
+    internal static unsafe std._Range_checked_iterator_tag StyleRangeCheckedTag(std.StyleDequeIterator* param)
     {
         std._Range_checked_iterator_tag result = default(std._Range_checked_iterator_tag);
         return result;
     }
 
-    internal static unsafe std.fi* UncheckStyleIterator(std.fi* retval, std.fc* _It)
+    internal static unsafe std.UncheckedStyleIterator* UncheckStyleIterator(std.UncheckedStyleIterator* retval, std.StyleDequeIterator* _It)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3498,12 +3498,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.random_access_iterator_tag* StyleIteratorPairCategory(std.random_access_iterator_tag* retval, std.fc* param, std.fc* param0)
+    internal static unsafe std.random_access_iterator_tag* StyleIteratorPairCategory(std.random_access_iterator_tag* retval, std.StyleDequeIterator* param, std.StyleDequeIterator* param0)
     {
         return retval;
     }
 
-    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.fc* param, std.fc* param0)
+    internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.StyleDequeIterator* param, std.StyleDequeIterator* param0)
     {
         std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
         return result;
@@ -3530,21 +3530,21 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int UncheckedStyleConstIteratorDifference(std.fh* left, std.fh* right)
+    internal static unsafe int UncheckedStyleConstIteratorDifference(std.UncheckedStyleConstIterator* left, std.UncheckedStyleConstIterator* right)
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
         return (int)((num <= num2) ? (num2 - num) : (num2 - num));
     }
 
-    internal static unsafe int UncheckedStyleIteratorDifference(std.fi* left, std.fh* right)
+    internal static unsafe int UncheckedStyleIteratorDifference(std.UncheckedStyleIterator* left, std.UncheckedStyleConstIterator* right)
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
         return (int)((num <= num2) ? (num2 - num) : (num2 - num));
     }
 
-    internal static unsafe std.fh* UncheckStyleConstIteratorTagged(std.fh* retval, std.fb* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckStyleConstIteratorTagged(std.UncheckedStyleConstIterator* retval, std.StyleDequeConstIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3552,7 +3552,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fi* UncheckStyleIteratorTagged(std.fi* retval, std.fc* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe std.UncheckedStyleIterator* UncheckStyleIteratorTagged(std.UncheckedStyleIterator* retval, std.StyleDequeIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3574,7 +3574,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe std.fi* StyleIteratorUnchecked(std.fc* _It, std.fi* retval)
+    internal static unsafe std.UncheckedStyleIterator* StyleIteratorUnchecked(std.StyleDequeIterator* _It, std.UncheckedStyleIterator* retval)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3582,7 +3582,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fh* StyleConstIteratorUnchecked(std.fb* _It, std.fh* retval)
+    internal static unsafe std.UncheckedStyleConstIterator* StyleConstIteratorUnchecked(std.StyleDequeConstIterator* _It, std.UncheckedStyleConstIterator* retval)
     {
         *(int*)retval = 0;
         *(int*)((byte*)retval + 4) = *(int*)((byte*)_It + 4);
@@ -3590,36 +3590,36 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fh* UncheckedStyleConstIteratorIncrement(std.fh* pThis)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckedStyleConstIteratorIncrement(std.UncheckedStyleConstIterator* pThis)
     {
         *(int*)((byte*)pThis + 8) += 1;
         return pThis;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool UncheckedStyleConstIteratorNotEqual(std.fh* left, std.fh* right)
+    internal static unsafe bool UncheckedStyleConstIteratorNotEqual(std.UncheckedStyleConstIterator* left, std.UncheckedStyleConstIterator* right)
     {
         return *(int*)((byte*)left + 8) != *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe RtfStyle* UncheckedStyleIteratorValue(std.fi* pThis)
+    internal static unsafe RtfStyle* UncheckedStyleIteratorValue(std.UncheckedStyleIterator* pThis)
     {
-        return ayr((std.fh*)pThis);
+        return ayr((std.UncheckedStyleConstIterator*)pThis);
     }
 
-    internal static unsafe std.fi* UncheckedStyleIteratorIncrement(std.fi* pThis)
+    internal static unsafe std.UncheckedStyleIterator* UncheckedStyleIteratorIncrement(std.UncheckedStyleIterator* pThis)
     {
         *(int*)((byte*)pThis + 8) += 1;
         return pThis;
     }
 
-    internal static unsafe std.fi* UncheckedStyleIteratorDecrement(std.fi* pThis)
+    internal static unsafe std.UncheckedStyleIterator* UncheckedStyleIteratorDecrement(std.UncheckedStyleIterator* pThis)
     {
         *(int*)((byte*)pThis + 8) -= 1;
         return pThis;
     }
 
-    internal static unsafe std.fh* UncheckedStyleConstIteratorConstruct(std.fh* to, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckedStyleConstIteratorConstruct(std.UncheckedStyleConstIterator* to, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = (int)_Pdeque;
@@ -3627,19 +3627,19 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe std.fh* UncheckedStyleConstIteratorDecrement(std.fh* pThis)
+    internal static unsafe std.UncheckedStyleConstIterator* UncheckedStyleConstIteratorDecrement(std.UncheckedStyleConstIterator* pThis)
     {
         *(int*)((byte*)pThis + 8) -= 1;
         return pThis;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool UncheckedStyleConstIteratorEquals(std.fh* left, std.fh* right)
+    internal static unsafe bool UncheckedStyleConstIteratorEquals(std.UncheckedStyleConstIterator* left, std.UncheckedStyleConstIterator* right)
     {
         return *(int*)((byte*)left + 8) == *(int*)((byte*)right + 8);
     }
 
-    internal static unsafe std.fi* UncheckedStyleIteratorConstruct(std.fi* to, uint _Off, std._Container_base* _Pdeque)
+    internal static unsafe std.UncheckedStyleIterator* UncheckedStyleIteratorConstruct(std.UncheckedStyleIterator* to, uint _Off, std._Container_base* _Pdeque)
     {
         *(int*)to = 0;
         *(int*)((byte*)to + 4) = (int)_Pdeque;
@@ -3648,7 +3648,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CommandConstIteratorNotEqual(std.ef* left, std.ef* right)
+    internal static unsafe bool CommandConstIteratorNotEqual(std.CommandConstIterator* left, std.CommandConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -3660,7 +3660,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool CommandConstIteratorEquals(std.ef* left, std.ef* right)
+    internal static unsafe bool CommandConstIteratorEquals(std.CommandConstIterator* left, std.CommandConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -3671,14 +3671,14 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe std.eg* MakeCommandIterator(std.eg* pThis)
+    internal static unsafe std.CommandIterator* MakeCommandIterator(std.CommandIterator* pThis)
     {
         *(int*)pThis = 0;
         *(int*)((byte*)pThis + 4) = 0;
         return pThis;
     }
 
-    internal static unsafe std.ef* MakeCommandConstIterator(std.ef* pThis)
+    internal static unsafe std.CommandConstIterator* MakeCommandConstIterator(std.CommandConstIterator* pThis)
     {
         *(int*)pThis = 0;
         *(int*)((byte*)pThis + 4) = 0;
@@ -3726,9 +3726,9 @@ internal unsafe partial class Module1
             StyleAssign((Style*)((byte*)__formal + 4), ptr);
             // The vector fields hold pointers to separately allocated vectors, so the contents are
             // copied and the pointers themselves stay the same.
-            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 40), (std.fl*)*(int*)((byte*)_Right + 40));
-            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 44), (std.fl*)*(int*)((byte*)_Right + 44));
-            IntVectorBaseAssign((std.fl*)*(int*)((byte*)__formal + 48), (std.fl*)*(int*)((byte*)_Right + 48));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 40), (std.IntVectorBase*)*(int*)((byte*)_Right + 40));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 44), (std.IntVectorBase*)*(int*)((byte*)_Right + 44));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 48), (std.IntVectorBase*)*(int*)((byte*)_Right + 48));
         }
 
         return __formal;
@@ -3736,14 +3736,14 @@ internal unsafe partial class Module1
 
     internal static unsafe IntVector* IntVectorAssign(IntVector* __formal, IntVector* _Right)
     {
-        IntVectorBaseAssign((std.fl*)__formal, (std.fl*)_Right);
+        IntVectorBaseAssign((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
         return __formal;
     }
 
     [SpecialName]
     internal static unsafe IntVector* IntVectorConstruct(IntVector* __formal, IntVector* _Right)
     {
-        azx((std.fl*)__formal, (std.fl*)_Right);
+        azx((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
         return __formal;
     }
 
@@ -3796,12 +3796,12 @@ internal unsafe partial class Module1
     {
         // Appends the three pending values (28, 32, 36) to their matching vectors (40, 44, 48),
         // one value to each.
-        bac((std.fl*)*(int*)((byte*)pThis + 40), (int*)((byte*)pThis + 28));
-        bac((std.fl*)*(int*)((byte*)pThis + 44), (int*)((byte*)pThis + 32));
-        bac((std.fl*)*(int*)((byte*)pThis + 48), (int*)((byte*)pThis + 36));
+        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 40), (int*)((byte*)pThis + 28));
+        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 44), (int*)((byte*)pThis + 32));
+        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 48), (int*)((byte*)pThis + 36));
     }
 
-    internal static unsafe std.fl* IntVectorBaseConstruct(std.fl* pThis)
+    internal static unsafe std.IntVectorBase* IntVectorBaseConstruct(std.IntVectorBase* pThis)
     {
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
@@ -3809,7 +3809,7 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void IntVectorBaseDestroy(std.fl* pThis)
+    internal static unsafe void IntVectorBaseDestroy(std.IntVectorBase* pThis)
     {
         uint intPtr = *(uint*)((byte*)pThis + 4);
         if (intPtr != 0)
@@ -3822,7 +3822,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.fl* IntVectorBaseAssign(std.fl* __formal, std.fl* _Right)
+    internal static unsafe std.IntVectorBase* IntVectorBaseAssign(std.IntVectorBase* __formal, std.IntVectorBase* _Right)
     {
         if (__formal != _Right)
         {
@@ -3912,7 +3912,7 @@ internal unsafe partial class Module1
         return __formal;
     }
 
-    internal static unsafe uint IntVectorSize(std.fl* pThis)
+    internal static unsafe uint IntVectorSize(std.IntVectorBase* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -3930,7 +3930,7 @@ internal unsafe partial class Module1
         return (uint)result;
     }
 
-    internal static unsafe int* IntVectorAt(std.fl* pThis, uint _Pos)
+    internal static unsafe int* IntVectorAt(std.IntVectorBase* pThis, uint _Pos)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         // Calls the invalid-parameter handler when the vector is empty or _Pos is at or past the
@@ -3943,7 +3943,7 @@ internal unsafe partial class Module1
         return (int*)((int)(_Pos * 4u) + *(int*)((byte*)pThis + 4));
     }
 
-    internal static unsafe uint IntVectorCapacity(std.fl* pThis)
+    internal static unsafe uint IntVectorCapacity(std.IntVectorBase* pThis)
     {
         uint num = *(uint*)((byte*)pThis + 4);
         int result;
@@ -3961,7 +3961,7 @@ internal unsafe partial class Module1
         return (uint)result;
     }
 
-    internal static unsafe std.fj* IntVectorBegin(std.fl* pThis, std.fj* retval)
+    internal static unsafe std.IntConstIterator* IntVectorBegin(std.IntVectorBase* pThis, std.IntConstIterator* retval)
     {
         int* intPtr = (int*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -3975,7 +3975,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fk* IntVectorEnd(std.fl* pThis, std.fk* retval)
+    internal static unsafe std.IntIterator* IntVectorEnd(std.IntVectorBase* pThis, std.IntIterator* retval)
     {
         int* intPtr = (int*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -3989,7 +3989,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fj* IntVectorEnd(std.fl* pThis, std.fj* retval)
+    internal static unsafe std.IntConstIterator* IntVectorEnd(std.IntVectorBase* pThis, std.IntConstIterator* retval)
     {
         int* intPtr = (int*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
@@ -4004,7 +4004,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool IntVectorBuy(std.fl* _Buf, uint _Capacity)
+    internal static unsafe bool IntVectorBuy(std.IntVectorBase* _Buf, uint _Capacity)
     {
         *(int*)((byte*)_Buf + 4) = 0;
         *(int*)((byte*)_Buf + 8) = 0;
@@ -4019,18 +4019,18 @@ internal unsafe partial class Module1
             bas();
         }
 
-        int* num = bat((std.fm*)_Buf, _Capacity);
+        int* num = bat((std.IntAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
         return true;
     }
 
-    internal static unsafe void IntVectorDestroyRange(std.fl* pThis, int* _First, int* _Last)
+    internal static unsafe void IntVectorDestroyRange(std.IntVectorBase* pThis, int* _First, int* _Last)
     {
     }
 
-    internal static unsafe void IntVectorTidy(std.fl* pThis)
+    internal static unsafe void IntVectorTidy(std.IntVectorBase* pThis)
     {
         uint intPtr = *(uint*)((byte*)pThis + 4);
         if (intPtr != 0)
@@ -4043,7 +4043,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe int* FillInts(std.fl* pThis, int* _Ptr, uint _Count, int* _Val)
+    internal static unsafe int* FillInts(std.IntVectorBase* pThis, int* _Ptr, uint _Count, int* _Val)
     {
         int* intPtr = _Ptr;
         uint num = _Count;
@@ -4062,28 +4062,28 @@ internal unsafe partial class Module1
         return (int*)((int)(_Count * 4u) + (int)_Ptr);
     }
 
-    internal static unsafe std.fo* IntAllocatorRebind(std.fo* __formal, std.fm* param)
+    internal static unsafe std.fo* IntAllocatorRebind(std.fo* __formal, std.IntAllocator* param)
     {
         return __formal;
     }
 
-    internal static unsafe std.fm* IntAllocatorConstruct(std.fm* __formal)
+    internal static unsafe std.IntAllocator* IntAllocatorConstruct(std.IntAllocator* __formal)
     {
         return __formal;
     }
 
     [SpecialName]
-    internal static unsafe std.fm* IntAllocatorConstruct(std.fm* to, std.fm* from)
+    internal static unsafe std.IntAllocator* IntAllocatorConstruct(std.IntAllocator* to, std.IntAllocator* from)
     {
         return to;
     }
 
-    internal static unsafe void IntAllocatorDeallocate(std.fm* pThis, int* _Ptr, uint __formal)
+    internal static unsafe void IntAllocatorDeallocate(std.IntAllocator* pThis, int* _Ptr, uint __formal)
     {
         delete(_Ptr);
     }
 
-    internal static unsafe std.fk* IntVectorBegin(std.fl* pThis, std.fk* retval)
+    internal static unsafe std.IntIterator* IntVectorBegin(std.IntVectorBase* pThis, std.IntIterator* retval)
     {
         int* intPtr = (int*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
@@ -4097,12 +4097,12 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe uint IntVectorMaxSize(std.fl* pThis)
+    internal static unsafe uint IntVectorMaxSize(std.IntVectorBase* pThis)
     {
         return 1073741823u;
     }
 
-    internal static unsafe std.fj* MakeIntConstIterator(std.fj* retval, int* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.IntConstIterator* MakeIntConstIterator(std.IntConstIterator* retval, int* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -4118,7 +4118,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe std.fk* MakeIntIterator(std.fk* retval, int* _Ptr, std._Container_base* _Pvector)
+    internal static unsafe std.IntIterator* MakeIntIterator(std.IntIterator* retval, int* _Ptr, std._Container_base* _Pvector)
     {
         *(int*)retval = 0;
         if (_Pvector != null && *(uint*)((byte*)_Pvector + 4) <= (uint)_Ptr && (uint)_Ptr <= *(uint*)((byte*)_Pvector + 8))
@@ -4134,7 +4134,7 @@ internal unsafe partial class Module1
         return retval;
     }
 
-    internal static unsafe int IntIteratorDifference(std.fk* left, std.fj* right)
+    internal static unsafe int IntIteratorDifference(std.IntIterator* left, std.IntConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4145,18 +4145,18 @@ internal unsafe partial class Module1
         return (*(int*)((byte*)left + 4) - *(int*)((byte*)right + 4)) / 4;
     }
 
-    internal static unsafe std.fp* IntIteratorBaseInit(std.fp* pThis)
+    internal static unsafe std.IntIteratorBase* IntIteratorBaseInit(std.IntIteratorBase* pThis)
     {
         *(int*)pThis = 0;
         return pThis;
     }
 
-    internal static unsafe uint IntAllocatorMaxSize(std.fm* pThis)
+    internal static unsafe uint IntAllocatorMaxSize(std.IntAllocator* pThis)
     {
         return 1073741823u;
     }
 
-    internal static unsafe int IntConstIteratorDifference(std.fj* left, std.fj* right)
+    internal static unsafe int IntConstIteratorDifference(std.IntConstIterator* left, std.IntConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4168,7 +4168,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool IntConstIteratorNotEqual(std.fj* left, std.fj* right)
+    internal static unsafe bool IntConstIteratorNotEqual(std.IntConstIterator* left, std.IntConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4180,7 +4180,7 @@ internal unsafe partial class Module1
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    internal static unsafe bool IntConstIteratorEquals(std.fj* left, std.fj* right)
+    internal static unsafe bool IntConstIteratorEquals(std.IntConstIterator* left, std.IntConstIterator* right)
     {
         uint num = *(uint*)left;
         if (num == 0 || (int)num != *(int*)right)
@@ -4203,7 +4203,7 @@ internal unsafe partial class Module1
         return (int*)num2;
     }
 
-    internal static unsafe int* IntVectorUninitializedCopy(std.fl* pThis, int* _First, int* _Last, int* _Ptr)
+    internal static unsafe int* IntVectorUninitializedCopy(std.IntVectorBase* pThis, int* _First, int* _Last, int* _Ptr)
     {
         int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Ptr;
@@ -4215,11 +4215,11 @@ internal unsafe partial class Module1
         return (int*)num2;
     }
 
-    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.fm* _Al)
+    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.IntAllocator* _Al)
     {
     }
 
-    internal static unsafe void FillIntsUninitialized(int* _First, uint _Count, int* _Val, std.fm* _Al)
+    internal static unsafe void FillIntsUninitialized(int* _First, uint _Count, int* _Val, std.IntAllocator* _Al)
     {
         uint num = _Count;
         int* ptr = _First;
@@ -4235,7 +4235,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int* IntVectorUninitializedMove(std.fl* pThis, int* _First, int* _Last, int* _Ptr)
+    internal static unsafe int* IntVectorUninitializedMove(std.IntVectorBase* pThis, int* _First, int* _Last, int* _Ptr)
     {
         int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Ptr;
@@ -4303,7 +4303,7 @@ internal unsafe partial class Module1
         return (int*)num2;
     }
 
-    internal static unsafe int* UninitializedCopyInts(int* _First, int* _Last, int* _Dest, std.fm* _Al)
+    internal static unsafe int* UninitializedCopyInts(int* _First, int* _Last, int* _Dest, std.IntAllocator* _Al)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -4315,11 +4315,11 @@ internal unsafe partial class Module1
         return (int*)num2;
     }
 
-    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.fm* _Al, std._Scalar_ptr_iterator_tag param)
+    internal static unsafe void DestroyIntRange(int* _First, int* _Last, std.IntAllocator* _Al, std._Scalar_ptr_iterator_tag param)
     {
     }
 
-    internal static unsafe void FillIntsUninitializedChecked(int* _First, uint _Count, int* _Val, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe void FillIntsUninitializedChecked(int* _First, uint _Count, int* _Val, std.IntAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         uint num = _Count;
         int* ptr = _First;
@@ -4335,7 +4335,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int* UninitializedMoveInts(int* _First, int* _Last, int* _Dest, std.fm* _Al)
+    internal static unsafe int* UninitializedMoveInts(int* _First, int* _Last, int* _Dest, std.IntAllocator* _Al)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -4378,18 +4378,18 @@ internal unsafe partial class Module1
         return ptr;
     }
 
-    internal static unsafe int* IntConstIteratorPointer(std.fj* _It)
+    internal static unsafe int* IntConstIteratorPointer(std.IntConstIterator* _It)
     {
         return (int*)*(int*)((byte*)_It + 4);
     }
 
-    internal static unsafe std._Scalar_ptr_iterator_tag IntConstIteratorPointerTag(std.fj* param, int** param0)
+    internal static unsafe std._Scalar_ptr_iterator_tag IntConstIteratorPointerTag(std.IntConstIterator* param, int** param0)
     {
         std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
         return result;
     }
 
-    internal static unsafe int* UninitializedCopyIntsChecked(int* _First, int* _Last, int* _Dest, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe int* UninitializedCopyIntsChecked(int* _First, int* _Last, int* _Dest, std.IntAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -4406,7 +4406,7 @@ internal unsafe partial class Module1
         return (int*)*(int*)_It;
     }
 
-    internal static unsafe int* UninitializedCopyIntsScalar(int* _First, int* _Last, int* _Dest, std.fm* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
+    internal static unsafe int* UninitializedCopyIntsScalar(int* _First, int* _Last, int* _Dest, std.IntAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -4434,7 +4434,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int* UninitializedMoveIntsChecked(int* _First, int* _Last, int* _Dest, std.fm* _Al, std._Undefined_move_tag param, std._Range_checked_iterator_tag param0)
+    internal static unsafe int* UninitializedMoveIntsChecked(int* _First, int* _Last, int* _Dest, std.IntAllocator* _Al, std._Undefined_move_tag param, std._Range_checked_iterator_tag param0)
     {
         int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Dest;
@@ -4458,7 +4458,7 @@ internal unsafe partial class Module1
         return ptr;
     }
 
-    internal static unsafe int* CheckedIntConstPointer(std.fj* _It, std._Different_checked_iterator_base_type_tag param)
+    internal static unsafe int* CheckedIntConstPointer(std.IntConstIterator* _It, std._Different_checked_iterator_base_type_tag param)
     {
         return (int*)*(int*)((byte*)_It + 4);
     }
@@ -4484,7 +4484,7 @@ internal unsafe partial class Module1
         }
     }
 
-    internal static unsafe int* IntConstIteratorBase(std.fj* pThis)
+    internal static unsafe int* IntConstIteratorBase(std.IntConstIterator* pThis)
     {
         return (int*)*(int*)((byte*)pThis + 4);
     }
