@@ -73,47 +73,47 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static void agb();
+    public extern static void HandleVectorLengthError();
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe IntPtrHandle* agd(std.HandleAllocator* pThis, uint count);
+    public extern static unsafe IntPtrHandle* HandleAllocatorAllocate(std.HandleAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static void ajg();
+    public extern static void CharacterMapVectorLengthError();
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe HtmlCharacterMap* aji(std.CharacterMapAllocator* pThis, uint count);
+    public extern static unsafe HtmlCharacterMap* CharacterMapAllocatorAllocate(std.CharacterMapAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void aig(HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val);
+    public extern static unsafe void HtmlCharacterMapCopyConstruct(HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void aiq(std.CharacterMapVector* __formal, std.CharacterMapVector* _Right);
+    public extern static unsafe void CharacterMapVectorCopyConstruct(std.CharacterMapVector* __formal, std.CharacterMapVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static void asf();
+    public extern static void CommandVectorLengthError();
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfCommandElement* ash(std.CommandAllocator* pThis, uint count);
+    public extern static unsafe RtfCommandElement* CommandAllocatorAllocate(std.CommandAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void arp(std.CommandVector* __formal, std.CommandVector* _Right);
+    public extern static unsafe void CommandVectorCopyConstruct(std.CommandVector* __formal, std.CommandVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static void bas();
+    public extern static void IntVectorLengthError();
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe int* bat(std.IntAllocator* pThis, uint count);
+    public extern static unsafe int* IntAllocatorAllocate(std.IntAllocator* pThis, uint count);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -121,11 +121,11 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe HtmlWriter* amm(HtmlWriter* pThis, std.OutputStream* stream);
+    public extern static unsafe HtmlWriter* HtmlWriterConstruct(HtmlWriter* pThis, std.OutputStream* stream);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfReader* aty(RtfReader* pThis, std.InputStream* stream, WriterInterface* writer);
+    public extern static unsafe RtfReader* RtfReaderConstruct(RtfReader* pThis, std.InputStream* stream, WriterInterface* writer);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -137,49 +137,49 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void aln(std.OutputStream* stream, sbyte character);
+    public extern static unsafe void OutputStreamInsertChar(std.OutputStream* stream, sbyte character);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void ava(std.StyleDeque* __formal, std.StyleDeque* _Right);
+    public extern static unsafe void StyleDequeCopyConstruct(std.StyleDeque* __formal, std.StyleDeque* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* avf(std.StyleDeque* pThis);
+    public extern static unsafe RtfStyle* StyleDequeBack(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avg(std.StyleDeque* pThis, RtfStyle* _Val);
+    public extern static unsafe void StyleDequePushBack(std.StyleDeque* pThis, RtfStyle* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avh(std.StyleDeque* pThis);
+    public extern static unsafe void StyleDequePopBack(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void avi(std.StyleDeque* pThis);
+    public extern static unsafe void StyleDequeTidy(std.StyleDeque* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void azi(RtfStyle* _Ptr, RtfStyle* _Val);
+    public extern static unsafe void RtfStyleCopyConstruct(RtfStyle* _Ptr, RtfStyle* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* awc(std.StyleDequeConstIterator* pThis);
+    public extern static unsafe RtfStyle* StyleDequeConstIteratorValue(std.StyleDequeConstIterator* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe RtfStyle* ayr(std.UncheckedStyleConstIterator* pThis);
+    public extern static unsafe RtfStyle* UncheckedStyleConstIteratorValue(std.UncheckedStyleConstIterator* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void azx(std.IntVectorBase* __formal, std.IntVectorBase* _Right);
+    public extern static unsafe void IntVectorBaseCopyConstruct(std.IntVectorBase* __formal, std.IntVectorBase* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void bac(std.IntVectorBase* pThis, int* _Val);
+    public extern static unsafe void IntVectorPushBack(std.IntVectorBase* pThis, int* _Val);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void bah(std.IntVectorBase* pThis);
+    public extern static unsafe void IntVectorClear(std.IntVectorBase* pThis);
 }

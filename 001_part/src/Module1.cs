@@ -989,10 +989,10 @@ internal unsafe partial class Module1
         // 1073741823 is the largest count whose byte size, count × 4, still fits in 32 bits.
         if (1073741823 < _Capacity)
         {
-            agb();
+            HandleVectorLengthError();
         }
 
-        IntPtrHandle* num = agd((std.HandleAllocator*)_Buf, _Capacity);
+        IntPtrHandle* num = HandleAllocatorAllocate((std.HandleAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
@@ -1393,9 +1393,9 @@ internal unsafe partial class Module1
         {
             if (ptr != null)
             {
-                // amm builds the writer inside the new block. If the allocation failed, the result
-                // is null.
-                result = amm(ptr, stream);
+                // HtmlWriterConstruct builds the writer inside the new block. If the allocation failed,
+                // the result is null.
+                result = HtmlWriterConstruct(ptr, stream);
             }
             else
             {
@@ -1426,7 +1426,7 @@ internal unsafe partial class Module1
         {
             if (ptr != null)
             {
-                result = aty(ptr, stream, writer);
+                result = RtfReaderConstruct(ptr, stream, writer);
             }
             else
             {
@@ -1577,10 +1577,10 @@ internal unsafe partial class Module1
         // 32 bits.
         if (536870911 < _Capacity)
         {
-            ajg();
+            CharacterMapVectorLengthError();
         }
 
-        HtmlCharacterMap* num = aji((std.CharacterMapAllocator*)_Buf, _Capacity);
+        HtmlCharacterMap* num = CharacterMapAllocatorAllocate((std.CharacterMapAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
@@ -1798,7 +1798,7 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                aig(_Ptr, _Val);
+                HtmlCharacterMapCopyConstruct(_Ptr, _Val);
             }
 
             flag = true;
@@ -1837,7 +1837,7 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                aig(_Ptr, _Val);
+                HtmlCharacterMapCopyConstruct(_Ptr, _Val);
             }
 
             flag = true;
@@ -1884,7 +1884,7 @@ internal unsafe partial class Module1
     [SpecialName]
     internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* __formal, HtmlCharacterMaps* _Right)
     {
-        aiq((std.CharacterMapVector*)__formal, (std.CharacterMapVector*)_Right);
+        CharacterMapVectorCopyConstruct((std.CharacterMapVector*)__formal, (std.CharacterMapVector*)_Right);
         return __formal;
     }
 
@@ -2227,7 +2227,7 @@ internal unsafe partial class Module1
     [SpecialName]
     internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* __formal, RtfCommandVector* _Right)
     {
-        arp((std.CommandVector*)__formal, (std.CommandVector*)_Right);
+        CommandVectorCopyConstruct((std.CommandVector*)__formal, (std.CommandVector*)_Right);
         return __formal;
     }
 
@@ -2429,10 +2429,10 @@ internal unsafe partial class Module1
 
         if (536870911 < _Capacity)
         {
-            asf();
+            CommandVectorLengthError();
         }
 
-        RtfCommandElement* num = ash((std.CommandAllocator*)_Buf, _Capacity);
+        RtfCommandElement* num = CommandAllocatorAllocate((std.CommandAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
@@ -2899,20 +2899,20 @@ internal unsafe partial class Module1
 
     internal static unsafe void StyleStackContainerDestroy(std.StyleStack* pThis)
     {
-        avi((std.StyleDeque*)pThis);
+        StyleDequeTidy((std.StyleDeque*)pThis);
     }
 
     [SpecialName]
     internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* __formal, RtfStyleStack* _Right)
     {
-        ava((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
+        StyleDequeCopyConstruct((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
         return __formal;
     }
 
     [SpecialName]
     internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* __formal, std.StyleStack* _Right)
     {
-        ava((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
+        StyleDequeCopyConstruct((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
         return __formal;
     }
 
@@ -2929,7 +2929,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void* RtfStyleStackDeletingDestructor(RtfStyleStack* pThis, uint r)
     {
-        avi((std.StyleDeque*)pThis);
+        StyleDequeTidy((std.StyleDeque*)pThis);
         if ((r & 1u) != 0)
         {
             delete(pThis);
@@ -2940,7 +2940,7 @@ internal unsafe partial class Module1
 
     internal static unsafe void RtfStyleStackDestroy(RtfStyleStack* pThis)
     {
-        avi((std.StyleDeque*)pThis);
+        StyleDequeTidy((std.StyleDeque*)pThis);
     }
 
     internal static unsafe int RtfReaderDefaultValue(RtfReader* pThis)
@@ -2983,22 +2983,22 @@ internal unsafe partial class Module1
 
     internal static unsafe RtfStyle* StyleStackTop(std.StyleStack* pThis)
     {
-        return avf((std.StyleDeque*)pThis);
+        return StyleDequeBack((std.StyleDeque*)pThis);
     }
 
     internal static unsafe void StyleStackPush(std.StyleStack* pThis, RtfStyle* _Val)
     {
-        avg((std.StyleDeque*)pThis, _Val);
+        StyleDequePushBack((std.StyleDeque*)pThis, _Val);
     }
 
     internal static unsafe void StyleStackPop(std.StyleStack* pThis)
     {
-        avh((std.StyleDeque*)pThis);
+        StyleDequePopBack((std.StyleDeque*)pThis);
     }
 
     internal static unsafe void StyleDequeDestroy(std.StyleDeque* pThis)
     {
-        avi(pThis);
+        StyleDequeTidy(pThis);
     }
 
     [SpecialName]
@@ -3137,7 +3137,7 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                azi(_Ptr, _Val);
+                RtfStyleCopyConstruct(_Ptr, _Val);
             }
 
             flag = true;
@@ -3178,7 +3178,7 @@ internal unsafe partial class Module1
 
     internal static unsafe RtfStyle* StyleDequeIteratorValue(std.StyleDequeIterator* pThis)
     {
-        return awc((std.StyleDequeConstIterator*)pThis);
+        return StyleDequeConstIteratorValue((std.StyleDequeConstIterator*)pThis);
     }
 
     internal static unsafe std.StyleDequeConstIterator* StyleDequeConstIteratorConstruct(std.StyleDequeConstIterator* retval, uint _Off, std._Container_base* _Pdeque)
@@ -3254,7 +3254,7 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                azi(_Ptr, _Val);
+                RtfStyleCopyConstruct(_Ptr, _Val);
             }
 
             flag = true;
@@ -3604,7 +3604,7 @@ internal unsafe partial class Module1
 
     internal static unsafe RtfStyle* UncheckedStyleIteratorValue(std.UncheckedStyleIterator* pThis)
     {
-        return ayr((std.UncheckedStyleConstIterator*)pThis);
+        return UncheckedStyleConstIteratorValue((std.UncheckedStyleConstIterator*)pThis);
     }
 
     internal static unsafe std.UncheckedStyleIterator* UncheckedStyleIteratorIncrement(std.UncheckedStyleIterator* pThis)
@@ -3743,7 +3743,7 @@ internal unsafe partial class Module1
     [SpecialName]
     internal static unsafe IntVector* IntVectorConstruct(IntVector* __formal, IntVector* _Right)
     {
-        azx((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
+        IntVectorBaseCopyConstruct((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
         return __formal;
     }
 
@@ -3796,9 +3796,9 @@ internal unsafe partial class Module1
     {
         // Appends the three pending values (28, 32, 36) to their matching vectors (40, 44, 48),
         // one value to each.
-        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 40), (int*)((byte*)pThis + 28));
-        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 44), (int*)((byte*)pThis + 32));
-        bac((std.IntVectorBase*)*(int*)((byte*)pThis + 48), (int*)((byte*)pThis + 36));
+        IntVectorPushBack((std.IntVectorBase*)*(int*)((byte*)pThis + 40), (int*)((byte*)pThis + 28));
+        IntVectorPushBack((std.IntVectorBase*)*(int*)((byte*)pThis + 44), (int*)((byte*)pThis + 32));
+        IntVectorPushBack((std.IntVectorBase*)*(int*)((byte*)pThis + 48), (int*)((byte*)pThis + 36));
     }
 
     internal static unsafe std.IntVectorBase* IntVectorBaseConstruct(std.IntVectorBase* pThis)
@@ -3835,10 +3835,10 @@ internal unsafe partial class Module1
                 num2 = (num3 - (int)num) / 4;
             }
 
-            // An empty source clears the target through bah.
+            // An empty source clears the target through IntVectorClear.
             if (num2 == 0)
             {
-                bah(__formal);
+                IntVectorClear(__formal);
             }
             else
             {
@@ -4016,10 +4016,10 @@ internal unsafe partial class Module1
 
         if (1073741823 < _Capacity)
         {
-            bas();
+            IntVectorLengthError();
         }
 
-        int* num = bat((std.IntAllocator*)_Buf, _Capacity);
+        int* num = IntAllocatorAllocate((std.IntAllocator*)_Buf, _Capacity);
         *(int*)((byte*)_Buf + 4) = (int)num;
         *(int*)((byte*)_Buf + 8) = (int)num;
         *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
@@ -4509,7 +4509,7 @@ internal unsafe partial class Module1
         // Only ASCII code points (below 128) are written; any other character is dropped.
         if (num < 128)
         {
-            aln((std.OutputStream*)*(int*)((byte*)pThis + 4), (sbyte)num);
+            OutputStreamInsertChar((std.OutputStream*)*(int*)((byte*)pThis + 4), (sbyte)num);
         }
     }
 
