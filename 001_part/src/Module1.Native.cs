@@ -16,9 +16,9 @@ internal unsafe partial class Module1
     internal static bool hm;
     internal static bool hv;
     internal static int hn;
-    internal static unsafe delegate*<void>* ie;
-    internal static unsafe delegate*<void>* ic;
-    internal static uint ib;
+    internal static unsafe delegate*<void>* __onexitbegin_m;
+    internal static unsafe delegate*<void>* __onexitend_m;
+    internal static uint __exit_list_size_m;
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]

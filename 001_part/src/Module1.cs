@@ -764,9 +764,9 @@ internal unsafe partial class Module1
         if (EnsureAtExitReady() == flag)
         {
             IntPtr intPtr = Marshal.AllocHGlobal(128);
-            ie = (delegate*<void>*)intPtr.ToPointer();
-            ic = ie;
-            ib = 32u;
+            __onexitbegin_m = (delegate*<void>*)intPtr.ToPointer();
+            __onexitend_m = __onexitbegin_m;
+            __exit_list_size_m = 32u;
             // Returns 1 on success and 0 when the exit machinery is not ready, in which case
             // nothing is allocated.
             result = 1;
