@@ -36,7 +36,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void ado(LanguageSupport* r);
+    public extern static unsafe void ado(LanguageSupport* pThis);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -93,7 +93,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void CharacterMapVectorCopyConstruct(std.CharacterMapVector* __formal, std.CharacterMapVector* _Right);
+    public extern static unsafe void CharacterMapVectorCopyConstruct(std.CharacterMapVector* pThis, std.CharacterMapVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -105,7 +105,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void CommandVectorCopyConstruct(std.CommandVector* __formal, std.CommandVector* _Right);
+    public extern static unsafe void CommandVectorCopyConstruct(std.CommandVector* pThis, std.CommandVector* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -141,7 +141,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void StyleDequeCopyConstruct(std.StyleDeque* __formal, std.StyleDeque* _Right);
+    public extern static unsafe void StyleDequeCopyConstruct(std.StyleDeque* pThis, std.StyleDeque* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
@@ -173,7 +173,7 @@ internal unsafe partial class Module1
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]
-    public extern static unsafe void IntVectorBaseCopyConstruct(std.IntVectorBase* __formal, std.IntVectorBase* _Right);
+    public extern static unsafe void IntVectorBaseCopyConstruct(std.IntVectorBase* pThis, std.IntVectorBase* _Right);
 
     [SuppressUnmanagedCodeSecurity]
     [MethodImpl(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig)]

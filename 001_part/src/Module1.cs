@@ -555,19 +555,19 @@ internal unsafe partial class Module1
         initStateOne = Progress.State.NotStarted;
     }
 
-    internal static unsafe void InitializeDefaultDomain(LanguageSupport* r)
+    internal static unsafe void InitializeDefaultDomain(LanguageSupport* pThis)
     {
         // The handle string is set before the step runs, so a failure inside acz is reported with
         // this message.
-        SetHandleTarget((StringHandle*)r, "The C++ module failed to load while attempting to initialize the default appdomain.\n");
+        SetHandleTarget((StringHandle*)pThis, "The C++ module failed to load while attempting to initialize the default appdomain.\n");
         acz();
     }
 
     [DebuggerStepThrough]
-    internal static unsafe void RegisterUninitializer(LanguageSupport* r)
+    internal static unsafe void RegisterUninitializer(LanguageSupport* pThis)
     {
         // Registers DomainUnload so that the exit callbacks run when the appdomain unloads.
-        SetHandleTarget((StringHandle*)r, "The C++ module failed to load during registration for the unload events.\n");
+        SetHandleTarget((StringHandle*)pThis, "The C++ module failed to load during registration for the unload events.\n");
         RegisterModuleUninitializer(new EventHandler(DomainUnload));
     }
 
@@ -644,14 +644,14 @@ internal unsafe partial class Module1
 
     [DebuggerStepThrough]
     [ReliabilityContract(Consistency.WillNotCorruptState, Cer.Success)]
-    internal static unsafe void InitializeLanguageSupport(LanguageSupport* r)
+    internal static unsafe void InitializeLanguageSupport(LanguageSupport* pThis)
     {
         bool flag = false;
         RuntimeHelpers.PrepareConstrainedRegions();
         try
         {
             // Stored first so that a failure anywhere below reports a meaningful load message.
-            SetHandleTarget((StringHandle*)r, "The C++ module failed to load.\n");
+            SetHandleTarget((StringHandle*)pThis, "The C++ module failed to load.\n");
             RuntimeHelpers.PrepareConstrainedRegions();
             // The empty try with the work in finally is a constrained region: a thread abort
             // cannot land between the increment and setting flag, so flag is true exactly when the
@@ -665,7 +665,7 @@ internal unsafe partial class Module1
                 flag = true;
             }
 
-            ado(r);
+            ado(pThis);
         }
         catch (Exception ex)
         {
@@ -673,33 +673,33 @@ internal unsafe partial class Module1
             // its true value.
             if (flag)
             {
-                CleanupLanguageSupport(r, ex);
+                CleanupLanguageSupport(pThis, ex);
             }
 
             // Reads the message that the most recent SetHandleTarget stored, which names the step
             // that failed.
-            ThrowModuleLoadException(GetHandleString((StringHandle*)r), ex);
+            ThrowModuleLoadException(GetHandleString((StringHandle*)pThis), ex);
         }
         catch
         {
             if (flag)
             {
-                CleanupLanguageSupport(r, null);
+                CleanupLanguageSupport(pThis, null);
             }
 
-            ThrowModuleLoadException(GetHandleString((StringHandle*)r), (Exception)null);
+            ThrowModuleLoadException(GetHandleString((StringHandle*)pThis), (Exception)null);
         }
     }
 
-    internal static unsafe LanguageSupport* LanguageSupportConstruct(LanguageSupport* r)
+    internal static unsafe LanguageSupport* LanguageSupportConstruct(LanguageSupport* pThis)
     {
-        AllocHandle((StringHandle*)r);
-        return r;
+        AllocHandle((StringHandle*)pThis);
+        return pThis;
     }
 
-    internal static unsafe void LanguageSupportDestroy(LanguageSupport* r)
+    internal static unsafe void LanguageSupportDestroy(LanguageSupport* pThis)
     {
-        FreeHandle((StringHandle*)r);
+        FreeHandle((StringHandle*)pThis);
     }
 
     [DebuggerStepThrough]
@@ -835,10 +835,10 @@ internal unsafe partial class Module1
         return StringCStr((std.String*)((byte*)pThis + 12));
     }
 
-    internal static unsafe void* HandleVectorDeletingDestructor(std.HandleVector* pThis, uint r)
+    internal static unsafe void* HandleVectorDeletingDestructor(std.HandleVector* pThis, uint flags)
     {
         HandleVectorTidy(pThis);
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -903,13 +903,13 @@ internal unsafe partial class Module1
         return *(int*)((byte*)left + 4) != *(int*)((byte*)right + 4);
     }
 
-    internal static unsafe IntPtrHandle* HandleRefConstruct(IntPtrHandle* managedStringRef, nint s)
+    internal static unsafe IntPtrHandle* HandleRefConstruct(IntPtrHandle* pThis, nint value)
     {
         // Each element is a GCHandle, so the native vector keeps its managed target alive until
         // the handle is freed.
-        IntPtr intPtr = (IntPtr)GCHandle.Alloc(s);
-        *(int*)managedStringRef = (int)intPtr.ToPointer();
-        return managedStringRef;
+        IntPtr intPtr = (IntPtr)GCHandle.Alloc(value);
+        *(int*)pThis = (int)intPtr.ToPointer();
+        return pThis;
     }
 
     [SpecialName]
@@ -924,16 +924,16 @@ internal unsafe partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal static unsafe void HandleRefDestroy(IntPtrHandle* managedStringRef)
+    internal static unsafe void HandleRefDestroy(IntPtrHandle* pThis)
     {
-        IntPtr value = new IntPtr(*(int*)managedStringRef);
+        IntPtr value = new IntPtr(*(int*)pThis);
         ((GCHandle)value).Free();
-        *(int*)managedStringRef = 0;
+        *(int*)pThis = 0;
     }
 
-    internal static unsafe nint HandleRefGet(IntPtrHandle* managedStringRef)
+    internal static unsafe nint HandleRefGet(IntPtrHandle* pThis)
     {
-        IntPtr value = new IntPtr(*(int*)managedStringRef);
+        IntPtr value = new IntPtr(*(int*)pThis);
         return (nint)((GCHandle)value).Target;
     }
 
@@ -1028,14 +1028,14 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.bx* HandleAllocatorRebind(std.bx* thisObj, std.HandleAllocator* __formal)
+    internal static unsafe std.bx* HandleAllocatorRebind(std.bx* pThis, std.HandleAllocator* __formal)
     {
-        return thisObj;
+        return pThis;
     }
 
-    internal static unsafe std.HandleAllocator* HandleAllocatorConstruct(std.HandleAllocator* __formal)
+    internal static unsafe std.HandleAllocator* HandleAllocatorConstruct(std.HandleAllocator* pThis)
     {
-        return __formal;
+        return pThis;
     }
 
     [SpecialName]
@@ -1327,12 +1327,12 @@ internal unsafe partial class Module1
         *(int*)_Ptr = 0;
     }
 
-    internal static unsafe void* HandleRefDeletingDestructor(IntPtrHandle* _Ptr, uint r)
+    internal static unsafe void* HandleRefDeletingDestructor(IntPtrHandle* _Ptr, uint flags)
     {
         IntPtr value = new IntPtr(*(int*)_Ptr);
         ((GCHandle)value).Free();
         *(int*)_Ptr = 0;
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(_Ptr);
         }
@@ -1458,10 +1458,10 @@ internal unsafe partial class Module1
         delete((void*)*(int*)((byte*)pThis + 4));
     }
 
-    internal static unsafe void* StringDeletingDestructor(std.String* pThis, uint r)
+    internal static unsafe void* StringDeletingDestructor(std.String* pThis, uint flags)
     {
         StringDestroy(pThis);
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -1606,9 +1606,9 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.CharacterMapAllocator* CharacterMapAllocatorConstruct(std.CharacterMapAllocator* __formal)
+    internal static unsafe std.CharacterMapAllocator* CharacterMapAllocatorConstruct(std.CharacterMapAllocator* pThis)
     {
-        return __formal;
+        return pThis;
     }
 
     [SpecialName]
@@ -1863,7 +1863,7 @@ internal unsafe partial class Module1
         delete((void*)*(int*)((byte*)_Ptr + 4));
     }
 
-    internal static unsafe void* CharacterMapDeletingDestructor(HtmlCharacterMap* _Ptr, uint r)
+    internal static unsafe void* CharacterMapDeletingDestructor(HtmlCharacterMap* _Ptr, uint flags)
     {
         std.String* ptr = (std.String*)*(int*)_Ptr;
         if (ptr != null)
@@ -1873,7 +1873,7 @@ internal unsafe partial class Module1
         }
 
         delete((void*)*(int*)((byte*)_Ptr + 4));
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(_Ptr);
         }
@@ -1882,10 +1882,10 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* __formal, HtmlCharacterMaps* _Right)
+    internal static unsafe HtmlCharacterMaps* HtmlCharacterMapsConstruct(HtmlCharacterMaps* pThis, HtmlCharacterMaps* _Right)
     {
-        CharacterMapVectorCopyConstruct((std.CharacterMapVector*)__formal, (std.CharacterMapVector*)_Right);
-        return __formal;
+        CharacterMapVectorCopyConstruct((std.CharacterMapVector*)pThis, (std.CharacterMapVector*)_Right);
+        return pThis;
     }
 
     internal static unsafe int HtmlReaderDefaultValue(HtmlReader* pThis)
@@ -1893,7 +1893,7 @@ internal unsafe partial class Module1
         return 0;
     }
 
-    internal static unsafe void* HtmlCharacterMapsDeletingDestructor(HtmlCharacterMaps* pThis, uint r)
+    internal static unsafe void* HtmlCharacterMapsDeletingDestructor(HtmlCharacterMaps* pThis, uint flags)
     {
         // The vector fields start 4 bytes in. The fields are zeroed after the free, so a second
         // destroy does nothing.
@@ -1908,7 +1908,7 @@ internal unsafe partial class Module1
         *(int*)intPtr = 0;
         *(int*)((byte*)pThis + 8) = 0;
         *(int*)((byte*)pThis + 12) = 0;
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -2207,7 +2207,7 @@ internal unsafe partial class Module1
         CommandVectorTidy((std.CommandVector*)pThis);
     }
 
-    internal static unsafe void* RtfCommandElementDeletingDestructor(RtfCommandElement* pThis, uint r)
+    internal static unsafe void* RtfCommandElementDeletingDestructor(RtfCommandElement* pThis, uint flags)
     {
         std.String* ptr = (std.String*)*(int*)pThis;
         if (ptr != null)
@@ -2216,7 +2216,7 @@ internal unsafe partial class Module1
             delete(ptr);
         }
 
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -2225,14 +2225,14 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* __formal, RtfCommandVector* _Right)
+    internal static unsafe RtfCommandVector* RtfCommandVectorConstruct(RtfCommandVector* pThis, RtfCommandVector* _Right)
     {
-        CommandVectorCopyConstruct((std.CommandVector*)__formal, (std.CommandVector*)_Right);
-        return __formal;
+        CommandVectorCopyConstruct((std.CommandVector*)pThis, (std.CommandVector*)_Right);
+        return pThis;
     }
 
     [SpecialName]
-    internal static unsafe RtfCommandElement* RtfCommandElementCopyConstruct(RtfCommandElement* __formal, RtfCommandElement* element)
+    internal static unsafe RtfCommandElement* RtfCommandElementCopyConstruct(RtfCommandElement* pThis, RtfCommandElement* element)
     {
         // 28 bytes is the size of the string object. Each element gets its own copy of the command
         // text, so the two elements can be destroyed independently.
@@ -2260,17 +2260,17 @@ internal unsafe partial class Module1
             }
         }
 
-        *(int*)__formal = (int)intPtr;
-        *(int*)((byte*)__formal + 4) = *(int*)((byte*)element + 4);
-        return __formal;
+        *(int*)pThis = (int)intPtr;
+        *(int*)((byte*)pThis + 4) = *(int*)((byte*)element + 4);
+        return pThis;
     }
 
-    internal static unsafe RtfCommandElement* RtfCommandElementAssign(RtfCommandElement* __formal, RtfCommandElement* element)
+    internal static unsafe RtfCommandElement* RtfCommandElementAssign(RtfCommandElement* pThis, RtfCommandElement* element)
     {
         // Returns early on self-assignment.
-        if (element == __formal)
+        if (element == pThis)
         {
-            return __formal;
+            return pThis;
         }
 
         // A new string copy is built for the target element.
@@ -2299,10 +2299,10 @@ internal unsafe partial class Module1
         }
 
         // The target's previous string is released before the copy takes its place.
-        RtfCommandElementDestroy(__formal);
-        *(int*)__formal = (int)intPtr;
-        *(int*)((byte*)__formal + 4) = *(int*)((byte*)element + 4);
-        return __formal;
+        RtfCommandElementDestroy(pThis);
+        *(int*)pThis = (int)intPtr;
+        *(int*)((byte*)pThis + 4) = *(int*)((byte*)element + 4);
+        return pThis;
     }
 
     internal static unsafe void RtfCommandElementDestroy(RtfCommandElement* pThis)
@@ -2475,9 +2475,9 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.CommandAllocator* CommandAllocatorConstruct(std.CommandAllocator* __formal)
+    internal static unsafe std.CommandAllocator* CommandAllocatorConstruct(std.CommandAllocator* pThis)
     {
-        return __formal;
+        return pThis;
     }
 
     [SpecialName]
@@ -2903,23 +2903,23 @@ internal unsafe partial class Module1
     }
 
     [SpecialName]
-    internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* __formal, RtfStyleStack* _Right)
+    internal static unsafe RtfStyleStack* RtfStyleStackConstruct(RtfStyleStack* pThis, RtfStyleStack* _Right)
     {
-        StyleDequeCopyConstruct((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
-        return __formal;
+        StyleDequeCopyConstruct((std.StyleDeque*)pThis, (std.StyleDeque*)_Right);
+        return pThis;
     }
 
     [SpecialName]
-    internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* __formal, std.StyleStack* _Right)
+    internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* pThis, std.StyleStack* _Right)
     {
-        StyleDequeCopyConstruct((std.StyleDeque*)__formal, (std.StyleDeque*)_Right);
-        return __formal;
+        StyleDequeCopyConstruct((std.StyleDeque*)pThis, (std.StyleDeque*)_Right);
+        return pThis;
     }
 
-    internal static unsafe void* RtfCommandVectorDeletingDestructor(RtfCommandVector* pThis, uint r)
+    internal static unsafe void* RtfCommandVectorDeletingDestructor(RtfCommandVector* pThis, uint flags)
     {
         CommandVectorTidy((std.CommandVector*)pThis);
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -2927,10 +2927,10 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe void* RtfStyleStackDeletingDestructor(RtfStyleStack* pThis, uint r)
+    internal static unsafe void* RtfStyleStackDeletingDestructor(RtfStyleStack* pThis, uint flags)
     {
         StyleDequeTidy((std.StyleDeque*)pThis);
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -3119,9 +3119,9 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe std.StyleAllocator* StyleAllocatorConstruct(std.StyleAllocator* __formal)
+    internal static unsafe std.StyleAllocator* StyleAllocatorConstruct(std.StyleAllocator* pThis)
     {
-        return __formal;
+        return pThis;
     }
 
     internal static unsafe void StyleAllocatorDeallocate(std.StyleAllocator* pThis, RtfStyle* _Ptr, uint __formal)
@@ -3241,9 +3241,9 @@ internal unsafe partial class Module1
     {
     }
 
-    internal static unsafe std.StyleMapAllocator* StyleMapAllocatorConstruct(std.StyleMapAllocator* __formal, std.StyleAllocator* retval)
+    internal static unsafe std.StyleMapAllocator* StyleMapAllocatorConstruct(std.StyleMapAllocator* pThis, std.StyleAllocator* __formal)
     {
-        return __formal;
+        return pThis;
     }
 
     internal static unsafe void ConstructStyle(RtfStyle* _Ptr, RtfStyle* _Val)
@@ -3451,16 +3451,16 @@ internal unsafe partial class Module1
         return to;
     }
 
-    internal static unsafe void AdvanceStyleDistance(std.StyleDequeConstIterator* _First, std.StyleDequeConstIterator* param, uint* _Off, std.random_access_iterator_tag param0)
+    internal static unsafe void AdvanceStyleDistance(std.StyleDequeConstIterator* _First, std.StyleDequeConstIterator* _Last, uint* _Off, std.random_access_iterator_tag param0)
     {
-        uint num = *(uint*)((byte*)param + 4);
+        uint num = *(uint*)((byte*)_Last + 4);
         if (num == 0 || (int)num != *(int*)((byte*)_First + 4))
         {
             _invalid_parameter_noinfo();
         }
 
         uint num2 = *(uint*)((byte*)_First + 8);
-        uint num3 = *(uint*)((byte*)param + 8);
+        uint num3 = *(uint*)((byte*)_Last + 8);
         uint num4 = ((num2 <= num3) ? (num3 - num2) : (num3 - num2));
         *(int*)_Off = *(int*)_Off + (int)num4;
     }
@@ -3706,11 +3706,11 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe RtfStyle* RtfStyleAssign(RtfStyle* __formal, RtfStyle* _Right)
+    internal static unsafe RtfStyle* RtfStyleAssign(RtfStyle* pThis, RtfStyle* _Right)
     {
         // Returns early on self-assignment. The base style at offset 4 and the three integer
         // vectors at 40, 44 and 48 are copied.
-        if (_Right != __formal)
+        if (_Right != pThis)
         {
             Style* ptr;
             if (_Right != null)
@@ -3723,31 +3723,31 @@ internal unsafe partial class Module1
                 ptr = null;
             }
 
-            StyleAssign((Style*)((byte*)__formal + 4), ptr);
+            StyleAssign((Style*)((byte*)pThis + 4), ptr);
             // The vector fields hold pointers to separately allocated vectors, so the contents are
             // copied and the pointers themselves stay the same.
-            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 40), (std.IntVectorBase*)*(int*)((byte*)_Right + 40));
-            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 44), (std.IntVectorBase*)*(int*)((byte*)_Right + 44));
-            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)__formal + 48), (std.IntVectorBase*)*(int*)((byte*)_Right + 48));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)pThis + 40), (std.IntVectorBase*)*(int*)((byte*)_Right + 40));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)pThis + 44), (std.IntVectorBase*)*(int*)((byte*)_Right + 44));
+            IntVectorBaseAssign((std.IntVectorBase*)*(int*)((byte*)pThis + 48), (std.IntVectorBase*)*(int*)((byte*)_Right + 48));
         }
 
-        return __formal;
+        return pThis;
     }
 
-    internal static unsafe IntVector* IntVectorAssign(IntVector* __formal, IntVector* _Right)
+    internal static unsafe IntVector* IntVectorAssign(IntVector* pThis, IntVector* _Right)
     {
-        IntVectorBaseAssign((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
-        return __formal;
+        IntVectorBaseAssign((std.IntVectorBase*)pThis, (std.IntVectorBase*)_Right);
+        return pThis;
     }
 
     [SpecialName]
-    internal static unsafe IntVector* IntVectorConstruct(IntVector* __formal, IntVector* _Right)
+    internal static unsafe IntVector* IntVectorConstruct(IntVector* pThis, IntVector* _Right)
     {
-        IntVectorBaseCopyConstruct((std.IntVectorBase*)__formal, (std.IntVectorBase*)_Right);
-        return __formal;
+        IntVectorBaseCopyConstruct((std.IntVectorBase*)pThis, (std.IntVectorBase*)_Right);
+        return pThis;
     }
 
-    internal static unsafe void* IntVectorDeletingDestructor(IntVector* pThis, uint r)
+    internal static unsafe void* IntVectorDeletingDestructor(IntVector* pThis, uint flags)
     {
         uint intPtr = *(uint*)((byte*)pThis + 4);
         if (intPtr != 0)
@@ -3758,7 +3758,7 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 4) = 0;
         *(int*)((byte*)pThis + 8) = 0;
         *(int*)((byte*)pThis + 12) = 0;
-        if ((r & 1u) != 0)
+        if ((flags & 1u) != 0)
         {
             delete(pThis);
         }
@@ -3822,9 +3822,9 @@ internal unsafe partial class Module1
         *(int*)((byte*)pThis + 12) = 0;
     }
 
-    internal static unsafe std.IntVectorBase* IntVectorBaseAssign(std.IntVectorBase* __formal, std.IntVectorBase* _Right)
+    internal static unsafe std.IntVectorBase* IntVectorBaseAssign(std.IntVectorBase* pThis, std.IntVectorBase* _Right)
     {
-        if (__formal != _Right)
+        if (pThis != _Right)
         {
             uint num = *(uint*)((byte*)_Right + 4);
             int num2 = 0;
@@ -3838,11 +3838,11 @@ internal unsafe partial class Module1
             // An empty source clears the target through IntVectorClear.
             if (num2 == 0)
             {
-                IntVectorClear(__formal);
+                IntVectorClear(pThis);
             }
             else
             {
-                uint intPtr = *(uint*)((byte*)__formal + 4);
+                uint intPtr = *(uint*)((byte*)pThis + 4);
                 int num5;
                 if (intPtr == 0)
                 {
@@ -3850,7 +3850,7 @@ internal unsafe partial class Module1
                 }
                 else
                 {
-                    num5 = *(int*)((byte*)__formal + 8) - (int)intPtr >> 2;
+                    num5 = *(int*)((byte*)pThis + 8) - (int)intPtr >> 2;
                 }
 
                 // When the source fits in the target's current size, the elements are copied over
@@ -3869,7 +3869,7 @@ internal unsafe partial class Module1
                         num7 = *(int*)((byte*)_Right + 8) - (int)num6 >> 2;
                     }
 
-                    *(int*)((byte*)__formal + 8) = num7 * 4 + *(int*)((byte*)__formal + 4);
+                    *(int*)((byte*)pThis + 8) = num7 * 4 + *(int*)((byte*)pThis + 4);
                 }
                 else
                 {
@@ -3880,16 +3880,16 @@ internal unsafe partial class Module1
                     }
                     else
                     {
-                        num9 = *(int*)((byte*)__formal + 12) - (int)intPtr >> 2;
+                        num9 = *(int*)((byte*)pThis + 12) - (int)intPtr >> 2;
                     }
 
                     // When the source fits in the capacity, the overlapping prefix is copied over
                     // and the rest is copied into the unused space.
                     if ((uint)num2 <= (uint)num9)
                     {
-                        int* intPtr2 = (int*)(IntVectorSize(__formal) * 4u + num);
+                        int* intPtr2 = (int*)(IntVectorSize(pThis) * 4u + num);
                         CopyInts((int*)num, intPtr2, (int*)intPtr);
-                        *(int*)((byte*)__formal + 8) = (int)IntVectorUninitializedCopy(__formal, intPtr2, (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)__formal + 8));
+                        *(int*)((byte*)pThis + 8) = (int)IntVectorUninitializedCopy(pThis, intPtr2, (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)pThis + 8));
                     }
                     else
                     {
@@ -3900,16 +3900,16 @@ internal unsafe partial class Module1
                             delete((void*)intPtr);
                         }
 
-                        if (IntVectorBuy(__formal, IntVectorSize(_Right)))
+                        if (IntVectorBuy(pThis, IntVectorSize(_Right)))
                         {
-                            *(int*)((byte*)__formal + 8) = (int)IntVectorUninitializedCopy(__formal, (int*)*(int*)((byte*)_Right + 4), (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)__formal + 4));
+                            *(int*)((byte*)pThis + 8) = (int)IntVectorUninitializedCopy(pThis, (int*)*(int*)((byte*)_Right + 4), (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)pThis + 4));
                         }
                     }
                 }
             }
         }
 
-        return __formal;
+        return pThis;
     }
 
     internal static unsafe uint IntVectorSize(std.IntVectorBase* pThis)
@@ -4062,14 +4062,14 @@ internal unsafe partial class Module1
         return (int*)((int)(_Count * 4u) + (int)_Ptr);
     }
 
-    internal static unsafe std.fo* IntAllocatorRebind(std.fo* __formal, std.IntAllocator* param)
+    internal static unsafe std.fo* IntAllocatorRebind(std.fo* pThis, std.IntAllocator* __formal)
     {
-        return __formal;
+        return pThis;
     }
 
-    internal static unsafe std.IntAllocator* IntAllocatorConstruct(std.IntAllocator* __formal)
+    internal static unsafe std.IntAllocator* IntAllocatorConstruct(std.IntAllocator* pThis)
     {
-        return __formal;
+        return pThis;
     }
 
     [SpecialName]
@@ -4531,21 +4531,21 @@ internal unsafe partial class Module1
         return pThis;
     }
 
-    internal static unsafe Style* StyleAssign(Style* __formal, Style* _Right)
+    internal static unsafe Style* StyleAssign(Style* pThis, Style* _Right)
     {
-        if (_Right != __formal)
+        if (_Right != pThis)
         {
-            ((byte*)__formal)[4] = ((byte*)_Right)[4];
-            ((byte*)__formal)[5] = ((byte*)_Right)[5];
-            ((byte*)__formal)[6] = ((byte*)_Right)[6];
-            *(int*)__formal = *(int*)_Right;
-            ((byte*)__formal)[7] = ((byte*)_Right)[7];
-            *(int*)((byte*)__formal + 8) = *(int*)((byte*)_Right + 8);
-            *(int*)((byte*)__formal + 12) = *(int*)((byte*)_Right + 12);
-            *(int*)((byte*)__formal + 16) = *(int*)((byte*)_Right + 16);
+            ((byte*)pThis)[4] = ((byte*)_Right)[4];
+            ((byte*)pThis)[5] = ((byte*)_Right)[5];
+            ((byte*)pThis)[6] = ((byte*)_Right)[6];
+            *(int*)pThis = *(int*)_Right;
+            ((byte*)pThis)[7] = ((byte*)_Right)[7];
+            *(int*)((byte*)pThis + 8) = *(int*)((byte*)_Right + 8);
+            *(int*)((byte*)pThis + 12) = *(int*)((byte*)_Right + 12);
+            *(int*)((byte*)pThis + 16) = *(int*)((byte*)_Right + 16);
         }
 
-        return __formal;
+        return pThis;
     }
 
     internal static unsafe void StyleReset(Style* pThis)
