@@ -607,9 +607,9 @@ internal unsafe partial class Module1
             // The decrement matches the increment in InitializeLanguageSupport. Only the caller
             // that brings the count to zero runs adr, so shared teardown happens once, after the
             // last user has gone.
-            bool num = Interlocked.Decrement(ref hn) == 0;
+            bool lastUser = Interlocked.Decrement(ref hn) == 0;
             _app_exit_callback();
-            if (num)
+            if (lastUser)
             {
                 adr();
             }
@@ -622,9 +622,9 @@ internal unsafe partial class Module1
     {
         try
         {
-            bool num = Interlocked.Decrement(ref hn) == 0;
+            bool lastUser = Interlocked.Decrement(ref hn) == 0;
             InvokeAppExitCallback();
-            if (num)
+            if (lastUser)
             {
                 adr();
             }
@@ -646,7 +646,7 @@ internal unsafe partial class Module1
     [ReliabilityContract(Consistency.WillNotCorruptState, Cer.Success)]
     internal static unsafe void InitializeLanguageSupport(LanguageSupport* pThis)
     {
-        bool flag = false;
+        bool incremented = false;
         RuntimeHelpers.PrepareConstrainedRegions();
         try
         {
@@ -654,15 +654,15 @@ internal unsafe partial class Module1
             SetHandleTarget((StringHandle*)pThis, "The C++ module failed to load.\n");
             RuntimeHelpers.PrepareConstrainedRegions();
             // The empty try with the work in finally is a constrained region: a thread abort
-            // cannot land between the increment and setting flag, so flag is true exactly when the
-            // count was raised.
+            // cannot land between the increment and setting incremented, so incremented is true
+            // exactly when the count was raised.
             try
             {
             }
             finally
             {
                 Interlocked.Increment(ref hn);
-                flag = true;
+                incremented = true;
             }
 
             ado(pThis);
@@ -671,7 +671,7 @@ internal unsafe partial class Module1
         {
             // Cleanup runs only when the increment happened; otherwise the count would drop below
             // its true value.
-            if (flag)
+            if (incremented)
             {
                 CleanupLanguageSupport(pThis, ex);
             }
@@ -682,7 +682,7 @@ internal unsafe partial class Module1
         }
         catch
         {
-            if (flag)
+            if (incremented)
             {
                 CleanupLanguageSupport(pThis, null);
             }
@@ -1231,7 +1231,7 @@ internal unsafe partial class Module1
     internal static unsafe void HandleAllocatorConstructElement(std.HandleAllocator* pThis, IntPtrHandle* _Ptr, IntPtrHandle* _Val)
     {
         IntPtrHandle* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -1241,11 +1241,11 @@ internal unsafe partial class Module1
                 *(int*)_Ptr = (int)intPtr2.ToPointer();
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 // The placement delete does nothing; this only mirrors a failed placement
                 // construction.
@@ -1299,7 +1299,7 @@ internal unsafe partial class Module1
     internal static unsafe void ConstructHandle(IntPtrHandle* _Ptr, IntPtrHandle* _Val)
     {
         IntPtrHandle* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -1309,11 +1309,11 @@ internal unsafe partial class Module1
                 *(int*)_Ptr = (int)intPtr2.ToPointer();
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
@@ -1384,10 +1384,10 @@ internal unsafe partial class Module1
 
     internal static unsafe WriterInterface* CreateHtmlWriter(DoxFactory* pThis, std.OutputStream* stream)
     {
-        // 20 bytes is the size of the writer object. If construction throws, the flag stays false
+        // 20 bytes is the size of the writer object. If construction throws, constructed stays false
         // and the raw block is deleted.
         HtmlWriter* ptr = (HtmlWriter*)@new(20u);
-        bool flag = false;
+        bool constructed = false;
         HtmlWriter* result;
         try
         {
@@ -1402,11 +1402,11 @@ internal unsafe partial class Module1
                 result = null;
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr);
             }
@@ -1420,7 +1420,7 @@ internal unsafe partial class Module1
         // 32 bytes is the size of the reader object; the same clean-up rule applies as for the
         // HTML writer.
         RtfReader* ptr = (RtfReader*)@new(32u);
-        bool flag = false;
+        bool constructed = false;
         RtfReader* result;
         try
         {
@@ -1433,11 +1433,11 @@ internal unsafe partial class Module1
                 result = null;
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr);
             }
@@ -1793,7 +1793,7 @@ internal unsafe partial class Module1
     internal static unsafe void CharacterMapAllocatorConstructElement(std.CharacterMapAllocator* pThis, HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
     {
         HtmlCharacterMap* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -1801,11 +1801,11 @@ internal unsafe partial class Module1
                 HtmlCharacterMapCopyConstruct(_Ptr, _Val);
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
@@ -1832,7 +1832,7 @@ internal unsafe partial class Module1
     internal static unsafe void ConstructCharacterMap(HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
     {
         HtmlCharacterMap* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -1840,11 +1840,11 @@ internal unsafe partial class Module1
                 HtmlCharacterMapCopyConstruct(_Ptr, _Val);
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
@@ -2237,7 +2237,7 @@ internal unsafe partial class Module1
         // 28 bytes is the size of the string object. Each element gets its own copy of the command
         // text, so the two elements can be destroyed independently.
         std.String* ptr = (std.String*)@new(28u);
-        bool flag = false;
+        bool constructed = false;
         std.String* intPtr;
         try
         {
@@ -2250,11 +2250,11 @@ internal unsafe partial class Module1
                 intPtr = null;
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr);
             }
@@ -2275,7 +2275,7 @@ internal unsafe partial class Module1
 
         // A new string copy is built for the target element.
         std.String* ptr = (std.String*)@new(28u);
-        bool flag = false;
+        bool constructed = false;
         std.String* intPtr;
         try
         {
@@ -2288,11 +2288,11 @@ internal unsafe partial class Module1
                 intPtr = null;
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr);
             }
@@ -2717,13 +2717,13 @@ internal unsafe partial class Module1
     internal static unsafe void ConstructCommand(RtfCommandElement* _Ptr, RtfCommandElement* _Val)
     {
         RtfCommandElement* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
             {
                 std.String* ptr2 = (std.String*)@new(28u);
-                bool flag2 = false;
+                bool copyConstructed = false;
                 std.String* intPtr;
                 try
                 {
@@ -2736,11 +2736,11 @@ internal unsafe partial class Module1
                         intPtr = null;
                     }
 
-                    flag2 = true;
+                    copyConstructed = true;
                 }
                 finally
                 {
-                    if (!flag2)
+                    if (!copyConstructed)
                     {
                         delete(ptr2);
                     }
@@ -2750,11 +2750,11 @@ internal unsafe partial class Module1
                 *(int*)((byte*)_Ptr + 4) = *(int*)((byte*)_Val + 4);
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
@@ -3132,7 +3132,7 @@ internal unsafe partial class Module1
     internal static unsafe void StyleAllocatorConstructElement(std.StyleAllocator* pThis, RtfStyle* _Ptr, RtfStyle* _Val)
     {
         RtfStyle* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -3140,11 +3140,11 @@ internal unsafe partial class Module1
                 RtfStyleCopyConstruct(_Ptr, _Val);
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
@@ -3249,7 +3249,7 @@ internal unsafe partial class Module1
     internal static unsafe void ConstructStyle(RtfStyle* _Ptr, RtfStyle* _Val)
     {
         RtfStyle* ptr = _Ptr;
-        bool flag = false;
+        bool constructed = false;
         try
         {
             if (_Ptr != null)
@@ -3257,11 +3257,11 @@ internal unsafe partial class Module1
                 RtfStyleCopyConstruct(_Ptr, _Val);
             }
 
-            flag = true;
+            constructed = true;
         }
         finally
         {
-            if (!flag)
+            if (!constructed)
             {
                 delete(ptr, ptr);
             }
