@@ -724,16 +724,16 @@ internal unsafe partial class Module1
     internal static unsafe StringHandle* SetHandleTarget(StringHandle* gcHandle, string target)
     {
         IntPtr value = new IntPtr(*(int*)gcHandle);
-        GCHandle gCHandle = (GCHandle)value;
-        gCHandle.Target = target;
+        GCHandle handle = (GCHandle)value;
+        handle.Target = target;
         return gcHandle;
     }
 
     internal static unsafe string GetHandleString(StringHandle* gcHandle)
     {
         IntPtr value = new IntPtr(*(int*)gcHandle);
-        GCHandle gCHandle = (GCHandle)value;
-        return (string)gCHandle.Target;
+        GCHandle handle = (GCHandle)value;
+        return (string)handle.Target;
     }
 
     internal static unsafe void RegisterAppDomainExit()
@@ -863,29 +863,29 @@ internal unsafe partial class Module1
     {
         // A begin past the end means the vector is corrupt, and the invalid-parameter handler is
         // called.
-        IntPtrHandle* intPtr = (IntPtrHandle*)*(int*)((byte*)pThis + 4);
+        IntPtrHandle* first = (IntPtrHandle*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
     internal static unsafe std.HandleIterator* HandleVectorEnd(std.HandleVector* pThis, std.HandleIterator* retval)
     {
-        IntPtrHandle* intPtr = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
+        IntPtrHandle* last = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -992,32 +992,32 @@ internal unsafe partial class Module1
             HandleVectorLengthError();
         }
 
-        IntPtrHandle* num = HandleAllocatorAllocate((std.HandleAllocator*)_Buf, _Capacity);
-        *(int*)((byte*)_Buf + 4) = (int)num;
-        *(int*)((byte*)_Buf + 8) = (int)num;
-        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
+        IntPtrHandle* buffer = HandleAllocatorAllocate((std.HandleAllocator*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)buffer;
+        *(int*)((byte*)_Buf + 8) = (int)buffer;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)buffer;
         return true;
     }
 
     internal static unsafe void HandleVectorTidy(std.HandleVector* pThis)
     {
-        uint num = *(uint*)((byte*)pThis + 4);
-        if (num != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            IntPtrHandle* num2 = (IntPtrHandle*)num;
-            IntPtrHandle* num3 = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
-            if (num2 != num3)
+            IntPtrHandle* current = (IntPtrHandle*)first;
+            IntPtrHandle* last = (IntPtrHandle*)*(int*)((byte*)pThis + 8);
+            if (current != last)
             {
                 // Every handle is freed before the block is deleted; otherwise the managed targets
                 // would stay rooted.
                 do
                 {
-                    IntPtr intPtr = new IntPtr(*(int*)num2);
+                    IntPtr intPtr = new IntPtr(*(int*)current);
                     ((GCHandle)intPtr).Free();
-                    *(int*)num2 = 0;
-                    num2 = (IntPtrHandle*)((byte*)num2 + 4);
+                    *(int*)current = 0;
+                    current = (IntPtrHandle*)((byte*)current + 4);
                 }
-                while (num2 != num3);
+                while (current != last);
             }
 
             delete((void*)*(int*)((byte*)pThis + 4));
@@ -1211,11 +1211,11 @@ internal unsafe partial class Module1
                 // Assigning retargets the existing destination handle instead of allocating a new
                 // one, so the number of handles stays the same.
                 IntPtr intPtr3 = new IntPtr(*(int*)_Val);
-                GCHandle gCHandle = (GCHandle)intPtr3;
-                intPtr2 = (IntPtr)gCHandle.Target;
+                GCHandle source = (GCHandle)intPtr3;
+                intPtr2 = (IntPtr)source.Target;
                 intPtr = new IntPtr(*(int*)_First);
-                GCHandle gCHandle2 = (GCHandle)intPtr;
-                gCHandle2.Target = intPtr2;
+                GCHandle destination = (GCHandle)intPtr;
+                destination.Target = intPtr2;
                 _First = (IntPtrHandle*)((byte*)_First + 4);
             }
             while (_First != _Last);
@@ -1266,8 +1266,8 @@ internal unsafe partial class Module1
         IntPtr target = new IntPtr(*(int*)_Source);
         nint target2 = (nint)((GCHandle)target).Target;
         IntPtr target3 = new IntPtr(*(int*)_Dest);
-        GCHandle gCHandle = (GCHandle)target3;
-        gCHandle.Target = target2;
+        GCHandle handle = (GCHandle)target3;
+        handle.Target = target2;
         return _Dest;
     }
 
@@ -1499,10 +1499,10 @@ internal unsafe partial class Module1
 
     internal static unsafe void CharacterMapVectorDestroy(std.CharacterMapVector* pThis)
     {
-        uint num = *(uint*)((byte*)pThis + 4);
-        if (num != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)first, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
             delete((void*)*(int*)((byte*)pThis + 4));
         }
 
@@ -1532,15 +1532,15 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CharacterMapIterator* CharacterMapVectorEnd(std.CharacterMapVector* pThis, std.CharacterMapIterator* retval)
     {
-        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
+        HtmlCharacterMap* last = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -1580,19 +1580,19 @@ internal unsafe partial class Module1
             CharacterMapVectorLengthError();
         }
 
-        HtmlCharacterMap* num = CharacterMapAllocatorAllocate((std.CharacterMapAllocator*)_Buf, _Capacity);
-        *(int*)((byte*)_Buf + 4) = (int)num;
-        *(int*)((byte*)_Buf + 8) = (int)num;
-        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
+        HtmlCharacterMap* buffer = CharacterMapAllocatorAllocate((std.CharacterMapAllocator*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)buffer;
+        *(int*)((byte*)_Buf + 8) = (int)buffer;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)buffer;
         return true;
     }
 
     internal static unsafe void CharacterMapVectorTidy(std.CharacterMapVector* pThis)
     {
-        uint num = *(uint*)((byte*)pThis + 4);
-        if (num != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            CharacterMapVectorDestroyRange(pThis, (HtmlCharacterMap*)first, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
             delete((void*)*(int*)((byte*)pThis + 4));
         }
 
@@ -1619,15 +1619,15 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CharacterMapIterator* CharacterMapVectorBegin(std.CharacterMapVector* pThis, std.CharacterMapIterator* retval)
     {
-        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+        HtmlCharacterMap* first = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
@@ -1897,15 +1897,15 @@ internal unsafe partial class Module1
     {
         // The vector fields start 4 bytes in. The fields are zeroed after the free, so a second
         // destroy does nothing.
-        HtmlCharacterMaps* intPtr = (HtmlCharacterMaps*)((byte*)pThis + 4);
-        uint num = *(uint*)intPtr;
-        if (num != 0)
+        HtmlCharacterMaps* firstSlot = (HtmlCharacterMaps*)((byte*)pThis + 4);
+        uint first = *(uint*)firstSlot;
+        if (first != 0)
         {
-            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
-            delete((void*)*(int*)intPtr);
+            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)first, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)firstSlot);
         }
 
-        *(int*)intPtr = 0;
+        *(int*)firstSlot = 0;
         *(int*)((byte*)pThis + 8) = 0;
         *(int*)((byte*)pThis + 12) = 0;
         if ((flags & 1u) != 0)
@@ -1918,15 +1918,15 @@ internal unsafe partial class Module1
 
     internal static unsafe void HtmlCharacterMapsDestroy(HtmlCharacterMaps* pThis)
     {
-        HtmlCharacterMaps* intPtr = (HtmlCharacterMaps*)((byte*)pThis + 4);
-        uint num = *(uint*)intPtr;
-        if (num != 0)
+        HtmlCharacterMaps* firstSlot = (HtmlCharacterMaps*)((byte*)pThis + 4);
+        uint first = *(uint*)firstSlot;
+        if (first != 0)
         {
-            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)num, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
-            delete((void*)*(int*)intPtr);
+            CharacterMapVectorDestroyRange((std.CharacterMapVector*)pThis, (HtmlCharacterMap*)first, (HtmlCharacterMap*)*(int*)((byte*)pThis + 8));
+            delete((void*)*(int*)firstSlot);
         }
 
-        *(int*)intPtr = 0;
+        *(int*)firstSlot = 0;
         *(int*)((byte*)pThis + 8) = 0;
         *(int*)((byte*)pThis + 12) = 0;
     }
@@ -1968,29 +1968,29 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CharacterMapConstIterator* CharacterMapVectorBegin(std.CharacterMapVector* pThis, std.CharacterMapConstIterator* retval)
     {
-        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
+        HtmlCharacterMap* first = (HtmlCharacterMap*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
     internal static unsafe std.CharacterMapConstIterator* CharacterMapVectorEnd(std.CharacterMapVector* pThis, std.CharacterMapConstIterator* retval)
     {
-        HtmlCharacterMap* intPtr = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
+        HtmlCharacterMap* last = (HtmlCharacterMap*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -2136,23 +2136,23 @@ internal unsafe partial class Module1
         StyleAssign((Style*)*(int*)((byte*)pThis + 12), (Style*)*(int*)((byte*)pThis + 8));
         // Resets the current style to the defaults: not bold, not italic, not underlined,
         // justification 0, flag byte 7 set. The same defaults are set by StyleConstruct.
-        int r = *(int*)((byte*)pThis + 8);
-        ((byte*)r)[4] = 0;
-        ((byte*)r)[5] = 0;
-        ((byte*)r)[6] = 0;
-        *(int*)r = 0;
-        ((byte*)r)[7] = 1;
+        int current = *(int*)((byte*)pThis + 8);
+        ((byte*)current)[4] = 0;
+        ((byte*)current)[5] = 0;
+        ((byte*)current)[6] = 0;
+        *(int*)current = 0;
+        ((byte*)current)[7] = 1;
         amv(pThis);
     }
 
     internal static unsafe void HtmlWriterClearPreviousStyle(HtmlWriter* pThis)
     {
-        int r = *(int*)((byte*)pThis + 12);
-        ((byte*)r)[4] = 0;
-        ((byte*)r)[5] = 0;
-        ((byte*)r)[6] = 0;
-        *(int*)r = 0;
-        ((byte*)r)[7] = 1;
+        int previous = *(int*)((byte*)pThis + 12);
+        ((byte*)previous)[4] = 0;
+        ((byte*)previous)[5] = 0;
+        ((byte*)previous)[6] = 0;
+        *(int*)previous = 0;
+        ((byte*)previous)[7] = 1;
         amv(pThis);
     }
 
@@ -2160,28 +2160,28 @@ internal unsafe partial class Module1
     {
         // Skips a group by counting braces, starting at depth 1 because the opening '{' has
         // already been read. '{' (123) raises the depth and '}' (125) lowers it.
-        int result = 1;
-        RtfReader* intPtr = (RtfReader*)((byte*)parent + 8);
-        int num;
+        int depth = 1;
+        RtfReader* streamSlot = (RtfReader*)((byte*)parent + 8);
+        int character;
         do
         {
-            num = StreamGet((std.InputStream*)*(int*)intPtr);
-            if (num == 123)
+            character = StreamGet((std.InputStream*)*(int*)streamSlot);
+            if (character == 123)
             {
-                result++;
+                depth++;
             }
-            else if (num == 125)
+            else if (character == 125)
             {
-                result--;
+                depth--;
             }
-            else if (num == -1)
+            else if (character == -1)
             {
                 // End of stream (-1) stops the skip even if the braces are unbalanced, so
                 // truncated input cannot loop forever.
                 break;
             }
         }
-        while (result != 0);
+        while (depth != 0);
     }
 
     internal static unsafe void HandleColorTable(ColorTblHandler* pThis, RtfReader* parent, int commandValue)
@@ -2238,16 +2238,16 @@ internal unsafe partial class Module1
         // text, so the two elements can be destroyed independently.
         std.String* ptr = (std.String*)@new(28u);
         bool constructed = false;
-        std.String* intPtr;
+        std.String* copy;
         try
         {
             if (ptr != null)
             {
-                intPtr = StringConstruct(ptr, (std.String*)*(int*)element);
+                copy = StringConstruct(ptr, (std.String*)*(int*)element);
             }
             else
             {
-                intPtr = null;
+                copy = null;
             }
 
             constructed = true;
@@ -2260,7 +2260,7 @@ internal unsafe partial class Module1
             }
         }
 
-        *(int*)pThis = (int)intPtr;
+        *(int*)pThis = (int)copy;
         *(int*)((byte*)pThis + 4) = *(int*)((byte*)element + 4);
         return pThis;
     }
@@ -2276,16 +2276,16 @@ internal unsafe partial class Module1
         // A new string copy is built for the target element.
         std.String* ptr = (std.String*)@new(28u);
         bool constructed = false;
-        std.String* intPtr;
+        std.String* copy;
         try
         {
             if (ptr != null)
             {
-                intPtr = StringConstruct(ptr, (std.String*)*(int*)element);
+                copy = StringConstruct(ptr, (std.String*)*(int*)element);
             }
             else
             {
-                intPtr = null;
+                copy = null;
             }
 
             constructed = true;
@@ -2300,7 +2300,7 @@ internal unsafe partial class Module1
 
         // The target's previous string is released before the copy takes its place.
         RtfCommandElementDestroy(pThis);
-        *(int*)pThis = (int)intPtr;
+        *(int*)pThis = (int)copy;
         *(int*)((byte*)pThis + 4) = *(int*)((byte*)element + 4);
         return pThis;
     }
@@ -2372,29 +2372,29 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CommandConstIterator* CommandVectorBegin(std.CommandVector* pThis, std.CommandConstIterator* retval)
     {
-        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+        RtfCommandElement* first = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
     internal static unsafe std.CommandConstIterator* CommandVectorEnd(std.CommandVector* pThis, std.CommandConstIterator* retval)
     {
-        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+        RtfCommandElement* last = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -2432,34 +2432,34 @@ internal unsafe partial class Module1
             CommandVectorLengthError();
         }
 
-        RtfCommandElement* num = CommandAllocatorAllocate((std.CommandAllocator*)_Buf, _Capacity);
-        *(int*)((byte*)_Buf + 4) = (int)num;
-        *(int*)((byte*)_Buf + 8) = (int)num;
-        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)num;
+        RtfCommandElement* buffer = CommandAllocatorAllocate((std.CommandAllocator*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)buffer;
+        *(int*)((byte*)_Buf + 8) = (int)buffer;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 8 + (int)buffer;
         return true;
     }
 
     internal static unsafe void CommandVectorTidy(std.CommandVector* pThis)
     {
-        uint num = *(uint*)((byte*)pThis + 4);
-        if (num != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
-            RtfCommandElement* num2 = (RtfCommandElement*)num;
-            if (num2 != intPtr)
+            RtfCommandElement* last = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+            RtfCommandElement* current = (RtfCommandElement*)first;
+            if (current != last)
             {
                 do
                 {
-                    std.String* ptr = (std.String*)*(int*)num2;
+                    std.String* ptr = (std.String*)*(int*)current;
                     if (ptr != null)
                     {
                         StringDestroy(ptr);
                         delete(ptr);
                     }
 
-                    num2 = (RtfCommandElement*)((byte*)num2 + 8);
+                    current = (RtfCommandElement*)((byte*)current + 8);
                 }
-                while (num2 != intPtr);
+                while (current != last);
             }
 
             delete((void*)*(int*)((byte*)pThis + 4));
@@ -2724,16 +2724,16 @@ internal unsafe partial class Module1
             {
                 std.String* ptr2 = (std.String*)@new(28u);
                 bool copyConstructed = false;
-                std.String* intPtr;
+                std.String* copy;
                 try
                 {
                     if (ptr2 != null)
                     {
-                        intPtr = StringConstruct(ptr2, (std.String*)*(int*)_Val);
+                        copy = StringConstruct(ptr2, (std.String*)*(int*)_Val);
                     }
                     else
                     {
-                        intPtr = null;
+                        copy = null;
                     }
 
                     copyConstructed = true;
@@ -2746,7 +2746,7 @@ internal unsafe partial class Module1
                     }
                 }
 
-                *(int*)_Ptr = (int)intPtr;
+                *(int*)_Ptr = (int)copy;
                 *(int*)((byte*)_Ptr + 4) = *(int*)((byte*)_Val + 4);
             }
 
@@ -2799,15 +2799,15 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CommandIterator* CommandVectorBegin(std.CommandVector* pThis, std.CommandIterator* retval)
     {
-        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
+        RtfCommandElement* first = (RtfCommandElement*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
@@ -2851,15 +2851,15 @@ internal unsafe partial class Module1
 
     internal static unsafe std.CommandIterator* CommandVectorEnd(std.CommandVector* pThis, std.CommandIterator* retval)
     {
-        RtfCommandElement* intPtr = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
+        RtfCommandElement* last = (RtfCommandElement*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -2950,26 +2950,26 @@ internal unsafe partial class Module1
 
     internal static unsafe void SkipGroup(RtfReader* pThis)
     {
-        int result = 1;
-        RtfReader* intPtr = (RtfReader*)((byte*)pThis + 8);
-        int num;
+        int depth = 1;
+        RtfReader* streamSlot = (RtfReader*)((byte*)pThis + 8);
+        int character;
         do
         {
-            num = StreamGet((std.InputStream*)*(int*)intPtr);
-            if (num == 123)
+            character = StreamGet((std.InputStream*)*(int*)streamSlot);
+            if (character == 123)
             {
-                result++;
+                depth++;
             }
-            else if (num == 125)
+            else if (character == 125)
             {
-                result--;
+                depth--;
             }
-            else if (num == -1)
+            else if (character == -1)
             {
                 break;
             }
         }
-        while (result != 0);
+        while (depth != 0);
     }
 
     internal static unsafe std.StyleStack* StyleStackContainerConstruct(std.StyleStack* pThis)
@@ -3687,10 +3687,10 @@ internal unsafe partial class Module1
 
     internal static unsafe void IntVectorDestroy(IntVector* pThis)
     {
-        uint intPtr = *(uint*)((byte*)pThis + 4);
-        if (intPtr != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            delete((void*)intPtr);
+            delete((void*)first);
         }
 
         *(int*)((byte*)pThis + 4) = 0;
@@ -3749,10 +3749,10 @@ internal unsafe partial class Module1
 
     internal static unsafe void* IntVectorDeletingDestructor(IntVector* pThis, uint flags)
     {
-        uint intPtr = *(uint*)((byte*)pThis + 4);
-        if (intPtr != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            delete((void*)intPtr);
+            delete((void*)first);
         }
 
         *(int*)((byte*)pThis + 4) = 0;
@@ -3811,10 +3811,10 @@ internal unsafe partial class Module1
 
     internal static unsafe void IntVectorBaseDestroy(std.IntVectorBase* pThis)
     {
-        uint intPtr = *(uint*)((byte*)pThis + 4);
-        if (intPtr != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            delete((void*)intPtr);
+            delete((void*)first);
         }
 
         *(int*)((byte*)pThis + 4) = 0;
@@ -3826,78 +3826,78 @@ internal unsafe partial class Module1
     {
         if (pThis != _Right)
         {
-            uint num = *(uint*)((byte*)_Right + 4);
-            int num2 = 0;
-            int num3 = 0;
-            if (num != 0)
+            uint rightFirst = *(uint*)((byte*)_Right + 4);
+            int rightSize = 0;
+            int rightLast = 0;
+            if (rightFirst != 0)
             {
-                num3 = *(int*)((byte*)_Right + 8);
-                num2 = (num3 - (int)num) / 4;
+                rightLast = *(int*)((byte*)_Right + 8);
+                rightSize = (rightLast - (int)rightFirst) / 4;
             }
 
             // An empty source clears the target through IntVectorClear.
-            if (num2 == 0)
+            if (rightSize == 0)
             {
                 IntVectorClear(pThis);
             }
             else
             {
-                uint intPtr = *(uint*)((byte*)pThis + 4);
-                int num5;
-                if (intPtr == 0)
+                uint first = *(uint*)((byte*)pThis + 4);
+                int size;
+                if (first == 0)
                 {
-                    num5 = 0;
+                    size = 0;
                 }
                 else
                 {
-                    num5 = *(int*)((byte*)pThis + 8) - (int)intPtr >> 2;
+                    size = *(int*)((byte*)pThis + 8) - (int)first >> 2;
                 }
 
                 // When the source fits in the target's current size, the elements are copied over
                 // and the end is moved back to the source's length.
-                if ((uint)num2 <= (uint)num5)
+                if ((uint)rightSize <= (uint)size)
                 {
-                    CopyInts((int*)num, (int*)num3, (int*)intPtr);
-                    uint num6 = *(uint*)((byte*)_Right + 4);
-                    int num7;
-                    if (num6 == 0)
+                    CopyInts((int*)rightFirst, (int*)rightLast, (int*)first);
+                    uint rightStart = *(uint*)((byte*)_Right + 4);
+                    int newSize;
+                    if (rightStart == 0)
                     {
-                        num7 = 0;
+                        newSize = 0;
                     }
                     else
                     {
-                        num7 = *(int*)((byte*)_Right + 8) - (int)num6 >> 2;
+                        newSize = *(int*)((byte*)_Right + 8) - (int)rightStart >> 2;
                     }
 
-                    *(int*)((byte*)pThis + 8) = num7 * 4 + *(int*)((byte*)pThis + 4);
+                    *(int*)((byte*)pThis + 8) = newSize * 4 + *(int*)((byte*)pThis + 4);
                 }
                 else
                 {
-                    int num9;
-                    if (intPtr == 0)
+                    int capacity;
+                    if (first == 0)
                     {
-                        num9 = 0;
+                        capacity = 0;
                     }
                     else
                     {
-                        num9 = *(int*)((byte*)pThis + 12) - (int)intPtr >> 2;
+                        capacity = *(int*)((byte*)pThis + 12) - (int)first >> 2;
                     }
 
                     // When the source fits in the capacity, the overlapping prefix is copied over
                     // and the rest is copied into the unused space.
-                    if ((uint)num2 <= (uint)num9)
+                    if ((uint)rightSize <= (uint)capacity)
                     {
-                        int* intPtr2 = (int*)(IntVectorSize(pThis) * 4u + num);
-                        CopyInts((int*)num, intPtr2, (int*)intPtr);
-                        *(int*)((byte*)pThis + 8) = (int)IntVectorUninitializedCopy(pThis, intPtr2, (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)pThis + 8));
+                        int* mid = (int*)(IntVectorSize(pThis) * 4u + rightFirst);
+                        CopyInts((int*)rightFirst, mid, (int*)first);
+                        *(int*)((byte*)pThis + 8) = (int)IntVectorUninitializedCopy(pThis, mid, (int*)*(int*)((byte*)_Right + 8), (int*)*(int*)((byte*)pThis + 8));
                     }
                     else
                     {
                         // Otherwise the old buffer is freed and a new one exactly the size of the
                         // source is bought.
-                        if (intPtr != 0)
+                        if (first != 0)
                         {
-                            delete((void*)intPtr);
+                            delete((void*)first);
                         }
 
                         if (IntVectorBuy(pThis, IntVectorSize(_Right)))
@@ -3963,43 +3963,43 @@ internal unsafe partial class Module1
 
     internal static unsafe std.IntConstIterator* IntVectorBegin(std.IntVectorBase* pThis, std.IntConstIterator* retval)
     {
-        int* intPtr = (int*)*(int*)((byte*)pThis + 4);
+        int* first = (int*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
     internal static unsafe std.IntIterator* IntVectorEnd(std.IntVectorBase* pThis, std.IntIterator* retval)
     {
-        int* intPtr = (int*)*(int*)((byte*)pThis + 8);
+        int* last = (int*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
     internal static unsafe std.IntConstIterator* IntVectorEnd(std.IntVectorBase* pThis, std.IntConstIterator* retval)
     {
-        int* intPtr = (int*)*(int*)((byte*)pThis + 8);
+        int* last = (int*)*(int*)((byte*)pThis + 8);
         *(int*)retval = 0;
-        if (*(uint*)((byte*)pThis + 4) > (uint)intPtr)
+        if (*(uint*)((byte*)pThis + 4) > (uint)last)
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)last;
         return retval;
     }
 
@@ -4019,10 +4019,10 @@ internal unsafe partial class Module1
             IntVectorLengthError();
         }
 
-        int* num = IntAllocatorAllocate((std.IntAllocator*)_Buf, _Capacity);
-        *(int*)((byte*)_Buf + 4) = (int)num;
-        *(int*)((byte*)_Buf + 8) = (int)num;
-        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)num;
+        int* buffer = IntAllocatorAllocate((std.IntAllocator*)_Buf, _Capacity);
+        *(int*)((byte*)_Buf + 4) = (int)buffer;
+        *(int*)((byte*)_Buf + 8) = (int)buffer;
+        *(int*)((byte*)_Buf + 12) = (int)_Capacity * 4 + (int)buffer;
         return true;
     }
 
@@ -4032,10 +4032,10 @@ internal unsafe partial class Module1
 
     internal static unsafe void IntVectorTidy(std.IntVectorBase* pThis)
     {
-        uint intPtr = *(uint*)((byte*)pThis + 4);
-        if (intPtr != 0)
+        uint first = *(uint*)((byte*)pThis + 4);
+        if (first != 0)
         {
-            delete((void*)intPtr);
+            delete((void*)first);
         }
 
         *(int*)((byte*)pThis + 4) = 0;
@@ -4085,15 +4085,15 @@ internal unsafe partial class Module1
 
     internal static unsafe std.IntIterator* IntVectorBegin(std.IntVectorBase* pThis, std.IntIterator* retval)
     {
-        int* intPtr = (int*)*(int*)((byte*)pThis + 4);
+        int* first = (int*)*(int*)((byte*)pThis + 4);
         *(int*)retval = 0;
-        if ((uint)intPtr > *(uint*)((byte*)pThis + 8))
+        if ((uint)first > *(uint*)((byte*)pThis + 8))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)retval = (int)pThis;
-        *(int*)((byte*)retval + 4) = (int)intPtr;
+        *(int*)((byte*)retval + 4) = (int)first;
         return retval;
     }
 
