@@ -687,7 +687,7 @@ internal unsafe partial class Module1
                 CleanupLanguageSupport(pThis, null);
             }
 
-            ThrowModuleLoadException(GetHandleString((StringHandle*)pThis), (Exception)null);
+            ThrowModuleLoadException(GetHandleString((StringHandle*)pThis), null);
         }
     }
 
@@ -1053,7 +1053,7 @@ internal unsafe partial class Module1
             _invalid_parameter_noinfo();
         }
 
-        return (*(int*)((byte*)left + 4) == *(int*)((byte*)right + 4)) ? true : false;
+        return *(int*)((byte*)left + 4) == *(int*)((byte*)right + 4);
     }
 
     internal static unsafe std.HandleIterator* MakeHandleIterator(std.HandleIterator* retval, IntPtrHandle* _Ptr, std._Container_base* _Pvector)
@@ -2097,7 +2097,7 @@ internal unsafe partial class Module1
     internal static unsafe bool SentryIsOk(std.OutputStream.sentry* pThis)
     {
         // The byte at offset 4 is the sentry's ok flag.
-        return (byte)((byte*)pThis)[4] != 0;
+        return ((byte*)pThis)[4] != 0;
     }
 
     internal static unsafe std.dm* ClearFirstWord(std.dm* pThis)
@@ -3215,7 +3215,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (RtfStyle**)num2;
@@ -3321,7 +3321,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (RtfStyle**)num2;
@@ -3362,7 +3362,7 @@ internal unsafe partial class Module1
 
         uint num2 = *(uint*)((byte*)right + 8);
         uint num3 = *(uint*)((byte*)left + 8);
-        return (int)((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+        return (int)(num3 - num2);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -3387,7 +3387,7 @@ internal unsafe partial class Module1
 
         uint num2 = *(uint*)((byte*)right + 8);
         uint num3 = *(uint*)((byte*)left + 8);
-        return (int)((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+        return (int)(num3 - num2);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -3461,7 +3461,7 @@ internal unsafe partial class Module1
 
         uint num2 = *(uint*)((byte*)_First + 8);
         uint num3 = *(uint*)((byte*)_Last + 8);
-        uint num4 = ((num2 <= num3) ? (num3 - num2) : (num3 - num2));
+        uint num4 = num3 - num2;
         *(int*)_Off = *(int*)_Off + (int)num4;
     }
 
@@ -3534,14 +3534,14 @@ internal unsafe partial class Module1
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
-        return (int)((num <= num2) ? (num2 - num) : (num2 - num));
+        return (int)(num2 - num);
     }
 
     internal static unsafe int UncheckedStyleIteratorDifference(std.UncheckedStyleIterator* left, std.UncheckedStyleConstIterator* right)
     {
         uint num = *(uint*)((byte*)right + 8);
         uint num2 = *(uint*)((byte*)left + 8);
-        return (int)((num <= num2) ? (num2 - num) : (num2 - num));
+        return (int)(num2 - num);
     }
 
     internal static unsafe std.UncheckedStyleConstIterator* UncheckStyleConstIteratorTagged(std.UncheckedStyleConstIterator* retval, std.StyleDequeConstIterator* _It, std._Different_checked_iterator_base_type_tag param)
@@ -3774,7 +3774,7 @@ internal unsafe partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool IsInsideTable(RtfStyle* pThis)
     {
-        return (byte)((byte*)pThis)[24] != 0;
+        return ((byte*)pThis)[24] != 0;
     }
 
     internal static unsafe void SetFirstPendingValue(RtfStyle* pThis, int value)
@@ -4197,7 +4197,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4205,11 +4205,11 @@ internal unsafe partial class Module1
 
     internal static unsafe int* IntVectorUninitializedCopy(std.IntVectorBase* pThis, int* _First, int* _Last, int* _Ptr)
     {
-        int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Ptr;
         if (num > 0)
         {
-            memmove_s((void*)_Ptr, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Ptr, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4237,11 +4237,11 @@ internal unsafe partial class Module1
 
     internal static unsafe int* IntVectorUninitializedMove(std.IntVectorBase* pThis, int* _First, int* _Last, int* _Ptr)
     {
-        int num = (int)((int)((nint)_Last - (nint)_First) / 4) * 4;
+        int num = ((int)((nint)_Last - (nint)_First) / 4) * 4;
         int num2 = num + (int)_Ptr;
         if (num > 0)
         {
-            memmove_s((void*)_Ptr, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Ptr, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4269,7 +4269,7 @@ internal unsafe partial class Module1
         int* ptr = (int*)((nint)_Dest - num);
         if (num > 0)
         {
-            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+            memmove_s(ptr, (uint)num, _First, (uint)num);
         }
 
         return ptr;
@@ -4297,7 +4297,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4309,7 +4309,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4341,7 +4341,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4372,7 +4372,7 @@ internal unsafe partial class Module1
         int* ptr = (int*)((nint)_Dest - num);
         if (num > 0)
         {
-            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+            memmove_s(ptr, (uint)num, _First, (uint)num);
         }
 
         return ptr;
@@ -4395,7 +4395,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4412,7 +4412,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4440,7 +4440,7 @@ internal unsafe partial class Module1
         int num2 = num + (int)_Dest;
         if (num > 0)
         {
-            memmove_s((void*)_Dest, (uint)num, (void*)_First, (uint)num);
+            memmove_s(_Dest, (uint)num, _First, (uint)num);
         }
 
         return (int*)num2;
@@ -4452,7 +4452,7 @@ internal unsafe partial class Module1
         int* ptr = (int*)((nint)_Dest - num);
         if (num > 0)
         {
-            memmove_s((void*)ptr, (uint)num, (void*)_First, (uint)num);
+            memmove_s(ptr, (uint)num, _First, (uint)num);
         }
 
         return ptr;
@@ -4580,19 +4580,19 @@ internal unsafe partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool IsBold(Style* pThis)
     {
-        return (byte)((byte*)pThis)[4] != 0;
+        return ((byte*)pThis)[4] != 0;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool IsItalic(Style* pThis)
     {
-        return (byte)((byte*)pThis)[5] != 0;
+        return ((byte*)pThis)[5] != 0;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool IsUnderline(Style* pThis)
     {
-        return (byte)((byte*)pThis)[6] != 0;
+        return ((byte*)pThis)[6] != 0;
     }
 
     internal static unsafe Justification GetJustification(Style* pThis)
@@ -4618,7 +4618,7 @@ internal unsafe partial class Module1
     [return: MarshalAs(UnmanagedType.U1)]
     internal static unsafe bool IsFlagSet(Style* pThis)
     {
-        return (byte)((byte*)pThis)[7] != 0;
+        return ((byte*)pThis)[7] != 0;
     }
 
     internal static unsafe void TextWriterWriteCharacter(DoxEngine.TextWriter* pThis, UnicodeCharacter* character)
