@@ -759,9 +759,8 @@ internal unsafe partial class Module1
     [DebuggerStepThrough]
     internal static unsafe int _initatexit_m()
     {
-        bool flag = true;
         int result = 0;
-        if (EnsureAtExitReady() == flag)
+        if (EnsureAtExitReady())
         {
             IntPtr intPtr = Marshal.AllocHGlobal(128);
             __onexitbegin_m = (delegate*<void>*)intPtr.ToPointer();
@@ -778,8 +777,7 @@ internal unsafe partial class Module1
     [DebuggerStepThrough]
     internal static unsafe int _initatexit_app_domain()
     {
-        bool flag = true;
-        if (EnsureAtExitReady() == flag)
+        if (EnsureAtExitReady())
         {
             IntPtr intPtr = Marshal.AllocHGlobal(128);
             __onexitbegin_app_domain = (delegate*<void>*)intPtr.ToPointer();
@@ -1181,8 +1179,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag HandlePointerTag(IntPtrHandle** param, IntPtrHandle** param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe void DestroyHandleRange(IntPtrHandle* _First, IntPtrHandle* _Last, std.HandleAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
@@ -1224,8 +1221,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Undefined_move_tag HandleMoveTag(IntPtrHandle** __formal)
     {
-        std._Undefined_move_tag result = default(std._Undefined_move_tag);
-        return result;
+        return default(std._Undefined_move_tag);
     }
 
     internal static unsafe void HandleAllocatorConstructElement(std.HandleAllocator* pThis, IntPtrHandle* _Ptr, IntPtrHandle* _Val)
@@ -1750,8 +1746,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapPointerTag(HtmlCharacterMap** param, HtmlCharacterMap** param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe void DestroyCharacterMapRange(HtmlCharacterMap* _First, HtmlCharacterMap* _Last, std.CharacterMapAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
@@ -1786,8 +1781,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Undefined_move_tag CharacterMapMoveTag(HtmlCharacterMap** __formal)
     {
-        std._Undefined_move_tag result = default(std._Undefined_move_tag);
-        return result;
+        return default(std._Undefined_move_tag);
     }
 
     internal static unsafe void CharacterMapAllocatorConstructElement(std.CharacterMapAllocator* pThis, HtmlCharacterMap* _Ptr, HtmlCharacterMap* _Val)
@@ -2074,8 +2068,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag CharacterMapConstPointerTag(std.CharacterMapConstIterator* param, HtmlCharacterMap** param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe HtmlCharacterMap* CharacterMapIteratorBase(std.CharacterMapIterator* pThis)
@@ -2595,8 +2588,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag CommandPointerTag(RtfCommandElement** param, RtfCommandElement** param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe void DestroyCommandRange(RtfCommandElement* _First, RtfCommandElement* _Last, std.CommandAllocator* _Al, std._Nonscalar_ptr_iterator_tag param)
@@ -2643,8 +2635,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Undefined_move_tag CommandMoveTag(RtfCommandElement** param)
     {
-        std._Undefined_move_tag result = default(std._Undefined_move_tag);
-        return result;
+        return default(std._Undefined_move_tag);
     }
 
     internal static unsafe RtfCommandElement* MoveCommandsBackward(RtfCommandElement* _First, RtfCommandElement* _Last, RtfCommandElement* _Dest, std.random_access_iterator_tag param, std._Undefined_move_tag param0, std._Range_checked_iterator_tag param1)
@@ -2687,8 +2678,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag CommandConstPointerTag(std.CommandConstIterator* param, RtfCommandElement** param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe RtfCommandElement* UncheckedCommandPointer(RtfCommandElement** _It, std._Unchanged_checked_iterator_base_type_tag param)
@@ -3022,30 +3012,28 @@ internal unsafe partial class Module1
     internal static unsafe std.StyleDequeIterator* StyleDequeBegin(std.StyleDeque* pThis, std.StyleDequeIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
-        uint num2 = num;
         *(int*)retval = 0;
-        if (num2 > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
+        if (num > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)((byte*)retval + 4) = (int)pThis;
-        *(uint*)((byte*)retval + 8) = num2;
+        *(uint*)((byte*)retval + 8) = num;
         return retval;
     }
 
     internal static unsafe std.StyleDequeConstIterator* StyleDequeBegin(std.StyleDeque* pThis, std.StyleDequeConstIterator* retval)
     {
         uint num = *(uint*)((byte*)pThis + 12);
-        uint num2 = num;
         *(int*)retval = 0;
-        if (num2 > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
+        if (num > (uint)(*(int*)((byte*)pThis + 16) + (int)num))
         {
             _invalid_parameter_noinfo();
         }
 
         *(int*)((byte*)retval + 4) = (int)pThis;
-        *(uint*)((byte*)retval + 8) = num2;
+        *(uint*)((byte*)retval + 8) = num;
         return retval;
     }
 
@@ -3311,8 +3299,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Scalar_ptr_iterator_tag StylePointerTag(RtfStyle*** param, RtfStyle*** param0)
     {
-        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
-        return result;
+        return default(std._Scalar_ptr_iterator_tag);
     }
 
     internal static unsafe RtfStyle** CopyStylePointersChecked(RtfStyle** _First, RtfStyle** _Last, RtfStyle** _Dest, std.StyleMapAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
@@ -3480,14 +3467,12 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag StyleConstIteratorPairTag(std.StyleDequeConstIterator* param, std.StyleDequeIterator* param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe std._Range_checked_iterator_tag StyleRangeCheckedTag(std.StyleDequeIterator* param)
     {
-        std._Range_checked_iterator_tag result = default(std._Range_checked_iterator_tag);
-        return result;
+        return default(std._Range_checked_iterator_tag);
     }
 
     internal static unsafe std.UncheckedStyleIterator* UncheckStyleIterator(std.UncheckedStyleIterator* retval, std.StyleDequeIterator* _It)
@@ -3505,8 +3490,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Nonscalar_ptr_iterator_tag StyleIteratorPairTag(std.StyleDequeIterator* param, std.StyleDequeIterator* param0)
     {
-        std._Nonscalar_ptr_iterator_tag result = default(std._Nonscalar_ptr_iterator_tag);
-        return result;
+        return default(std._Nonscalar_ptr_iterator_tag);
     }
 
     internal static unsafe std.random_access_iterator_tag* StylePointerCategory(std.random_access_iterator_tag* retval, RtfStyle*** param)
@@ -3715,8 +3699,7 @@ internal unsafe partial class Module1
             Style* ptr;
             if (_Right != null)
             {
-                RtfStyle* intPtr = (RtfStyle*)((byte*)_Right + 4);
-                ptr = (Style*)intPtr;
+                ptr = (Style*)((byte*)_Right + 4);
             }
             else
             {
@@ -4287,8 +4270,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Scalar_ptr_iterator_tag IntPointerTag(int** param, int** param0)
     {
-        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
-        return result;
+        return default(std._Scalar_ptr_iterator_tag);
     }
 
     internal static unsafe int* CopyIntsChecked(int* _First, int* _Last, int* _Dest, std.random_access_iterator_tag param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
@@ -4362,8 +4344,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Undefined_move_tag IntMoveTag(int** param)
     {
-        std._Undefined_move_tag result = default(std._Undefined_move_tag);
-        return result;
+        return default(std._Undefined_move_tag);
     }
 
     internal static unsafe int* MoveIntsBackward(int* _First, int* _Last, int* _Dest, std.random_access_iterator_tag param, std._Undefined_move_tag param0, std._Range_checked_iterator_tag param1)
@@ -4385,8 +4366,7 @@ internal unsafe partial class Module1
 
     internal static unsafe std._Scalar_ptr_iterator_tag IntConstIteratorPointerTag(std.IntConstIterator* param, int** param0)
     {
-        std._Scalar_ptr_iterator_tag result = default(std._Scalar_ptr_iterator_tag);
-        return result;
+        return default(std._Scalar_ptr_iterator_tag);
     }
 
     internal static unsafe int* UninitializedCopyIntsChecked(int* _First, int* _Last, int* _Dest, std.IntAllocator* param, std._Scalar_ptr_iterator_tag param0, std._Range_checked_iterator_tag param1)
