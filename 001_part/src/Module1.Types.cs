@@ -9,7 +9,7 @@ internal struct _s__ThrowInfo { }
 internal struct _EXCEPTION_POINTERS { }
 internal enum __enative_startup_state { __native_startup_state_uninitialized }
 
-namespace b
+namespace CrtImplementationDetails
 {
     [StructLayout(LayoutKind.Sequential, Size = 4)] internal struct LanguageSupport { }
     [StructLayout(LayoutKind.Sequential, Size = 1)] internal struct ThisModule { }
