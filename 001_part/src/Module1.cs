@@ -1201,18 +1201,18 @@ internal unsafe partial class Module1
     {
         if (_First != _Last)
         {
-            IntPtr intPtr;
-            IntPtr intPtr2;
+            IntPtr destinationHandle;
+            IntPtr value;
             do
             {
                 // Assigning retargets the existing destination handle instead of allocating a new
                 // one, so the number of handles stays the same.
-                IntPtr intPtr3 = new IntPtr(*(int*)_Val);
-                GCHandle source = (GCHandle)intPtr3;
-                intPtr2 = (IntPtr)source.Target;
-                intPtr = new IntPtr(*(int*)_First);
-                GCHandle destination = (GCHandle)intPtr;
-                destination.Target = intPtr2;
+                IntPtr sourceHandle = new IntPtr(*(int*)_Val);
+                GCHandle source = (GCHandle)sourceHandle;
+                value = (IntPtr)source.Target;
+                destinationHandle = new IntPtr(*(int*)_First);
+                GCHandle destination = (GCHandle)destinationHandle;
+                destination.Target = value;
                 _First = (IntPtrHandle*)((byte*)_First + 4);
             }
             while (_First != _Last);
@@ -1232,9 +1232,9 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                IntPtr intPtr = new IntPtr(*(int*)_Val);
-                IntPtr intPtr2 = (IntPtr)GCHandle.Alloc(((GCHandle)intPtr).Target);
-                *(int*)_Ptr = (int)intPtr2.ToPointer();
+                IntPtr sourceHandle = new IntPtr(*(int*)_Val);
+                IntPtr newHandle = (IntPtr)GCHandle.Alloc(((GCHandle)sourceHandle).Target);
+                *(int*)_Ptr = (int)newHandle.ToPointer();
             }
 
             constructed = true;
@@ -1259,11 +1259,11 @@ internal unsafe partial class Module1
 
     internal static unsafe IntPtrHandle* AssignHandle(IntPtrHandle* _Dest, IntPtrHandle* _Source)
     {
-        IntPtr target = new IntPtr(*(int*)_Source);
-        nint target2 = (nint)((GCHandle)target).Target;
-        IntPtr target3 = new IntPtr(*(int*)_Dest);
-        GCHandle handle = (GCHandle)target3;
-        handle.Target = target2;
+        IntPtr sourceHandle = new IntPtr(*(int*)_Source);
+        nint value = (nint)((GCHandle)sourceHandle).Target;
+        IntPtr destinationHandle = new IntPtr(*(int*)_Dest);
+        GCHandle handle = (GCHandle)destinationHandle;
+        handle.Target = value;
         return _Dest;
     }
 
@@ -1278,11 +1278,11 @@ internal unsafe partial class Module1
         {
             do
             {
-                IntPtr value = new IntPtr(*(int*)_First);
-                IntPtr intPtr = (IntPtr)((GCHandle)value).Target;
-                IntPtr value2 = new IntPtr(*(int*)_Dest);
-                GCHandle destination = (GCHandle)value2;
-                destination.Target = intPtr;
+                IntPtr sourceHandle = new IntPtr(*(int*)_First);
+                IntPtr value = (IntPtr)((GCHandle)sourceHandle).Target;
+                IntPtr destinationHandle = new IntPtr(*(int*)_Dest);
+                GCHandle destination = (GCHandle)destinationHandle;
+                destination.Target = value;
                 _Dest = (IntPtrHandle*)((byte*)_Dest + 4);
                 _First = (IntPtrHandle*)((byte*)_First + 4);
             }
@@ -1300,9 +1300,9 @@ internal unsafe partial class Module1
         {
             if (_Ptr != null)
             {
-                IntPtr intPtr = new IntPtr(*(int*)_Val);
-                IntPtr intPtr2 = (IntPtr)GCHandle.Alloc(((GCHandle)intPtr).Target);
-                *(int*)_Ptr = (int)intPtr2.ToPointer();
+                IntPtr sourceHandle = new IntPtr(*(int*)_Val);
+                IntPtr newHandle = (IntPtr)GCHandle.Alloc(((GCHandle)sourceHandle).Target);
+                *(int*)_Ptr = (int)newHandle.ToPointer();
             }
 
             constructed = true;
@@ -1346,11 +1346,11 @@ internal unsafe partial class Module1
                 // are not overwritten before they are read.
                 _Last = (IntPtrHandle*)((byte*)_Last - 4);
                 _Dest = (IntPtrHandle*)((byte*)_Dest - 4);
-                IntPtr value = new IntPtr(*(int*)_Last);
-                IntPtr intPtr = (IntPtr)((GCHandle)value).Target;
-                IntPtr value2 = new IntPtr(*(int*)_Dest);
-                GCHandle destination = (GCHandle)value2;
-                destination.Target = intPtr;
+                IntPtr sourceHandle = new IntPtr(*(int*)_Last);
+                IntPtr value = (IntPtr)((GCHandle)sourceHandle).Target;
+                IntPtr destinationHandle = new IntPtr(*(int*)_Dest);
+                GCHandle destination = (GCHandle)destinationHandle;
+                destination.Target = value;
             }
             while (_Last != _First);
         }
@@ -2857,20 +2857,20 @@ internal unsafe partial class Module1
     {
         // The byte arithmetic wraps, so each test is a range check: '0'–'9' give 0–9, 'a'–'z' give
         // 10–35, and 'A'–'Z' give 10–35. Any other character gives 0.
-        byte b = (byte)(character + 208);
-        if (b <= 9u)
+        byte offset = (byte)(character + 208);
+        if (offset <= 9u)
         {
             return (uint)(character - 48);
         }
 
-        b = (byte)(character + 159);
-        if (b <= 25u)
+        offset = (byte)(character + 159);
+        if (offset <= 25u)
         {
             return (uint)(character - 87);
         }
 
-        b = (byte)(character + 191);
-        if (b <= 25u)
+        offset = (byte)(character + 191);
+        if (offset <= 25u)
         {
             return (uint)(character - 55);
         }
