@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>Download, install, restart, Later, Settings and arguments from a second start.</summary>
 <Collection("Updater")>
-Public Class JobsTests
+Public Class UpdatesManagerTests
 
     Private Shared Function Items(ByVal u As Updater) As UpdateItem()
         Dim List As UpdateItem() = u.Manager.Updates.Cast(Of UpdateItem)().ToArray()
